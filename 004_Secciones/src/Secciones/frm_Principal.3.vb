@@ -1,0 +1,286 @@
+Option Compare Text
+
+Imports EmbeddedResources
+
+Namespace Secciones
+Partial Public Class frm_Principal
+    Inherits System.Windows.Forms.Form
+
+    Private Sub LoadInitialCode()
+
+        Dim identificador As String = EmbeddedStringReader.ReadString(1148)
+
+        Dim rs As DataTableReader = _dbConnection.ConsultaBD_DataTableReader(identificador)
+
+        If rs.Read = True Then
+            ' A null value counts as 0, so the next code then becomes 1.
+            _currentCode = Long.Parse(CStr(IIf(IsDBNull(rs.Item(EmbeddedStringReader.ReadString(1225))), 0, rs.Item(EmbeddedStringReader.ReadString(1225))))) + 1
+        Else
+            _currentCode = 1
+        End If
+
+        Dim sql As String = EmbeddedStringReader.ReadString(1232)
+
+        ' Contains is case-sensitive, so the connection string is lowered first. Either marker
+        ' swaps in the other query.
+        If LCase(MainConnection.ConnectionString).Contains(EmbeddedStringReader.ReadString(1436)) _
+        Or LCase(MainConnection.ConnectionString).Contains(EmbeddedStringReader.ReadString(1445)) Then
+            sql = EmbeddedStringReader.ReadString(1460)
+        End If
+
+        rs = _dbConnection.ConsultaBD_DataTableReader(sql)
+
+        If rs.Read = True Then
+            If IsNumeric(rs.Item(EmbeddedStringReader.ReadString(1688))) = True Then
+                txtcodigo.Text = EmbeddedStringReader.ReadString(1697)
+            Else
+                txtcodigo.Text = rs.Item(EmbeddedStringReader.ReadString(1688)) + EmbeddedDataReader.ReadInt32(224)
+            End If
+        Else
+            txtcodigo.Text = EmbeddedStringReader.ReadString(1697)
+        End If
+
+        If txtcodigo.Text = "" Then txtcodigo.Text = EmbeddedStringReader.ReadString(1697)
+
+        Dim lCod As Long
+        lCod = GetCodeValue(txtcodigo.Text)
+
+        ' lCod is either the ID of another section that holds this code or the fallback from
+        ' GetCodeValue.
+        If lCod > EmbeddedDataReader.ReadInt32(236) Then
+
+            txtcodigo.Text = lCod
+
+            If GetCodeValue(txtcodigo.Text) > EmbeddedDataReader.ReadInt32(240) Then
+                Dim contador As Long
+                contador = lCod + EmbeddedDataReader.ReadInt32(244)
+                txtcodigo.Text = contador
+                ' The loop ends only once the candidate text resolves to a value at or below the
+                ' limit. Each pass moves the counter forward by a fixed step.
+                While GetCodeValue(txtcodigo.Text) > EmbeddedDataReader.ReadInt32(252)
+                    contador = contador + EmbeddedDataReader.ReadInt32(248)
+                    txtcodigo.Text = contador
+                End While
+            End If
+
+        End If
+
+    End Sub
+
+
+    Private Function GetCodeValue(ByVal codigo As String) As Long
+
+        Dim dr As DataTableReader
+        ' Doubling the single quotes keeps the typed code inside its SQL string literal.
+        dr = _dbConnection.ConsultaBD_DataTableReader(EmbeddedStringReader.ReadString(1700) & codigo.Replace("'", "''") & EmbeddedStringReader.ReadString(1801) & _currentCode & EmbeddedStringReader.ReadString(1834))
+        Dim ID As Long = EmbeddedDataReader.ReadInt32(280)
+        If dr.Read Then
+            ID = dr.Item(EmbeddedStringReader.ReadString(870))
+        End If
+        ' The reader is closed before returning. When no row matches, the fallback ID is returned.
+        dr.Close()
+
+        Return ID
+
+    End Function
+
+    Private Sub ClearFields()
+        txtnombre.Text = ""
+        txtcodigo.Text = EmbeddedStringReader.ReadString(953)
+        lblPos.Text = EmbeddedStringReader.ReadString(953)
+        cmdColor.Tag = ""
+        cmdColor.BackColor = Color.Transparent
+    End Sub
+
+    Private Sub ApplyFocusColor(sender As Object, e As EventArgs) Handles txtnombre.GotFocus, txtcodigo.GotFocus
+        ' sender is late-bound, so this relies on Option Strict being off. Only the two text boxes
+        ' are wired to it.
+        sender.BackColor = FormColorizer.ObtenerColor_Foco
+    End Sub
+
+    Private Sub ApplyTextBoxColor(sender As Object, e As EventArgs) Handles txtnombre.LostFocus, txtcodigo.LostFocus
+        sender.BackColor = FormColorizer.ObtenercolorTextBox
+    End Sub
+
+    Private Sub RefreshMode(sender As Object, e As EventArgs) Handles txtnombre.TextChanged, txtcodigo.TextChanged
+        ' ModoCambios runs only when both flags are true.
+        If RestrictModify Then If ShowingOnStartup = True Then ModoCambios()
+    End Sub
+
+    Public Sub ModoCambios()
+
+        fm_boton.Top = EmbeddedDataReader.ReadInt32(300)
+        fm_boton.Left = EmbeddedDataReader.ReadInt32(304)
+        fm_boton.Size = fr_botones.Size
+
+        fm_boton.Visible = True
+
+        ' Only an unset mode is filled in, so a mode chosen earlier is kept.
+        If _connectionText = "" Then
+            _connectionText = EmbeddedStringReader.ReadString(1892)
+        End If
+
+    End Sub
+
+    Private Sub OnFormLoad3(sender As Object, e As EventArgs) Handles cmdCancelar.Click
+
+        RefreshSectionView()
+        RestrictModify = FormColorizer.ObtenerRestriccionModificar(Me.Name)
+
+    End Sub
+
+    Private Sub RefreshSectionView()
+
+        fm_boton.Visible = 0
+        MostrarSeccion()
+
+    End Sub
+
+    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles cmdAceptar.Click
+
+        Dim Cod As Long = GetCodeValue(txtcodigo.Text)
+
+        Select Case _connectionText
+
+            Case EmbeddedStringReader.ReadString(1137)
+                If Cod = EmbeddedDataReader.ReadInt32(336) Then
+                    If guardar_datos() Then
+                        RefreshSectionView()
+                        RestrictModify = FormColorizer.ObtenerRestriccionModificar(Me.Name)
+                    End If
+                Else
+                    ' Str puts a leading space before a non-negative number, and that space
+                    ' reaches obtenernomSeccionXCodigo.
+                    MsgBox(EmbeddedStringReader.ReadString(1928) & obtenernomSeccionXCodigo(Str(Cod)), CType(EmbeddedDataReader.ReadInt32(340), MsgBoxStyle), EmbeddedStringReader.ReadString(2047))
+                End If
+            Case EmbeddedStringReader.ReadString(1892)
+                If Cod = EmbeddedDataReader.ReadInt32(344) Then
+                    If guardar_datos() Then RefreshSectionView()
+                Else
+                    MsgBox(EmbeddedStringReader.ReadString(1928) & obtenernomSeccionXCodigo(Str(Cod)), CType(EmbeddedDataReader.ReadInt32(348), MsgBoxStyle), EmbeddedStringReader.ReadString(2047))
+                End If
+            Case EmbeddedStringReader.ReadString(1911)
+                UpdateCounter()
+                RefreshSectionView()
+        End Select
+
+    End Sub
+
+    Private Sub OnLicenseCheck(sender As Object, e As EventArgs) Handles cmdEliminar.Click
+
+        Select Case CStr(LicenseManager.ObtenerTipoLic())
+
+            ' This licence type only opens the dialog, and the form never enters delete mode.
+            Case EmbeddedStringReader.ReadString(2080)
+
+                Dim f As New Avisos.frmModCaducado(MainConnection, DiskName, ProcName, FormResizer, TranslationLanguage)
+
+                f.ShowDialog()
+
+            Case Else
+
+                ModoCambios()
+
+                ' This is set after ModoCambios, which fills _connectionText only when it is
+                ' empty, so delete mode always replaces the earlier mode here.
+                _connectionText = EmbeddedStringReader.ReadString(1911)
+                lblMensajeEliminar.Visible = True
+
+        End Select
+
+    End Sub
+
+    Public Function guardar_datos() As Boolean
+
+        Dim sql As String = ""
+        ' 0 and 1 convert to False and True. The result is True only after ValidateName passes and
+        ' the data is reloaded.
+        guardar_datos = 0
+
+
+        If ValidateName() = True Then
+
+            sql = sql & EmbeddedStringReader.ReadString(2083) & _currentCode & EmbeddedStringReader.ReadString(2098)
+            sql = sql & EmbeddedStringReader.ReadString(2101) & txtcodigo.Text.Replace("'", "''") & EmbeddedStringReader.ReadString(2098)
+            sql = sql & EmbeddedStringReader.ReadString(2130) & txtnombre.Text.Replace("'", "''") & EmbeddedStringReader.ReadString(2098)
+            sql = sql & EmbeddedStringReader.ReadString(2145) & cmdColor.Tag & EmbeddedStringReader.ReadString(2098)
+            sql = sql & EmbeddedStringReader.ReadString(2158) & lblPos.Text & EmbeddedStringReader.ReadString(2098)
+
+
+            ' Only the insert path appends the extra clause. The update path filters on
+            ' _currentCode and adds _currentDescription while a migration is pending.
+            If _connectionText = EmbeddedStringReader.ReadString(1137) Then
+                sql += EmbeddedStringReader.ReadString(2177)
+
+                _dbConnection.Insert_BD_Local(EmbeddedStringReader.ReadString(2204), sql, _migrationMessage, _migrationPending, "")
+
+            ElseIf _connectionText = EmbeddedStringReader.ReadString(1892) Then
+
+                _dbConnection.Update_BD_Local(EmbeddedStringReader.ReadString(2204), sql, _migrationMessage, _migrationPending, EmbeddedStringReader.ReadString(2219) & _currentCode & IIf(_migrationPending, EmbeddedStringReader.ReadString(2238) & _currentDescription & EmbeddedStringReader.ReadString(831), ""), EmbeddedDataReader.ReadInt32(384) <> 0, CStr(EmbeddedDataReader.ReadInt32(388)), EmbeddedStringReader.ReadString(2269), "", _recordTotal)
+
+            End If
+
+            ' Sections are reloaded before BuscarEnTabla so the saved row can be found and shown.
+            LoadSections()
+            BuscarEnTabla(_currentCode)
+            MostrarSeccion()
+
+            guardar_datos = 1
+
+        End If
+
+    End Function
+
+    Public Function BuscarEnTabla(codigo As String) As Boolean
+        BuscarEnTabla = 0
+
+        _currentIndex = 0
+
+        If codigo = String.Empty Then
+            Return 1
+        ElseIf SectionDataSet.Tables(EmbeddedStringReader.ReadString(851)).Rows.Count = 0 Then
+            Return 1
+        Else
+            ' Select(...)(0) throws when no row matches the code. The function returns True only
+            ' for an empty code or an empty table, and False after a successful lookup.
+            _currentIndex = SectionDataSet.Tables(EmbeddedStringReader.ReadString(851)).Rows.IndexOf(SectionDataSet.Tables(EmbeddedStringReader.ReadString(851)).Select(EmbeddedStringReader.ReadString(2310) & codigo)(0))
+        End If
+
+    End Function
+
+    Private Sub UpdateCounter()
+
+        Dim sqlinsertar As String
+
+        sqlinsertar = EmbeddedStringReader.ReadString(2329) & EmbeddedDataReader.ReadInt32(428) & EmbeddedStringReader.ReadString(2098)
+
+        ' Delete mode updates the row instead of removing it.
+        _dbConnection.Update_BD_Local(EmbeddedStringReader.ReadString(2204), sqlinsertar, _migrationMessage, _migrationPending, EmbeddedStringReader.ReadString(2219) & _currentCode, EmbeddedDataReader.ReadInt32(432) <> 0, CStr(EmbeddedDataReader.ReadInt32(436)), "", "", _recordTotal)
+        LoadSections()
+        MostrarSeccion()
+
+    End Sub
+
+
+    Private Sub OnSearchClick(sender As Object, e As EventArgs) Handles cmdBuscar.Click
+
+        Dim valor_ As String
+        Dim buscador As New Buscar.Secciones
+
+        valor_ = buscador.Buscar(MainConnection)
+
+        If valor_ <> EmbeddedStringReader.ReadString(2344) Then
+
+            ' Split(...)(1) needs the separator in the result, or it throws.
+            Dim valor = Split(valor_, EmbeddedStringReader.ReadString(2098))(0)
+            Dim id = Split(valor_, EmbeddedStringReader.ReadString(2098))(1)
+
+            BuscarEnTabla(valor)
+            MostrarSeccion()
+
+        End If
+
+    End Sub
+
+End Class
+End Namespace
