@@ -13,7 +13,7 @@ Public Class Comprobaciones
     ''' cadena is late-bound and must expose Text and SelectionStart. A returned Nothing is Chr(0),
     ''' which rejects the key.
     ''' </summary>
-    Public Function ComprobarSoloNumerosDecimales(ByVal tecla As Char, ByVal cadena) As Char
+    Public Function ComprobarSoloNumerosDecimales(ByVal tecla As Char, ByVal cadena As Object) As Char
         Dim retorno As Char = Nothing
 
         Dim PuntoDecimal As String = Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator
@@ -47,7 +47,7 @@ Public Class Comprobaciones
         End If
     End Function
 
-    Public Function textoNumerico(ByVal tecla As Char, ByVal cadena, Optional ByVal numdecimales As Integer = 0) As Char
+    Public Function textoNumerico(ByVal tecla As Char, ByVal cadena As Object, Optional ByVal numdecimales As Integer = 0) As Char
         Dim retorno As Char = Nothing
 
         Dim PuntoDecimal As String = Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator
@@ -93,7 +93,7 @@ Public Class Comprobaciones
         Return retorno
     End Function
 
-    Public Function textoNumericoDosDecimales(ByVal tecla As Char, ByVal cadena) As Char
+    Public Function textoNumericoDosDecimales(ByVal tecla As Char, ByVal cadena As Object) As Char
         Return textoNumerico(tecla, cadena, 2)
     End Function
 

@@ -687,6 +687,40 @@ Partial Public Class ConexionBD
         Return valor.Replace("'", "''")
     End Function
 
+    REM Compara el valor actual de hasta tres campos del registro con el que les da la sentencia de actualización
+    Private Function ObtenerDatosModificados(ByVal Tabla As String, ByVal condicion As String, ByVal cadenaValores As String,
+                                             ByVal campo1 As String, ByRef valorAntiguo1 As String, ByRef valorNuevo1 As String,
+                                             ByVal campo2 As String, ByRef valorAntiguo2 As String, ByRef valorNuevo2 As String,
+                                             ByVal campo3 As String, ByRef valorAntiguo3 As String, ByRef valorNuevo3 As String) As Boolean
+        Dim campos() As String = {Trim(campo1), Trim(campo2), Trim(campo3)}
+        Dim antiguos() As String = {valorAntiguo1, valorAntiguo2, valorAntiguo3}
+        Dim nuevos() As String = {valorNuevo1, valorNuevo2, valorNuevo3}
+        Dim modificado As Boolean = False
+
+        Dim rs As DataTableReader = ConsultaBD_DataTableReader("SELECT * FROM " & Tabla & " WHERE " & condicion)
+        If rs IsNot Nothing AndAlso rs.Read Then
+            For i As Integer = 0 To 2
+                If campos(i) <> "" Then
+                    'En Access los campos de la sentencia llevan el alias de la tabla (T.campo)
+                    Dim temporal As String = ObtenerValorCampo(cadenaValores, campos(i))
+                    If temporal = "" Then temporal = ObtenerValorCampo(cadenaValores, "T." & campos(i))
+                    Dim actual As String = UCase(Trim(CStr(IIf(IsDBNull(rs(campos(i))), "", rs(campos(i))))))
+                    If actual <> Trim(temporal) Then
+                        antiguos(i) = actual
+                        nuevos(i) = temporal
+                        modificado = True
+                    End If
+                End If
+            Next
+            rs.Close()
+        End If
+
+        valorAntiguo1 = antiguos(0) : valorNuevo1 = nuevos(0)
+        valorAntiguo2 = antiguos(1) : valorNuevo2 = nuevos(1)
+        valorAntiguo3 = antiguos(2) : valorNuevo3 = nuevos(2)
+        Return modificado
+    End Function
+
     REM Devuelve el valor asignado a un campo dentro de una sentencia de actualización
     Private Function ObtenerValorCampo(ByVal SentenciaUpdate As String, ByVal Campos As String) As String
         Dim Arr_Keys() As String = Split(SentenciaUpdate, ",", , vbTextCompare)
@@ -697,7 +731,7 @@ Partial Public Class ConexionBD
         Pos_Keys = 0
 
         If UBound(Arr_Keys) > 0 Then
-            Do While (Pos_Keys < UBound(Arr_Keys)) And (Encontrado = False)
+            Do While (Pos_Keys <= UBound(Arr_Keys)) And (Encontrado = False)
                 If Trim(UCase(Split(Arr_Keys(Pos_Keys), "=")(0))) = UCase(Campos) Then
                     Campo = UCase(Split(Arr_Keys(Pos_Keys), "=")(1))
                     Campo = Trim(Campo)

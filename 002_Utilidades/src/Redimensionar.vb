@@ -19,6 +19,53 @@ Partial Public Class Redimensionar
 #End Region
 
     ''' <summary>
+    ''' Escala el formulario, sus controles (recursivamente) y sus fuentes por la proporción entre el
+    ''' tamaño anterior y el nuevo. Las fuentes se reducen pero nunca crecen. Los controles con
+    ''' [KEEPSIZE] en Tag conservan su tamaño. Si se pide, graba el tamaño final del formulario.
+    ''' </summary>
+    Public Sub CambiarTamaño(ByVal form As Control, ByVal anchoAnt As Double, ByVal altoAnt As Double, ByVal anchoNuevo As Double, ByVal altoNuevo As Double, Optional ByVal grabarNuevoTamaño As Boolean = True)
+        Dim difAncho As Double = If(anchoAnt = 0, 1, anchoNuevo / anchoAnt)
+        Dim difAlto As Double = If(altoAnt = 0, 1, altoNuevo / altoAnt)
+        Dim prop As Double = Math.Min((difAlto + difAncho) / 2, 1)
+
+        form.Width = form.Width * difAncho
+        form.Height = form.Height * difAlto
+        CambiarTamañoHijos(form, difAncho, difAlto, prop)
+
+        If grabarNuevoTamaño Then CambiarTamaño(form.Width, form.Height)
+    End Sub
+
+    Private Sub CambiarTamañoHijos(ByVal padre As Control, ByVal difAncho As Double, ByVal difAlto As Double, ByVal prop As Double)
+        For Each c As Control In padre.Controls
+            If c.Tag IsNot Nothing AndAlso c.Tag.ToString.Contains("[KEEPSIZE]") Then Continue For
+            If c.HasChildren Then CambiarTamañoHijos(c, difAncho, difAlto, prop)
+            c.Width = c.Width * difAncho
+            c.Height = c.Height * difAlto
+            c.Left = c.Left * difAncho
+            c.Top = c.Top * difAlto
+            If TypeOf c Is DataGridView Then
+                Dim grid As DataGridView = c
+                grid.ColumnHeadersDefaultCellStyle.Font = New Font(grid.ColumnHeadersDefaultCellStyle.Font.Name, CSng(grid.ColumnHeadersDefaultCellStyle.Font.Size * prop))
+                grid.DefaultCellStyle.Font = New Font(grid.DefaultCellStyle.Font.Name, CSng(grid.DefaultCellStyle.Font.Size * prop))
+            ElseIf Not TypeOf c Is Panel Then
+                c.Font = New Font(c.Font.Name, CSng(c.Font.Size * prop), c.Font.Style)
+            End If
+        Next
+    End Sub
+
+    Public Sub AbrirAyuda(ByVal urlVideo As String, ByVal AyudaHtml As String)
+        ' The video is used only if the connectivity check succeeds. Otherwise an existing local
+        ' help file is opened.
+        If urlVideo.Length > 0 AndAlso ExisteConexionInternet() Then
+            Process.Start(urlVideo)
+        ElseIf AyudaHtml.Length > 0 AndAlso IO.File.Exists(AyudaHtml) Then
+            Process.Start(AyudaHtml)
+        Else
+            MsgBox("No se ha encontrado la ayuda", MsgBoxStyle.Information, "Ayuda")
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Any database error is swallowed, so a failed insert leaves no row and the caller is not
     ''' told.
     ''' </summary>
@@ -27,6 +74,12 @@ Partial Public Class Redimensionar
 
         Dim Cursor As New OleDbCommand
         Try
+            'Solo se guarda un tamaño por equipo: el que se lee después es el último grabado
+            Cursor = New OleDbCommand("delete from PantallaUsuario where Proc_Id=?;", conex)
+            Cursor.Parameters.AddWithValue("?", disk_id & Proc_Id)
+            Cursor.ExecuteNonQuery()
+            Cursor.Dispose()
+
             SQL = "insert into PantallaUsuario Values(?,?,?);"
 
             Cursor = New OleDbCommand(SQL, conex)

@@ -4,13 +4,6 @@ Imports System.Security
 
 Partial Public Class Utilidades1
 
-    Public Property disco_num As String
-
-    Public Property Procedure As String
-
-    Public Property tipo_programa As String
-
-
     '_________________________________________________________________________________________________________________________
     Private Function ValidateLicense() As Boolean
 
