@@ -63,7 +63,7 @@ Public Class ConsultaFacturaCH
             End If
             Dim MsgError As String = "" & objTokenHacienda.mensajeRespuesta & ""
             Dim Actualizacionexitosa As String = "Concluyo la consulta de " & clave & ", con el estado: "
-            Usuario._conexion.Update_BD_Local("Factura", MsgError, "", False, Actualizacionexitosa, False, "", "", "", -1)
+            Usuario._conexion.Update_BD_Local("Factura", "Estado=" & MsgError & ",", "", False, "Clave='" & clave & "'", False, "", "", "", -1)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -602,7 +602,7 @@ Public Class Colorear
         Return ListaRestricciones
     End Function
     ''' <summary>
-    ''' Aumenta ó incrementa en 10 unidades el TermID de la tabla de parametros para establecer el proximo color
+    ''' Aumenta ó incrementa en 10 unidades el IndiceCol de la tabla de parametros para establecer el proximo color
     ''' de entre los indexados ya fijados previamente
     ''' </summary>
     ''' <remarks></remarks>
@@ -626,14 +626,14 @@ Public Class Colorear
                 Limite_Indexado = CInt(dc_Reader.GetValue(0))
             End If
 
-            ' Any index below the limit is reset to 40, so 50 is written. With the default limit
-            ' of 256, an index of 2 writes 50, while an index of 300 writes 310.
-            If (IndiceColor_Actual < Limite_Indexado) Then
+            ' Once the index reaches the limit it goes back to 40, so 50 is written and the
+            ' schemes start over. With the default limit of 256, 50 writes 60 and 300 writes 50.
+            If (IndiceColor_Actual >= Limite_Indexado) Then
                 IndiceColor_Actual = 40
             End If
             ' Only rows whose ProC is 'ColoreaR' and whose TermID matches the disco+proc key are
-            ' updated.
-            consulta = "UPDATE Parametros SET TermId = " & IndiceColor_Actual + 10 & " WHERE ProC='ColoreaR' AND TermID = '" & Replace(_discount, "'", "''") & Replace(_proc, "'", "''") & "'"
+            ' updated: the index is kept in the first column, where ObtenerIndicecol reads it.
+            consulta = "UPDATE Parametros SET IndiceCol = " & IndiceColor_Actual + 10 & " WHERE ProC='ColoreaR' AND TermID = '" & Replace(_discount, "'", "''") & Replace(_proc, "'", "''") & "'"
             Comando = New OleDbCommand(consulta, _connection)
             ' Fill opens and closes a closed connection by itself, but ExecuteNonQuery does not.
             ' The caller must therefore pass an open connection, or the update throws and is
@@ -711,6 +711,54 @@ Public Class Colorear
         _discount = disco
         _proc = proc
         _comando = EvaluarComando()
+        GuardarColores(ObtenerIndicecol())
+    End Sub
+
+    ''' <summary>
+    ''' Colorea el formulario y sus controles (recursivamente) con los colores del esquema cargado.
+    ''' Los controles cuyo Tag contiene "#" conservan sus colores.
+    ''' </summary>
+    Public Sub ColorearFormulario(ByVal form As Form)
+        GuardarColores(ObtenerIndicecol())
+        form.BackColor = ObtenerColorPadre
+        ColorearHijos(form, 1)
+    End Sub
+
+    Private Sub ColorearHijos(ByVal padre As Control, ByVal nivel As Integer)
+        For Each c As Control In padre.Controls
+            If c.Tag IsNot Nothing AndAlso c.Tag.ToString.Contains("#") Then Continue For
+            If TypeOf c Is Panel Or TypeOf c Is GroupBox Or TypeOf c Is TabPage Then
+                If InStr(LCase(c.Name), "titulo") > 0 Then
+                    c.BackColor = ObtenercolorZoom2
+                ElseIf InStr(LCase(c.Name), "boton") > 0 Then
+                    c.BackColor = ObtenerColor_Barras
+                Else
+                    c.BackColor = If(nivel = 1, ObtenercolorHijo, If(nivel = 2, ObtenercolorNieto, ObtenercolorBisNieto))
+                End If
+            ElseIf TypeOf c Is TextBox Or TypeOf c Is ListBox Or TypeOf c Is ComboBox Or TypeOf c Is MaskedTextBox Or TypeOf c Is NumericUpDown Then
+                c.BackColor = ObtenercolorTextBox
+            ElseIf TypeOf c Is Label Or TypeOf c Is CheckBox Or TypeOf c Is RadioButton Then
+                c.ForeColor = Obtenercolorletra
+            ElseIf TypeOf c Is Button Then
+                Dim boton As Button = c
+                Select Case c.Name
+                    Case "BotZoom1" : boton.BackColor = ObtenercolorZoom1
+                    Case "BotZoom2" : boton.BackColor = ObtenercolorZoom2
+                    Case "BotZoom3" : boton.BackColor = ObtenercolorZoom3
+                    Case "BotZoom4" : boton.BackColor = ObtenercolorZoom4
+                    Case Else : boton.BackColor = ObtenercolorFondoBoton
+                End Select
+                boton.ForeColor = ObtenerColor_Letra_Boton
+                boton.FlatAppearance.BorderColor = ObtenerColor_MarcoBoton
+            ElseIf TypeOf c Is DataGridView Then
+                Dim grid As DataGridView = c
+                grid.EnableHeadersVisualStyles = False
+                grid.ColumnHeadersDefaultCellStyle.BackColor = ObtenerColor_Cabecera_Grid
+                grid.BackgroundColor = ObtenerColor_Fondo_Grid
+                grid.DefaultCellStyle.SelectionBackColor = ObtenerColor_Color_Foco_Grid
+            End If
+            If c.HasChildren Then ColorearHijos(c, nivel + 1)
+        Next
     End Sub
 
 

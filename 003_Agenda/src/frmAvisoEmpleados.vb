@@ -1,25 +1,26 @@
 Public Class frmAvisoEmpleados
 
-    Dim conex As ConexionBD.ConexionBD
+    Dim conex As Utilidades.ConexionBD
     Dim ut As Utilidades.Utilidades1
 
-    Dim color As Redimensionar.Colorear
+    Dim color As Utilidades.Colorear
+    Dim r As Utilidades.Redimensionar
 
-    Sub New(ByVal _bd As ConexionBD.ConexionBD, ByVal _ut As Utilidades.Utilidades1)
+    Sub New(ByVal _bd As Utilidades.ConexionBD, ByVal _ut As Utilidades.Utilidades1)
         conex = _bd
         ut = _ut
         InitializeComponent()
 
-        Dim r As New Redimensionar.Redimensionar
+        r = New Utilidades.Redimensionar(conex._conexion, ut.disco_num, ut.Procedure)
         ' Needs InitializeComponent first, since Me.Width and Me.Height must hold the designer
         ' size.
         r.CambiarTamaño(Me, Me.Width, Me.Height, Screen.PrimaryScreen.WorkingArea.Width, Screen.PrimaryScreen.WorkingArea.Height)
-        color = New Redimensionar.Colorear(conex.conexion, ut.disco_num, ut.proc)
+        color = New Utilidades.Colorear(conex._conexion, ut.disco_num, ut.Procedure, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name & "." & Me.GetType.ToString)
         color.ColorearFormulario(Me)
     End Sub
 
     Private Sub cmdEmpleados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEmpleados.Click
-        Dim f As New Empleados.frmPrincipal(conex, ut, True)
+        Dim f As New Empleados.frm_Principal(conex._conexion, ut.disco_num, ut.Procedure, r, "Español")
         ' ShowDialog blocks, so this notice closes only after the employee window does.
         f.ShowDialog()
         Me.Close()

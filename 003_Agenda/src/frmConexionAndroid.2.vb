@@ -12,7 +12,7 @@ Partial Public Class frmConexionAndroid
     Friend WithEvents picQr As System.Windows.Forms.PictureBox
     Friend WithEvents lblAviso As System.Windows.Forms.Label
 
-    Private Sub SaveButtonClick(sender As Object, e As System.EventArgs)
+    Private Sub SaveButtonClick(sender As Object, e As System.EventArgs) Handles btnGuardar.Click
         ' Fewer than six non-space characters are rejected before any other check.
         If txtEmail.Text.Trim.Length < 6 Then
             MsgBox("Email incorrecto", vbExclamation, "Atención")
@@ -130,7 +130,7 @@ Partial Public Class frmConexionAndroid
             ' ignore" skips a row that would break a uniqueness constraint, so repeating the link
             ' adds no duplicate.
             _queryText = "insert or ignore into Administradores (id_UUID,Enviar_SMS) values ('" & Replace(txtIdUsuario.Text, "'", "''") & "',0)"
-            Update_BD_Local("Administradores", _queryText, "", True, _operationName, True, , , , Variables.Emp_Codigo)
+            GrabacionBD(_queryText, _operationName)
 
             _operationName = "conexiones_smartphones.bd"
 
@@ -150,9 +150,9 @@ Partial Public Class frmConexionAndroid
                                                  "'" & Replace(txtIdUsuario.Text, "'", "''") & "'," &
                                                 "'" & Replace(txtEmail.Text, "'", "''") & "')"
 
-            Delete_BD_Local("Administradores", , True, _operationName)
+            Delete_BD_Local("Administradores", "", True, "", _operationName)
 
-            Insert_BD_Local("Administradores", _queryText, "", True)
+            GrabacionBD(_queryText, _operationName)
 
             CargarFechaInicio()
 
@@ -166,29 +166,55 @@ Partial Public Class frmConexionAndroid
 
     End Sub
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
-
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The designer leaves the login frame collapsed under the header: it is laid out below the
+        ' header with room for its whole panel, and the form grows to hold it above the bottom bar.
+        SeparacionSuperior.Top = 0
+        frNuevo.Location = New Point(0, SeparacionSuperior.Bottom)
+        frNuevo.Size = New Size(PanelNombre.Right, PanelNombre.Bottom)
+        frSesionIniciada.Top = frNuevo.Top
+        Me.ClientSize = New Size(Me.ClientSize.Width, frNuevo.Bottom + SeparacionInferior.Height)
+        SeparacionInferior.Top = frNuevo.Bottom
     End Sub
 
-    Private Sub CloseButtonClick(sender As Object, e As EventArgs)
+    ''' <summary>
+    ''' Inicia la sesión del móvil con la cuenta creada: la guarda en el almacén y en las bases locales.
+    ''' </summary>
+    Private Sub StartSessionAsync()
+        guardarNombre()
+    End Sub
+
+    ''' <summary>
+    ''' Muestra la fecha del código QR con la que quedó conectado el administrador.
+    ''' </summary>
+    Private Sub CargarFechaInicio()
+        Dim bd As Utilidades.ConexionBD = FuncionesBD.Conexion("conexiones_smartphones.bd")
+        Dim comando As New System.Data.OleDb.OleDbCommand("SELECT Fecha_Codigo_QR FROM Conectados WHERE id_UUID_Administrador = ?", bd._conexion)
+        comando.Parameters.AddWithValue("?", txtIdUsuario.Text)
+        Dim fecha As Object = comando.ExecuteScalar()
+        If fecha IsNot Nothing AndAlso Not IsDBNull(fecha) Then lblSesion.Text = CStr(fecha)
+        bd._conexion.Close()
+    End Sub
+
+    Private Sub CloseButtonClick(sender As Object, e As EventArgs) Handles bt_salir.Click
         Close()
 
     End Sub
 
-    Private Sub FocusEmailHandler(sender As Object, e As EventArgs)
+    Private Sub FocusEmailHandler(sender As Object, e As EventArgs) Handles Me.Shown, Label2.Click
         txtEmail.Focus()
     End Sub
 
-    Private Sub HighlightSenderYellow(sender As Object, e As EventArgs)
+    Private Sub HighlightSenderYellow(sender As Object, e As EventArgs) Handles Label8.MouseEnter, Label3.MouseEnter
         ' sender is late-bound, so this works for any control with a ForeColor property.
         sender.ForeColor = Color.Yellow
     End Sub
 
-    Private Sub ResetSenderColor(sender As Object, e As EventArgs)
+    Private Sub ResetSenderColor(sender As Object, e As EventArgs) Handles Label8.MouseLeave, Label3.MouseLeave
         sender.ForeColor = Color.White
     End Sub
 
-    Private Sub OpenLinkClick(sender As Object, e As EventArgs)
+    Private Sub OpenLinkClick(sender As Object, e As EventArgs) Handles PictureBox1.Click, Label8.Click
         Dim proceso = Process.Start("https://www.proveedor-software.example/agenda-cloud.html")
     End Sub
 

@@ -9,6 +9,20 @@ Imports FireSharp.Interfaces
 Partial Public Class frmConexionAndroid
     Inherits System.Windows.Forms.Form
 
+    Private _fecha As String
+
+    ''' <summary>Base local de la agenda para los móviles (agenda.bd).</summary>
+    Private ReadOnly Property BD As Utilidades.ConexionBD
+        Get
+            Return FuncionesBD.Conexion()
+        End Get
+    End Property
+
+    ''' <summary>Las bases locales de los móviles no se migran: sus escrituras no dejan traza.</summary>
+    Private Function cdm() As Boolean
+        Return False
+    End Function
+
     Private Async Sub GuardarPush()
         _userId = txtIdUsuario.Text
         _fecha = (Date.Now).Date.ToString(EmbeddedData.StringTable.GetString(57480))

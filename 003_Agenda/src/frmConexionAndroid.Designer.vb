@@ -477,4 +477,43 @@ Partial Class frmConexionAndroid
 
     End Sub
 
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Friend WithEvents bt_salir As System.Windows.Forms.Button
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents tmrIdiomas As System.Windows.Forms.Timer
+    Friend WithEvents SeparacionInferior As System.Windows.Forms.Panel
+    Friend WithEvents fr_SeparacionH2 As System.Windows.Forms.Panel
+    Friend WithEvents PanelFondo As System.Windows.Forms.Panel
+    Friend WithEvents frSesionIniciada As System.Windows.Forms.Panel
+    Friend WithEvents lblsesion2 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents frNuevo As System.Windows.Forms.GroupBox
+    Friend WithEvents PanelNombre As System.Windows.Forms.Panel
+    Friend WithEvents lblSesion As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lblNomComandero As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents frResultado As System.Windows.Forms.Panel
+    Friend WithEvents lblNombre As System.Windows.Forms.Label
+    Friend WithEvents PicCodQr As System.Windows.Forms.PictureBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents SeparacionSuperior As System.Windows.Forms.Panel
+    Friend WithEvents fr_SeparacionH1 As System.Windows.Forms.Panel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
 End Class

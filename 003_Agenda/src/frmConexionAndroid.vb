@@ -77,7 +77,7 @@ Partial Public Class frmConexionAndroid
     End Function
 
     Public Function ValidarEmail(ByVal email As String) As Boolean
-        Dim expresion As New Regex("")
+        Dim expresion As New Regex("^[^@\s]+@[^@\s]+\.[^@\s]+$")
         Dim coincidencia As Match = expresion.Match(email)
         Return coincidencia.Success
     End Function
@@ -88,24 +88,24 @@ Partial Public Class frmConexionAndroid
 #End Region
 
 
-    Private Sub HandleCloseClick(sender As Object, e As EventArgs)
+    Private Sub HandleCloseClick(sender As Object, e As EventArgs) Handles Button10.Click
         Me.Close()
     End Sub
 
     ''' <summary>
     ''' Clears the shared reference so it does not keep pointing at this form after it closes.
     ''' </summary>
-    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         _lastState = Nothing
     End Sub
 
 
-    Private Sub OpenHelpLink(sender As Object, e As EventArgs)
+    Private Sub OpenHelpLink(sender As Object, e As EventArgs) Handles PictureBox2.Click
         Dim InternetExplorer As Process
         InternetExplorer = Process.Start("https://repositorio.example/proyecto-agenda.git")
     End Sub
 
-    Private Sub OpenSecondLink(sender As Object, e As EventArgs)
+    Private Sub OpenSecondLink(sender As Object, e As EventArgs) Handles Label3.Click
         Dim InternetExplorer As Process
         InternetExplorer = Process.Start("https://web.whatsapp.com/send/?phone=+34600000000&text&type=phone_number&app_absent=0")
     End Sub

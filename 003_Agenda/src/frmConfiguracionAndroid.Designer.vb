@@ -509,4 +509,48 @@ Partial Class frmConfiguracionAndroid
 
     End Sub
 
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Friend WithEvents PanelFondo As System.Windows.Forms.Panel
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnQuitarSincro As System.Windows.Forms.Button
+    Friend WithEvents lblQuitarSincro As System.Windows.Forms.Button
+    Friend WithEvents frSesionIniciada As System.Windows.Forms.GroupBox
+    Friend WithEvents lblsesion2 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents lblRegistro As System.Windows.Forms.Button
+    Friend WithEvents btnRegistro As System.Windows.Forms.Button
+    Friend WithEvents lblMantenimiento As System.Windows.Forms.Button
+    Friend WithEvents btnMantenimiento As System.Windows.Forms.Button
+    Friend WithEvents SeparacionInferior As System.Windows.Forms.Panel
+    Friend WithEvents fr_SeparacionH1 As System.Windows.Forms.Panel
+    Friend WithEvents bt_salir As System.Windows.Forms.Button
+    Friend WithEvents SeparacionSuperior As System.Windows.Forms.Panel
+    Friend WithEvents fr_SeparacionH As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelTexto As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAltaComandas As System.Windows.Forms.Button
+    Friend WithEvents lblAltacomandas As System.Windows.Forms.Button
+    Friend WithEvents tmrIdiomas As System.Windows.Forms.Timer
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents picQr As System.Windows.Forms.PictureBox
 End Class

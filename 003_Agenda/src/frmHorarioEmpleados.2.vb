@@ -4,7 +4,7 @@ Partial Public Class frmHorarioEmpleados
 
     Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
-        DatabaseAccess = New ConexionBD(cadenaConexion)
+        DatabaseAccess = New ConexionBD(BD_conexion)
 
         ' cargando is True only while LoadDefaults runs, so handlers fired by filling controls can
         ' tell a load from a user change.
@@ -274,5 +274,28 @@ Partial Public Class frmHorarioEmpleados
         End While
 
     End Sub
+
+    ''' <summary>
+    ''' Datos de un empleado guardados en ObjetoPanel.Valor y leídos al pulsar su botón.
+    ''' </summary>
+    Private Class EmployeeItem
+        Public ReadOnly codEmp As Long
+        Public ReadOnly nombreEmp As String
+        Public ReadOnly apellidosEmp As String
+        Public ReadOnly fotoEmp As String
+        Public ReadOnly direccionEmp As String
+        Public ReadOnly telefonoEmp As String
+        Public ReadOnly colorEmp As String
+
+        Public Sub New(ByVal id As String, ByVal nombre As String, ByVal apellidos As String, ByVal foto As String, ByVal direccion As String, ByVal telefono As String, ByVal color As String)
+            codEmp = CLng(Val(id))
+            nombreEmp = nombre
+            apellidosEmp = apellidos
+            fotoEmp = foto
+            direccionEmp = direccion
+            telefonoEmp = telefono
+            colorEmp = color
+        End Sub
+    End Class
 
 End Class

@@ -118,42 +118,41 @@ Public Class frmMotivo
 
                 numcita = gest.MaxID()
 
-                gest.Update_BD_Local("H_CITA", "NumCita=" & numcita + 1 & ";", "", False, "1", False, "", "", "", 0)
+                gest.Update_BD_Local("H_CITA", "NumCita=" & numcita + 1 & ",", "", False, "1", False, "", "", "", 0)
 
             End If
 
             Dim capada As Long = gest.LongitudCitaDate(Me.fechaCita)
             Dim strOperacion As String = ""
 
-            strOperacion = "NumCita " & numcita & ";"
-            strOperacion = strOperacion & "Longitud " & capada & ";"
-            strOperacion = strOperacion & "_Empleado " & Me._empleado & ";"
-            strOperacion = strOperacion & "Color " & 0 & ";"
+            strOperacion = "NumCita=" & numcita & ","
+            strOperacion = strOperacion & "Longitud=" & capada & ","
+            strOperacion = strOperacion & "_Empleado=" & Me._empleado & ","
             ' The e-mail address is stored inside the Motivo text, after the reason.
             If txtEmail.Text.Length > 0 Then
 
-                strOperacion = strOperacion & "Motivo=" & txtMotivo.Text & " Email:" & txtEmail.Text & ";"
+                strOperacion = strOperacion & "Motivo=" & txtMotivo.Text & " Email:" & txtEmail.Text & ","
 
             Else
 
-                strOperacion = strOperacion & "Motivo=" & txtMotivo.Text & ";"
+                strOperacion = strOperacion & "Motivo=" & txtMotivo.Text & ","
 
             End If
 
 
-            strOperacion = strOperacion & "EmailEnviado " & 0 & ";"
+            strOperacion = strOperacion & "EmailEnviado=" & 0 & ","
 
-            strOperacion = strOperacion & "Hora " & Me.horaInicio & ";"
-            strOperacion = strOperacion & "HoraFinal " & Me.horaFin & ";"
-            strOperacion = strOperacion & "Fecha " & Me.fechaCita.ToShortDateString & ";"
-            strOperacion = strOperacion & "Internet 0" & ";"
-            strOperacion = strOperacion & "CampañaInternet 0" & ";"
+            strOperacion = strOperacion & "Hora=" & Me.horaInicio & ","
+            strOperacion = strOperacion & "HoraFinal=" & Me.horaFin & ","
+            strOperacion = strOperacion & "Fecha=" & Me.fechaCita.ToShortDateString & ","
+            strOperacion = strOperacion & "Internet=0" & ","
+            strOperacion = strOperacion & "CampañaInternet=0" & ","
 
-            strOperacion = strOperacion & "Linea 1" & ";"
+            strOperacion = strOperacion & "Linea=1" & ","
 
-            ' A color picked by the user is appended after the "Color 0" entry written above.
+            ' The color picked by the user, if any.
             If Not IsNothing(lblColor.Tag) AndAlso Not lblColor.Tag.ToString.Length = 0 Then
-                strOperacion = strOperacion & ";Color " & lblColor.Tag & ";"
+                strOperacion = strOperacion & "Color=" & lblColor.Tag & ","
             End If
 
             'Comprobar que el Color esta vacio, si es asi , añadir un Color en el campo para usarlo en la agenda      
@@ -169,7 +168,7 @@ Public Class frmMotivo
 
                 Dim oColor As Color = ColorSetValue(interval)
 
-                strOperacion = strOperacion & ";Color " & oColor.ToArgb & ";"
+                strOperacion = strOperacion & "Color=" & oColor.ToArgb & ","
             End If
 
             gest.Insert_BD_Local("H_CITA", strOperacion, "", False, "")

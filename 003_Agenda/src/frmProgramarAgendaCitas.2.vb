@@ -15,19 +15,6 @@ Imports EmbeddedData
 Partial Public Class frmProgramarAgendaCitas
     Inherits System.Windows.Forms.Form
 
-    Private _initialValues As New VariablesIniciales()
-
-    Private _formTitle As String = StringTable.GetString(4357)
-
-    Private _featureEnabled As Boolean = EmbeddedDataReader.ReadInt32(16476) <> 0
-    Private _isLocal As Boolean = EmbeddedDataReader.ReadInt32(16480) <> 0
-    Private _maxRows As Long = EmbeddedDataReader.ReadInt32(16484)
-    Private _checkboxEnabled As Boolean = EmbeddedDataReader.ReadInt32(16488) <> 0
-    Private _copies As Integer = EmbeddedDataReader.ReadInt32(16492)
-    Private _isSynchronized As Boolean = EmbeddedDataReader.ReadInt32(16496) <> 0
-
-    Private _selectedClientCode As Long = EmbeddedDataReader.ReadInt32(16500)
-
     ''' <summary>
     ''' The order matters: the serial and processor values and the connection chosen here are read
     ''' by every later step.

@@ -185,7 +185,7 @@ Partial Public Class frm_AltaCita
         ' Stores the checkbox as 1 or 0.
         Database.Update_BD_Local(TABLA_PARAMETROS,
                   "Valor_Ent = " & IIf(ch_Imp.Checked, 1, 0),
-                  , , "", , , , , 2017)
+                  PendingMessage, HasChanges, "", , , , , 2017)
     End Sub
 
 

@@ -39,17 +39,17 @@ Partial Class frm_Citas
         End If
     End Sub
 
-    Private Sub ReduceResolution(sender As Object, e As EventArgs)
+    Private Sub ReduceResolution(sender As Object, e As EventArgs) Handles fr_Zoom1.Click
         _resizer.ReducirResolucion(Me)
     End Sub
 
-    Private Sub IncrementColumnAndColorize(sender As Object, e As EventArgs)
+    Private Sub IncrementColumnAndColorize(sender As Object, e As EventArgs) Handles fr_Zoom2.Click
         _colorizer.AumentarIndicecol()
         ' The index is advanced before colouring, so the form is painted with the new index.
         _colorizer.ColorearFormulario(Me)
     End Sub
 
-    Private Sub DoNothing(sender As Object, e As EventArgs)
+    Private Sub DoNothing(sender As Object, e As EventArgs) Handles fr_Zoom3.Click
     End Sub
 
     Private Sub LoadLanguage()

@@ -87,7 +87,7 @@ Partial Public Class frm_Citas
             _database.GrabacionBD("update control_aplicacion set mesAviso=" & Format(DateTime.Now.AddMonths(1), "00") & cs_PuntoComa)
         End If
 
-        Instance = Nothing
+        _instance = Nothing
         QuitarEscuchadorFireBase()
     End Sub
 
@@ -98,6 +98,14 @@ Partial Public Class frm_Citas
         LoadClientData()
         Call PantallaInicial()
     End Sub
+    ''' <summary>
+    ''' Deja de escuchar los cambios que llegan de los móviles.
+    ''' </summary>
+    Private Sub QuitarEscuchadorFireBase()
+        FirebaseEventStream = Nothing
+        FirebaseClient = Nothing
+    End Sub
+
     Public Function ObtenerIdUnicoDispositivos() As String
         Dim valoridentificadorunico As String
         valoridentificadorunico = ""

@@ -79,11 +79,11 @@ Partial Public Class frm_Citas
 
             If resultado = 1 Then
                 If i = 6 Then
-                    _database.Update_BD_Local("AVISOSMANUALES", "ESTADO", "ESTADO = A")
+                    _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=A,", LastQuery, IsRefreshing)
                 End If
                 Exit For
             ElseIf i >= 6 Then
-                _database.Update_BD_Local("AVISOSMANUALES", "ESTADO", "ESTADO = P")
+                _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=P,", LastQuery, IsRefreshing)
                 Exit For
             End If
 

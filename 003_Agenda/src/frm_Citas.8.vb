@@ -216,7 +216,7 @@ Partial Public Class frm_Citas
         Dim frmEspera As frmEspera
         Dim result As DialogResult
 
-        Dim form As frmGrafico
+        Dim form As frmGrafico_Nube
 
 
         '------------------------------------------------------------------------------------------------
@@ -227,7 +227,7 @@ Partial Public Class frm_Citas
         result = frmEspera.ShowDialog()
 
 
-        form = New frmGrafico
+        form = New frmGrafico_Nube
 
         form.ReportViewer1.LocalReport.ReportEmbeddedResource = recursoInforme
         form.Show()

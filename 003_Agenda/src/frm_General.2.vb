@@ -1,13 +1,13 @@
 Partial Class frm_General
     Inherits System.Windows.Forms.Form
 
-    Private Sub RememberSize(sender As Object, e As EventArgs)
+    Private Sub RememberSize(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         ' Records the current size as the baseline that later rescaling restores.
         _panelWidthRatio = Me.Width
         _panelHeightRatio = Me.Height
     End Sub
 
-    Private Sub ScaleFormToSavedSize(sender As Object, e As EventArgs)
+    Private Sub ScaleFormToSavedSize(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         ' The current size is captured before Width and Height are overwritten, because the
         ' resizer needs the old size as well as the new one.
         Dim oldWidth As Double = Me.Width
@@ -23,7 +23,7 @@ Partial Class frm_General
         _panelHeightRatio = Me.Height
     End Sub
 
-    Private Sub ScaleOnWindowStateChange(sender As Object, e As EventArgs)
+    Private Sub ScaleOnWindowStateChange(sender As Object, e As EventArgs) Handles Me.Resize
         ' Only a window state equal to the stored value triggers rescaling; any other state change
         ' leaves the saved size untouched.
         If CInt(WindowState) = EmbeddedData.EmbeddedDataReader.ReadInt32(24204) Then
@@ -37,17 +37,17 @@ Partial Class frm_General
         End If
     End Sub
 
-    Private Sub ReduceResolution(sender As Object, e As EventArgs)
+    Private Sub ReduceResolution(sender As Object, e As EventArgs) Handles fr_Zoom1.Click
         _resizer.ReducirResolucion(Me)
     End Sub
 
-    Private Sub ColorizeForm(sender As Object, e As EventArgs)
+    Private Sub ColorizeForm(sender As Object, e As EventArgs) Handles fr_Zoom2.Click
         ' The index is advanced before colouring, so this call uses the new index.
         _colorHelper.AumentarIndicecol()
         _colorHelper.ColorearFormulario(Me)
     End Sub
 
-    Private Sub DoNothing(sender As Object, e As EventArgs)
+    Private Sub DoNothing(sender As Object, e As EventArgs) Handles fr_Zoom3.Click
     End Sub
 
     Private Sub LoadLanguage()

@@ -63,7 +63,7 @@ Partial Public Class frm_General
 
 
     'Al cerrar la pantalla
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Date.Now.Day = 4 Then
             Dim resultado As Integer = _database.GrabacionBD("INSERT INTO CalendarioAgendaNoMostrar (idcalendar,fechanomostrar) Values ('" & Format(Date.Now.AddMonths(4), "yyyy-MM") & "');")
         End If
@@ -74,7 +74,7 @@ Partial Public Class frm_General
 
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         _database = New ConexionBD(_connection)
         cargarcomanderos()
         PantallaInicial()

@@ -206,10 +206,10 @@ Partial Public Class frm_General
 
             AjustarFuente()
 
-            Dim fila As Integer = ObtenerFilaActual(Date.Now)
+            Dim fila As Integer = Hora_SiguienteFila(Date.Now)
             If fila = -1 Then fila = 9
             gridAgenda.FirstDisplayedScrollingRowIndex = fila
-            MostrarCliente(_filterText, Frame4)
+            PintarFondoFrame(_filterText, Frame4)
 
         End If
         If _filterText <> Nothing Then

@@ -211,7 +211,7 @@ Partial Public Class frm_General
 
                     ' Export runs only when the connection targets the Estetica catalog, the
                     ' marker file exists and there is content to write.
-                    If (_connection.ConnectionString.Contains("Catalog=Estetica") And File.Exists(Application.StartupPath & "facebookInfo")) = True Then
+                    If (_connection.ConnectionString.Contains("Catalog=Estetica") And File.Exists(System.Windows.Forms.Application.StartupPath & "facebookInfo")) = True Then
                         If _exportContent.Length > 0 Then
                             ExportarAgenda()
                             crearArchivo(_exportFileName, 1)

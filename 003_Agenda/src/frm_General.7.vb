@@ -65,7 +65,7 @@ Partial Public Class frm_General
                     End If
                 End If
 
-                limpiarGrid()
+                RefreshAgenda()
             End If
         Else
             Dim result2 = MsgBox(StringTable.GetString(40923), MsgBoxStyle.Information, "Aviso")
@@ -116,7 +116,7 @@ Partial Public Class frm_General
                 crearArchivo(_exportFileName, 1)
             End If
         End If
-        limpiarGrid()
+        RefreshAgenda()
 
         fr_ModificarCita.Visible = False
         gridAgenda.Enabled = True
@@ -141,7 +141,7 @@ Partial Public Class frm_General
                 End If
             End If
 
-            limpiarGrid()
+            RefreshAgenda()
             fr_ModificarCita.Visible = False
             gridAgenda.Enabled = True
             fr_botones.Enabled = True

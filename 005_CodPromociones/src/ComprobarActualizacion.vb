@@ -54,26 +54,26 @@ Public Class ComprobarActualizacion
             ' and the result is False.
             If num_dias_estadisticas = 90 Then
                 If dias_tabla_disco < 3 Then
-                    Instruccion = "Dia_Actualiza = " & (dias_tabla_disco + 1).ToString & " "
+                    Instruccion = "Dia_Actualiza[+]" & (dias_tabla_disco + 1).ToString & ";"
                     miconexionNet.Update_BD_Local("EstadisticasMayoristas", Instruccion, "", False,
-                                                  "Compañia", False, "", "", "", -1)
+                                                  "Compañia = 90", False, "", "", "", -1)
                     bOk = True
                 Else
-                    Instruccion = "Dias_Actualizados = " & 1 & " "
-                    Instruccion &= ",Dia_Actualizacion = '" & System.DateTime.Now.AddDays(1).ToString("yyyyMMdd") & " "
-                    Instruccion &= "Dia_Actualiza = " & 0 & " "
+                    Instruccion = "Dias_Actualizados[+]" & 1 & ";"
+                    Instruccion &= "Dia_Actualizacion[+]" & System.DateTime.Now.AddDays(1).ToString("yyyyMMdd") & ";"
+                    Instruccion &= "Dia_Actualiza[+]" & 0 & ";"
                     Dim número_resp_Update As Integer = miconexionNet.Update_BD_Local("EstadisticasMayoristas", Instruccion, "", False,
-                                                                                      "Compañia", False, "", "", "", -1)
+                                                                                      "Compañia = 90", False, "", "", "", -1)
                 End If
 
             Else
                 ' Only when the stored date equals today does the count move on and the next check
                 ' date move to tomorrow; on any other day nothing is written.
                 If fecha_comprobacion = fecha_hoy Then
-                    Instruccion = "Dias_Actualizados = " & num_dias_estadisticas + 1 & " "
-                    Instruccion &= ",Dia_Actualizacion = '" & System.DateTime.Now.AddDays(1).ToString("yyyyMMdd") & " "
+                    Instruccion = "Dias_Totales[+]" & num_dias_estadisticas + 1 & ";"
+                    Instruccion &= "Dia_Actualizacion[+]" & System.DateTime.Now.AddDays(1).ToString("yyyyMMdd") & ";"
                     Dim número_resp_Update As Integer = miconexionNet.Update_BD_Local("EstadisticasMayoristas", Instruccion, "", False,
-                                                                                      "Compañia", False, "", "", "", -1)
+                                                                                      "Compañia = 90", False, "", "", "", -1)
                 End If
             End If
         Else

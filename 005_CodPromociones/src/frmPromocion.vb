@@ -205,10 +205,10 @@ Public Class frmPromocion
     End Sub
 
     Friend Sub MarkPromoShown(ByVal val As Long)
-        conBD.Update_BD_Local("USUARIO", "USR_ESTADO", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
+        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
     End Sub
     Friend Sub MarkPromoPurchased(ByVal val As Long)
-        conBD.Update_BD_Local("USUARIO", "USR_ESTADO", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
+        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
     End Sub
 
     Private Sub frmPromocion_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -4,21 +4,18 @@ Imports Avisos
 Partial Public Class frm_Principal
     Inherits System.Windows.Forms.Form
 
-    Private cFun As Utilidades1
-    Private db As ConexionBD
     Dim ListadoBuscarSQL As String
     Dim EstadoForm_Modo_Modificar As Boolean
     Dim EstadoForm_Modo_Grabar As Boolean
-    Dim CuentaNueva As Long, TipoListadoBuscar As String, SQLConsulta As String, conexion As OleDb.OleDbConnection
-    Dim Imp As Redimensionar
-    Dim Clr As Colorear, strUsuario As String
+    Dim CuentaNueva As Long, TipoListadoBuscar As String, SQLConsulta As String
+    Dim strUsuario As String
     Dim ccconsultabd As String 'Cadena de conexión completa
     Dim strDatabase As String
 
     Private Sub cmdNuevo_Click(sender As Object, e As EventArgs) Handles cmdNuevo.Click
         ' A False result means the licensed record limit has not been reached. At the limit, the
         ' notice dialog is shown and no blank record is prepared.
-        If cFun.ComprobarLimiteItems(My.Resources.Limite_Trabajadores) = False Then
+        If objUtilidades.ComprobarLimiteItems(My.Resources.Limite_Trabajadores) = False Then
             EstadoForm_Modo_Modificar = True
             lblMensajeEliminar.Visible = False
             ' Clearing the fields and filling the code raise TextChanged, which can call
@@ -29,7 +26,7 @@ Partial Public Class frm_Principal
             txtnombre.Focus()
             TipoListadoBuscar = My.Resources.Lista_Buscar_Etiqueta_contactos
         Else
-            Dim frm As New frmAvisoLimite(conexion, strUsuario, ccconsultabd, Imp, strDatabase, My.Resources.Limite_Trabajadores)
+            Dim frm As New frmAvisoLimite(_conexion, strUsuario, ccconsultabd, _tamaño, strDatabase, My.Resources.Limite_Trabajadores)
             frm.ShowDialog()
             Exit Sub
         End If
@@ -37,7 +34,7 @@ Partial Public Class frm_Principal
 
     Private Sub NombreCuentaContable()
         Dim select_y_from As String = My.Resources.ConsultaMaxCuenta
-        Dim Rs As DataTableReader = db.ConsultaBD_DataTableReader(select_y_from)
+        Dim Rs As DataTableReader = _cConexion.ConsultaBD_DataTableReader(select_y_from)
         Dim CuentaCaja As Long
         ' CuentaNueva is the highest stored account plus one. A null maximum gives 1 and no row at
         ' all gives 2; for example, a maximum of 57 gives 58.
@@ -50,9 +47,9 @@ Partial Public Class frm_Principal
         select_y_from = My.Resources.ConsultaPorCodigo
         ' The connection string is lower-cased so the database check ignores letter case. When it
         ' matches, a different query supplies the last code.
-        If LCase(conexion.ConnectionString).Contains(My.Resources.ConsultaDB) Or LCase(conexion.ConnectionString).Contains(My.Resources.ConsultaDB2) Then select_y_from = My.Resources.SelectFrom
+        If LCase(_conexion.ConnectionString).Contains(My.Resources.ConsultaDB) Or LCase(_conexion.ConnectionString).Contains(My.Resources.ConsultaDB2) Then select_y_from = My.Resources.SelectFrom
 
-        Rs = db.ConsultaBD_DataTableReader(select_y_from)
+        Rs = _cConexion.ConsultaBD_DataTableReader(select_y_from)
 
         If Rs.Read Then
             ' A code that is not numeric is cleared here and replaced with the first code further
@@ -90,7 +87,7 @@ Partial Public Class frm_Principal
     ''' match, and callers treat it as a free code.
     ''' </summary>
     Private Function ObtenerCuentaContableCaja(CC_Cuenta As String) As Long
-        Dim Rs As DataTableReader = db.ConsultaBD_DataTableReader(My.Resources.ConsultaCuentaCaja & Replace(CC_Cuenta, "'", "''") & My.Resources.CxCuenta_igual & CStr(CuentaNueva) & My.Resources.BuscarCuentaCaja)
+        Dim Rs As DataTableReader = _cConexion.ConsultaBD_DataTableReader(My.Resources.ConsultaCuentaCaja & Replace(CC_Cuenta, "'", "''") & My.Resources.CxCuenta_igual & CStr(CuentaNueva) & My.Resources.BuscarCuentaCaja)
         Dim ObtenerCuentaContable As Long = 0
         If Rs.Read Then ObtenerCuentaContable = Rs(My.Resources.CxCuentaCaja)
         Rs.Close()
@@ -132,11 +129,11 @@ Partial Public Class frm_Principal
     End Sub
 
     Private Sub Txt_GotFocus(sender As Object, e As EventArgs) Handles txtcodigo.GotFocus, txtNIF.GotFocus, txtCategoria.GotFocus, txtTlfFijo.GotFocus, txtCP.GotFocus, txtProvincia.GotFocus, txtPoblacion.GotFocus, txtDireccion.GotFocus, txtTlfMovil.GotFocus, txtapellidos.GotFocus, txtnombre.GotFocus, txtSS.GotFocus, txtObservaciones.GotFocus
-        sender.backcolor = Clr.ObtenerColor_Foco
+        sender.backcolor = _lColor.ObtenerColor_Foco
     End Sub
 
     Private Sub Txt_LostFocus(sender As Object, e As EventArgs) Handles txtcodigo.LostFocus, txtNIF.LostFocus, txtCategoria.LostFocus, txtTlfFijo.LostFocus, txtCP.LostFocus, txtProvincia.LostFocus, txtPoblacion.LostFocus, txtDireccion.LostFocus, txtTlfMovil.LostFocus, txtapellidos.LostFocus, txtnombre.LostFocus, txtSS.LostFocus, txtObservaciones.LostFocus
-        sender.backcolor = Clr.ObtenercolorTextBox
+        sender.backcolor = _lColor.ObtenercolorTextBox
     End Sub
 
     Private Sub Txt_TextChanged(sender As Object, e As EventArgs) Handles txtcodigo.TextChanged, txtNIF.TextChanged, txtCategoria.TextChanged, txtTlfFijo.TextChanged, txtCP.TextChanged, txtProvincia.TextChanged, txtPoblacion.TextChanged, txtDireccion.TextChanged, txtTlfMovil.TextChanged, txtapellidos.TextChanged, txtnombre.TextChanged, lblPos.TextChanged, txtSS.TextChanged, txtObservaciones.TextChanged
@@ -165,7 +162,7 @@ Partial Public Class frm_Principal
         SalirModoCambios()
         ' Redisplaying the current employee discards the edits, and the modify flag is restored
         ' from the form's restriction.
-        EstadoForm_Modo_Modificar = Clr.ObtenerRestriccionModificar(Me.Name)
+        EstadoForm_Modo_Modificar = _lColor.ObtenerRestriccionModificar(Me.Name)
     End Sub
 
     Private Sub SalirModoCambios()
@@ -189,7 +186,7 @@ Partial Public Class frm_Principal
         End If
     End Sub
 
-    Private Sub chkAgenda_CheckedChanged(sender As Object, e As EventArgs) Handles chkAgenda.CheckedChanged
+    Private Sub chkAgenda_CheckedChanged(sender As Object, e As EventArgs) Handles chkAgenda.CheckedChanged, chkCaja.CheckedChanged, chkComercial.CheckedChanged, chkControlHorario.CheckedChanged, chkNivelAcceso.CheckedChanged
         If EstadoForm_Modo_Modificar = True Then
             If EstadoForm_Modo_Grabar = True Then
                 ModoCambios()
@@ -206,7 +203,7 @@ Partial Public Class frm_Principal
                 If codigo_nuevo = 0 Then
                     If guardar_datos() Then
                         SalirModoCambios()
-                        EstadoForm_Modo_Modificar = Clr.ObtenerRestriccionModificar(Me.Name)
+                        EstadoForm_Modo_Modificar = _lColor.ObtenerRestriccionModificar(Me.Name)
                     Else
                         'No se ha guardado los datos
                     End If
@@ -237,11 +234,11 @@ Partial Public Class frm_Principal
 
 
     Private Sub cmdEliminar_Click(sender As Object, e As EventArgs) Handles cmdEliminar.Click
-        Dim Modulo As String = CStr(cFun.ObtenerTipoLic())
+        Dim Modulo As String = CStr(objUtilidades.ObtenerTipoLic())
         ' Under the basic licence only the expired-module dialog is shown, and delete mode is
         ' never entered.
         If Modulo = My.Resources.LicenciaBasica Then
-            Dim frm As New frmModCaducado(conexion, strUsuario, ccconsultabd, Imp, strDatabase)
+            Dim frm As New frmModCaducado(_conexion, strUsuario, ccconsultabd, _tamaño, strDatabase)
             Select Case frm.ShowDialog()
             End Select
         Else

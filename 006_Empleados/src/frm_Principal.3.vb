@@ -3,17 +3,9 @@ Imports System.Data.OleDb
 
 Partial Public Class frm_Principal
     Inherits System.Windows.Forms.Form
-    Private c_Utilidades As Utilidades.Utilidades1
-    Private cConexion As Utilidades.ConexionBD
-    Private cbuscandoEmpleado As Boolean
-    Private cCodEmpleado As String
     Private cEmpleadoId As Long
-    Private cModoCambios As Boolean
-    Private cModoNuevoEmpleado As Boolean
     Private cSelIdLinea As Long
     Private cCambiosEnTablaNO As Boolean
-    Private cn As OleDbConnection
-    Private cRedimensionar As Utilidades.Redimensionar
 
     Private cEntidadEmisora_CIF As String
     Private cEntidadEmisora_RazonSocial As String
@@ -61,8 +53,8 @@ Partial Public Class frm_Principal
 
                 grid.ClearSelection()
                 ' Setting CurrentCell, not only Selected, moves the current row and scrolls it
-                ' into view.
-                grid.CurrentCell = grid_Empleados.Rows(filaActual.FirstOrDefault().Index).Cells(Utilidades.Utilidades1.eGridEmpleados.Tlfs)
+                ' into view. The cell is the visible name column's.
+                grid.CurrentCell = grid.Rows(filaActual.FirstOrDefault().Index).Cells(Utilidades.Utilidades1.eGridEmpleados.Nombre)
 
                 grid.Refresh()
                 FilaEncontrada = True
@@ -95,9 +87,9 @@ Partial Public Class frm_Principal
             If aux.Length > 5 Then
                 picFoto.Tag = aux
                 picFoto.Load(aux)
-                ' ModoCambios runs only when both change mode and new-employee mode are on.
-                If cModoCambios Then
-                    If cModoNuevoEmpleado Then ModoCambios()
+                ' ModoCambios runs only when both the modify and the save flags are on.
+                If EstadoForm_Modo_Modificar Then
+                    If EstadoForm_Modo_Grabar Then ModoCambios()
                 End If
 
             End If
@@ -106,14 +98,14 @@ Partial Public Class frm_Principal
     End Sub
 
     ''' <summary>
-    ''' The record is marked inactive rather than deleted. The grid is then reloaded and the shown
-    ''' employee refreshed.
+    ''' The record is marked inactive rather than deleted: activo becomes False on the shown
+    ''' employee's line. The grid is then reloaded and the shown employee refreshed.
     ''' </summary>
     Private Sub eliminarEmpleado()
 
-        Dim SQLcommand As String = "update empleados set activo=No where codigo=" & 0 & Utilidades.Utilidades1.CONCATENADOR
+        Dim SQLcommand As String = "activo=False,"
 
-        cConexion.Update_BD_Local(TABLA_NOMBRE.EMPLEADOS, SQLcommand, cCodEmpleado, cbuscandoEmpleado, WHERE_GRID_EMPLEADOS & cSelIdLinea, False, 0, "", "", cEmpleadoId)
+        _cConexion.Update_BD_Local(TABLA_NOMBRE.EMPLEADOS, SQLcommand, _Migracion_Tipo, _Migracion, WHERE_GRID_EMPLEADOS & cSelIdLinea, False, 0, "", "", cEmpleadoId)
         cargarGridEmpleados()
         MostrarEmpleado()
 
@@ -122,7 +114,7 @@ Partial Public Class frm_Principal
     Private Sub cmdBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuscar.Click
         Dim resultado As String
         Dim fBuscar As New Buscar.Empleados
-        resultado = fBuscar.Buscar(cn)
+        resultado = fBuscar.Buscar(_conexion)
         ' "-1" means nothing was chosen in the search dialog.
         If resultado <> "-1" Then
             ' With a limit of 3, part 1 is the code and part 2 is everything after the second
@@ -131,7 +123,7 @@ Partial Public Class frm_Principal
             Dim CodEmp As String = Split(resultado, Utilidades.Utilidades1.CONCATENADOR, 3)(1)
             Dim NombEmp As String = Split(resultado, Utilidades.Utilidades1.CONCATENADOR, 3)(2)
 
-            BuscarEnGrid(CodEmp, NombEmp, Utilidades.Utilidades1.eGridEmpleados.Id, Utilidades.Utilidades1.eGridEmpleados.Nombre, grid_Empleados)
+            BuscarEnGrid(CodEmp, NombEmp, "codigo", "Nombre", grid_Empleados)
             MostrarEmpleado()
         End If
 
@@ -164,7 +156,7 @@ Partial Public Class frm_Principal
     Public Function ObtenerNumObservacion(ByVal cod As String) As Long
         Dim CodigoActual As Long = 1
         Dim reader As DataTableReader
-        reader = cConexion.ConsultaBD_DataTableReader("SELECT MAX(codigo) from empleados where codEmpleado=" & Val(cod))
+        reader = _cConexion.ConsultaBD_DataTableReader("SELECT MAX(codigo) from empleados where codEmpleado=" & Val(cod))
         If reader.Read() Then
             If IsDBNull(reader("max(codigo)")) = False Then CodigoActual = reader("max(codigo)") + 1
         End If
@@ -173,18 +165,18 @@ Partial Public Class frm_Principal
 
 
     Private Sub cmdRecuperar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRecuperar.Click
-        Dim Caducada As String = c_Utilidades.ObtenerTipoLic
+        Dim Caducada As String = objUtilidades.ObtenerTipoLic
 
         ' When the licence type equals Completa, only the notice form is shown and nothing is
         ' restored. Any other type opens the restore dialog.
         If Caducada = Utilidades.ConexionBD.TIPOS_LICENCIA.Completa Then
-            Dim FrA As New Avisos.frmModCaducado(cn, cEntidadEmisora_CIF, cEntidadEmisora_RazonSocial, cRedimensionar, cEntidadEmisora_CCC)
+            Dim FrA As New Avisos.frmModCaducado(_conexion, cEntidadEmisora_CIF, cEntidadEmisora_RazonSocial, _tamaño, cEntidadEmisora_CCC)
             Dim resultado As DialogResult
             resultado = FrA.ShowDialog
         Else
             Dim resultado As String
             Dim frecuperar As New Recuperar.Empleados
-            resultado = frecuperar.Recuperar(cn)
+            resultado = frecuperar.Recuperar(_conexion)
             If resultado <> "-1" Then
                 ' The grid is reloaded before searching so the restored row is present to be
                 ' found.
@@ -192,7 +184,7 @@ Partial Public Class frm_Principal
                 Dim CodEmp As String = Split(resultado, Utilidades.Utilidades1.CONCATENADOR, 3)(1)
                 Dim NombEmp As String = Split(resultado, Utilidades.Utilidades1.CONCATENADOR, 3)(2)
 
-                BuscarEnGrid(CodEmp, NombEmp, Utilidades.Utilidades1.eGridEmpleados.Id, Utilidades.Utilidades1.eGridEmpleados.Nombre, grid_Empleados)
+                BuscarEnGrid(CodEmp, NombEmp, "codigo", "Nombre", grid_Empleados)
                 MostrarEmpleado()
             End If
         End If
@@ -250,7 +242,7 @@ Partial Public Class frm_Principal
     Private Function buscarRuta(ByVal codigo As String) As String
         Dim dir As String = ""
         Dim reader2 As DataTableReader
-        reader2 = cConexion.ConsultaBD_DataTableReader("Select ruta from empleados where codigo =" & Val(codigo))
+        reader2 = _cConexion.ConsultaBD_DataTableReader("Select ruta from empleados where codigo =" & Val(codigo))
         If reader2.Read() Then
             dir = reader2("ruta")
         End If
@@ -276,8 +268,8 @@ Partial Public Class frm_Principal
                 picColor.Tag = aux
                 picColor.BackColor = ColorDialog1.Color()
                 lblEjemploColor.BackColor = ColorDialog1.Color()
-                If cModoCambios Then
-                    If cModoNuevoEmpleado Then ModoCambios()
+                If EstadoForm_Modo_Modificar Then
+                    If EstadoForm_Modo_Grabar Then ModoCambios()
                 End If
             End If
         Else
@@ -289,6 +281,12 @@ Partial Public Class frm_Principal
         ' A label with non-numeric text counts as 0, so it becomes 1.
         lblPos.Text = Val(lblPos.Text) + 1
         bt_botonAnt.Visible = True
+    End Sub
+
+    Private Sub bt_botonAnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_botonAnt.Click
+        ' The back button is hidden once the position is back at the first one.
+        lblPos.Text = Val(lblPos.Text) - 1
+        If Val(lblPos.Text) <= Val(My.Resources.Posicion_inicial) Then bt_botonAnt.Visible = False
     End Sub
 
 #End Region

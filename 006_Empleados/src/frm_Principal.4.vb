@@ -30,7 +30,7 @@ Partial Public Class frm_Principal
 
         ' Cambia las proporciones del formulario y sus controles para adaptarlo a la resolucion
         ' seleccionada
-        CambiarTamaño(Me, ANCHO_FORMULARIO, ALTO_FORMULARIO, _
+        _tamaño.CambiarTamaño(Me, ANCHO_FORMULARIO, ALTO_FORMULARIO, _
             Res_X, Res_Y, _
             UsoEscalado)
 
@@ -58,7 +58,7 @@ Partial Public Class frm_Principal
 
             ' Cambia las proporciones del formulario y sus controles para adaptarlo a la resolucion
             ' seleccionada
-            CambiarTamaño(Me, ANCHO_FORMULARIO, ALTO_FORMULARIO, _
+            _tamaño.CambiarTamaño(Me, ANCHO_FORMULARIO, ALTO_FORMULARIO, _
                 Res_X, Res_Y, _
                 UsoEscalado)
 
@@ -75,7 +75,7 @@ Partial Public Class frm_Principal
         LblInfo_Zoom1.Visible = Falso
     End Sub
     Private Sub fr_Zoom1_Click(sender As Object, e As EventArgs) Handles fr_Zoom1.Click
-        ReducirResolucion(Me)
+        _tamaño.ReducirResolucion(Me)
     End Sub
     Private Sub fr_Zoom1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles fr_Zoom1.MouseMove
         LblInfo_Zoom1.Visible = Verdadero
@@ -117,15 +117,15 @@ Partial Public Class frm_Principal
     Private Sub fr_Zoom2_Click(sender As Object, e As EventArgs) Handles fr_Zoom2.Click
         ' The colour index moves forward before recolouring, so each click applies the next
         ' scheme.
-        Colores.AumentarIndicecol()
-        Colores.ColorearFormulario(Me)
+        _lColor.AumentarIndicecol()
+        _lColor.ColorearFormulario(Me)
     End Sub
     Private Sub fr_Zoom3_Click(sender As Object, e As EventArgs) Handles fr_Zoom3.Click
 
     End Sub
 
-    Private Sub TraducirControles()
-        Dim objBD As New Utilidades.ConexionBD(ConexionDB)
+    Private Sub TraducirControles() Handles Me.Shown
+        Dim objBD As New Utilidades.ConexionBD(_conexion)
         ' Spanish is the default, so a missing configuration row or a null CodIdioma leaves the
         ' form untranslated.
         idiomaAbrir = "SP"
@@ -140,7 +140,7 @@ Partial Public Class frm_Principal
         ' Spanish.
         If idiomaAbrir <> "SP" Then
             traduce = New Utilidades.Idiomas()
-            traduce.TraducirFormulario(ConexionDB, Me)
+            traduce.TraducirFormulario(_conexion, Me)
         End If
     End Sub
 

@@ -183,8 +183,8 @@ Partial Public Class frm_Principal
         grid_Empleados.DataSource = oDataTable
 
         ' Hides every column except those whose name is "trabajador" or "empleado" or whose header
-        ' is "trabajador", in any letter case. Navigation addresses Cells("trabajador"), so the
-        ' query result must have a column with that name.
+        ' is "trabajador", in any letter case. The one left is the designer's Nombre column, headed
+        ' "Trabajador", and navigation addresses Cells("Nombre").
         For index As Integer = 0 To grid_Empleados.Columns.Count - 1
             grid_Empleados.Columns(index).Visible = False
             If LCase(grid_Empleados.Columns(index).Name) = "trabajador" Or LCase(grid_Empleados.Columns(index).Name) = "empleado" Or LCase(grid_Empleados.Columns(index).HeaderText) = "trabajador" Then
@@ -210,7 +210,7 @@ Partial Public Class frm_Principal
     End Sub
 
 
-    Private Sub Bandera_Click(sender As Object, e As EventArgs) Handles Bandera.Click
+    Private Sub Bandera_Click(sender As Object, e As EventArgs) Handles Bandera.Click, cmdContConfi.Click
         Dim FchCnf As New ConfRegional.frm_Principal(_conexion, _nombreDisco, _nombreProc, _tamaño, _idiomaTrad)
         FchCnf.Show()
 
@@ -230,7 +230,7 @@ Partial Public Class frm_Principal
             ' 1 = 5 becomes 4.
             If indice >= Me.grid_Empleados.Rows.Count Then indice = Me.grid_Empleados.Rows.Count - 1
             Me.grid_Empleados.ClearSelection()
-            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(indice).Cells("trabajador")
+            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(indice).Cells("Nombre")
             Me.grid_Empleados.Refresh()
             Call MostrarEmpleado()
         End If
@@ -239,7 +239,7 @@ Partial Public Class frm_Principal
     Private Sub cmdUltimo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUltimo.Click
         If Me.grid_Empleados.RowCount > 0 Then
             Me.grid_Empleados.ClearSelection()
-            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(Me.grid_Empleados.RowCount - 1).Cells("trabajador")
+            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(Me.grid_Empleados.RowCount - 1).Cells("Nombre")
             Me.grid_Empleados.Refresh()
             Call MostrarEmpleado()
         End If
@@ -257,7 +257,7 @@ Partial Public Class frm_Principal
                 If indice < 0 Then indice = 0
             End If
             Me.grid_Empleados.ClearSelection()
-            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(indice).Cells("trabajador")
+            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(indice).Cells("Nombre")
             Me.grid_Empleados.Refresh()
             Call MostrarEmpleado()
         End If
@@ -266,7 +266,7 @@ Partial Public Class frm_Principal
     Private Sub cmdPrimero_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrimero.Click
         If Me.grid_Empleados.RowCount > 0 Then
             Me.grid_Empleados.ClearSelection()
-            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(0).Cells("trabajador")
+            Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(0).Cells("Nombre")
             Me.grid_Empleados.Refresh()
             Call MostrarEmpleado()
         End If
@@ -277,7 +277,7 @@ Partial Public Class frm_Principal
         ' A header click gives RowIndex -1, which falls back to the first row.
         If indice < 0 Or indice >= Me.grid_Empleados.Rows.Count Then indice = 0
         Me.grid_Empleados.ClearSelection()
-        Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(indice).Cells("trabajador")
+        Me.grid_Empleados.CurrentCell = Me.grid_Empleados.Rows(indice).Cells("Nombre")
         Me.grid_Empleados.Refresh()
         Call MostrarEmpleado()
     End Sub

@@ -285,7 +285,8 @@ Namespace System.Data.OleDb
         End Function
 
         ' The positional "?" outside quotes become @p1, @p2 ...; on a Jet file, the Jet syntax SQLite lacks
-        ' (Yes/No and 'True'/'False' values, "ascending" / "descending", a column named cast, UPDATE ... AS T SET T.x)
+        ' (Yes/No and 'True'/'False' values, "ascending" / "descending", a column named cast, UPDATE ... AS T SET T.x,
+        ' SQL Server's [base].[dbo].[tabla])
         ' is written in SQLite's own words.
         Friend Shared Function Traducir(ByVal sql As String, ByVal jet As Boolean) As String
             ' Jet's "UPDATE [t] AS T SET T.campo=..." : SQLite takes no alias in SET, so the alias is dropped.
@@ -306,6 +307,8 @@ Namespace System.Data.OleDb
                     t = Regex.Replace(t, "\bdescending\b", "DESC", RegexOptions.IgnoreCase)
                     ' A column named "cast" is a plain name in Jet and a keyword in SQLite.
                     t = Regex.Replace(t, "\bcast(\s*=)", "[cast]$1", RegexOptions.IgnoreCase)
+                    ' SQL Server's three-part "[base].[dbo].[tabla]": a Jet file is one database, so the table is named alone.
+                    t = Regex.Replace(t, "\[[^\]]*\]\.\[dbo\]\.", "")
                 End If
                 trozos(i) = t
             Next

@@ -27,9 +27,9 @@ Partial Public Class frm_Principal
             ' A null codID becomes 0; every other column is taken as text.
             Dim oSeccion As New Seccion(fila.Item(cadenaSQL.Seccion.nomListaSecciones.codigo).ToString,
                                            fila.Item(cadenaSQL.Seccion.nomListaSecciones.nombre).ToString,
-                                           fila.Item(cadenaSQL.Seccion.nomListaSecciones.color).ToString,
-                                           fila.Item(cadenaSQL.Seccion.nomListaSecciones.texto).ToString,
                                            fila.Item(cadenaSQL.Seccion.nomListaSecciones.imagen).ToString,
+                                           fila.Item(cadenaSQL.Seccion.nomListaSecciones.texto).ToString,
+                                           fila.Item(cadenaSQL.Seccion.nomListaSecciones.color).ToString,
                                            CInt(IIf(IsDBNull(fila.Item(cadenaSQL.Seccion.nomListaSecciones.codID)), 0, fila.Item(cadenaSQL.Seccion.nomListaSecciones.codID).ToString)))
 
             objpanel_Seccion = New PanelTactil.ObjetoPanel
@@ -251,10 +251,6 @@ Partial Public Class frm_Principal
     End Sub
 
     Public Sub lanzarPrincipal()
-        ' ShowingOnStartup stays False while InitializeComponent sets control values, so those
-        ' changes never call ModoCambios.
-        ShowingOnStartup = False
-        InitializeComponent()
         ShowingOnStartup = True
         FormColorizer = New Utilidades.Colorear(MainConnection, DiskName, ProcName, Reflection.Assembly.GetExecutingAssembly.GetName.Name & NOM_ARCH & Me.GetType().ToString)
         FormColorizer.ColorearFormulario(Me)
@@ -270,8 +266,8 @@ Partial Public Class frm_Principal
 
     Public Function obtenerNombreBD() As String
         Dim nombreBasedatos As String = ""
-        ' The file name is cut at its first dot, so C:\data\shop.v2.mdb gives "shop". Access
-        ' connections use Database instead. The result is upper-cased.
+        ' The file name is cut at its first dot, so C:\data\shop.v2.mdb gives "shop". Server
+        ' (PostgreSQL) connections use Database instead. The result is upper-cased.
         nombreBasedatos = Split(System.IO.Path.GetFileName(MainConnection.DataSource), ".")(0)
         If LCase(MainConnection.ConnectionString).Contains(SER_ACCESS) Or LCase(MainConnection.ConnectionString).Contains(PROVIDER_ACCESS) Then
             nombreBasedatos = MainConnection.Database

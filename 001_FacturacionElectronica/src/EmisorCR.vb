@@ -1,0 +1,5 @@
+''' <summary>
+''' The invoice's issuer.
+''' </summary>
+Public Class EmisorCR
+End Class

@@ -1,0 +1,33 @@
+''' <summary>
+''' Responde desde la prueba al próximo cuadro modal que se abra (InputBox, MsgBox o un formulario
+''' mostrado con ShowDialog): escribe el texto dado en su primer TextBox y lo cierra con el resultado.
+''' </summary>
+Public Module DialogosPrueba
+
+    Public Sub ResponderDialogo(Optional ByVal texto As String = Nothing, Optional ByVal resultado As DialogResult = DialogResult.OK)
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms
+                    If f.Modal Then
+                        reloj.Stop()
+                        reloj.Dispose()
+                        If texto IsNot Nothing Then PrimerTextBox(f).Text = texto
+                        f.DialogResult = resultado
+                        Exit For
+                    End If
+                Next
+            End Sub
+        reloj.Start()
+    End Sub
+
+    Private Function PrimerTextBox(ByVal padre As Control) As TextBox
+        For Each c As Control In padre.Controls
+            If TypeOf c Is TextBox Then Return c
+            Dim hijo As TextBox = PrimerTextBox(c)
+            If hijo IsNot Nothing Then Return hijo
+        Next
+        Return Nothing
+    End Function
+
+End Module
