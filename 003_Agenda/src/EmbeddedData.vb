@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports Agenda.FuncionesGenerales
 
 ''' <summary>
 ''' Lectores de los textos y números guardados en los recursos incrustados de Agenda. Esos recursos no
@@ -75,27 +76,6 @@ Namespace Global.EmbeddedData
     Public NotInheritable Class AppointmentQueries
         Private Sub New()
         End Sub
-
-        ''' <summary>Ejecuta una consulta con parámetros posicionales (?) y devuelve sus filas.</summary>
-        Private Shared Function Leer(ByVal bd As Utilidades.ConexionBD, ByVal sql As String, ByVal ParamArray valores() As Object) As DataTableReader
-            Dim comando As New OleDbCommand(sql, bd._conexion)
-            For Each valor As Object In valores
-                comando.Parameters.AddWithValue("?", valor)
-            Next
-            Dim tabla As New DataTable()
-            Dim adaptador As New OleDbDataAdapter(comando)
-            adaptador.Fill(tabla)
-            Return tabla.CreateDataReader()
-        End Function
-
-        ''' <summary>Primer valor de la primera fila como texto, o "" si no hay fila o es nulo.</summary>
-        Private Shared Function Valor(ByVal bd As Utilidades.ConexionBD, ByVal sql As String, ByVal ParamArray valores() As Object) As String
-            Dim dr As DataTableReader = Leer(bd, sql, valores)
-            Dim resultado As String = ""
-            If dr.Read AndAlso Not IsDBNull(dr(0)) Then resultado = CStr(dr(0))
-            dr.Close()
-            Return resultado
-        End Function
 
         ''' <summary>
         ''' True cuando el tramo horaInicio-horaFin de la fecha cae dentro de un turno del empleado

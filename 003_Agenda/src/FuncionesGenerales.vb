@@ -10,7 +10,7 @@ Imports Newtonsoft.Json.Linq
 Public Module FuncionesGenerales
 
     ''' <summary>Ejecuta una consulta con parámetros posicionales (?) y devuelve sus filas.</summary>
-    Private Function Leer(ByVal bd As Utilidades.ConexionBD, ByVal sql As String, ByVal ParamArray valores() As Object) As DataTableReader
+    Friend Function Leer(ByVal bd As Utilidades.ConexionBD, ByVal sql As String, ByVal ParamArray valores() As Object) As DataTableReader
         Dim comando As New OleDbCommand(sql, bd._conexion)
         For Each valor As Object In valores
             comando.Parameters.AddWithValue("?", valor)
@@ -21,7 +21,7 @@ Public Module FuncionesGenerales
         Return tabla.CreateDataReader()
     End Function
 
-    Private Function Valor(ByVal bd As Utilidades.ConexionBD, ByVal sql As String, ByVal ParamArray valores() As Object) As String
+    Friend Function Valor(ByVal bd As Utilidades.ConexionBD, ByVal sql As String, ByVal ParamArray valores() As Object) As String
         Dim dr As DataTableReader = Leer(bd, sql, valores)
         Dim resultado As String = ""
         If dr.Read AndAlso Not IsDBNull(dr(0)) Then resultado = CStr(dr(0))
