@@ -23,23 +23,14 @@ Public Class CodPromocionesTests
     ' Ejecuta la acción; cuando se abre el diálogo modal, anota los textos (y colores, tamaño) que se piden y lo cierra.
     Private Shared Function LeerDialogo(ByVal accion As Action, ByVal ParamArray controles() As String) As Dictionary(Of String, Object)
         Dim leido As New Dictionary(Of String, Object)
-        Dim reloj As New Timer With {.Interval = 200}
-        AddHandler reloj.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.Modal Then
-                                           leido("Form") = f
-                                           leido("Width") = f.Width
-                                           For Each nombre As String In controles
-                                               leido(nombre) = f.Controls.Find(nombre, True)(0)
-                                               leido(nombre & ".Text") = CType(leido(nombre), Control).Text
-                                           Next
-                                           f.Close()
-                                       End If
-                                   Next
-                               End Sub
-        reloj.Start()
-        accion()
-        reloj.Stop()
+        EnDialogos(accion, Sub(f)
+                               leido("Form") = f
+                               leido("Width") = f.Width
+                               For Each nombre As String In controles
+                                   leido(nombre) = f.Controls.Find(nombre, True)(0)
+                                   leido(nombre & ".Text") = CType(leido(nombre), Control).Text
+                               Next
+                           End Sub)
         Return leido
     End Function
 

@@ -21,6 +21,27 @@ Public Module DialogosPrueba
         reloj.Start()
     End Sub
 
+    ''' <summary>
+    ''' Ejecuta la acción; a cada cuadro modal que abra le aplica "en" y, si sigue abierto, lo cierra.
+    ''' </summary>
+    Public Sub EnDialogos(ByVal accion As Action, ByVal en As Action(Of Form))
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick,
+            Sub()
+                Dim dialogo As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
+                If dialogo Is Nothing Then Exit Sub
+                en(dialogo)
+                If dialogo.Visible Then dialogo.Close()
+            End Sub
+        reloj.Start()
+        Try
+            accion()
+        Finally
+            reloj.Stop()
+            reloj.Dispose()
+        End Try
+    End Sub
+
     Private Function PrimerTextBox(ByVal padre As Control) As TextBox
         For Each c As Control In padre.Controls
             If TypeOf c Is TextBox Then Return c

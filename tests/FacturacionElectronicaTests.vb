@@ -50,21 +50,7 @@ Public Class FacturacionElectronicaTests
     ' Ejecuta la acción cerrando cada MsgBox que abra; devuelve sus textos (el MessageBox de Mono los guarda en msgbox_text).
     Private Shared Function CerrandoAvisos(ByVal accion As Action) As List(Of String)
         Dim textos As New List(Of String)
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.Modal Then
-                                           textos.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
-                                           f.Close()
-                                       End If
-                                   Next
-                               End Sub
-        reloj.Start()
-        Try
-            accion()
-        Finally
-            reloj.Stop()
-        End Try
+        EnDialogos(accion, Sub(f) textos.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f))))
         Return textos
     End Function
 

@@ -10,30 +10,12 @@ Public Class SharedComponentsTests
         Return CType(padre.Controls.Find(nombre, True).First(), T)
     End Function
 
-    ' Abre la acción; cuando aparece el diálogo modal, le aplica "en" y lo deja cerrar.
-    Private Shared Sub EnDialogo(ByVal accion As Action, ByVal en As Action(Of Form))
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   Dim dialogo = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal)
-                                   If dialogo Is Nothing Then Exit Sub
-                                   reloj.Stop()
-                                   en(dialogo)
-                                   If dialogo.Visible Then dialogo.Close()
-                               End Sub
-        reloj.Start()
-        Try
-            accion()
-        Finally
-            reloj.Stop()
-        End Try
-    End Sub
-
     <Fact>
     Public Sub BuscarDevuelveElClienteElegidoComoLoPartenLasCitas()
         Dim cn As New OleDbConnection(CadenaJet(CrearBaseDatos("Agenda.accdb", {}, "CREATE TABLE Clientes (id INTEGER, Nombre TEXT, Telefono TEXT);" &
             "INSERT INTO Clientes VALUES (1, 'Ana Ruiz', '600111222'), (2, 'María Gil', '600333444'), (3, 'Pedro Sanz', '600555666');")))
         Dim resultado As String = ""
-        EnDialogo(Sub() resultado = New Buscar.Clientes().Buscar(cn),
+        EnDialogos(Sub() resultado = New Buscar.Clientes().Buscar(cn),
                   Sub(dialogo)
                       Hijo(Of TextBox)(dialogo, "txtBuscar").Text = "333"
                       Hijo(Of Button)(dialogo, "cmdAceptar").PerformClick()
@@ -47,7 +29,7 @@ Public Class SharedComponentsTests
             "INSERT INTO empleados VALUES (1, 'Ana', 1), (2, 'Luis', 0), (3, 'Eva', 0);")))
         Dim listados As New List(Of String)
         Dim resultado As String = ""
-        EnDialogo(Sub() resultado = New Recuperar.Empleados().Recuperar(cn),
+        EnDialogos(Sub() resultado = New Recuperar.Empleados().Recuperar(cn),
                   Sub(dialogo)
                       Dim grid = Hijo(Of DataGridView)(dialogo, "grid")
                       listados.AddRange(grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("nombre").Value)))
