@@ -55,7 +55,7 @@ Partial Public Class frmProgramarAgendaCitas
     Private _copies As Integer = EmbeddedData.EmbeddedDataReader.ReadInt32(16460)
     Private _exportPath As String = ""
     Private _doctorName As String = ""
-    Private _employees As New List(Of Listados_Estadisticas_Stock_Agenda_Bonos.Empleado)
+    Private _employees As New List(Of Empleado)
     Friend WithEvents objPanel_Empleado As PanelTactil.ObjetoPanel
     Private _isSynchronized As Boolean = EmbeddedData.EmbeddedDataReader.ReadInt32(16464)
     ''' <summary>
