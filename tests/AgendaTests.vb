@@ -28,7 +28,7 @@ Public Class AgendaTests
     Private Shared Function PrepararMoviles() As String
         Dim origen As String = CrearBaseDatos("agenda.bd", {"003_Agenda/src/agenda_bd.sql"})
         File.Copy(origen, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "agenda.bd"), True)
-        File.WriteAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "conexiones_smartphones.bd"), New Byte() {})
+        File.Copy(CrearBaseDatos("conexiones_smartphones.bd", {}, "CREATE TABLE Administradores (id_UUID TEXT PRIMARY KEY, Enviar_SMS INTEGER);"), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "conexiones_smartphones.bd"), True)
         Dim hc As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "BD", "hc.FDB"))
         Directory.CreateDirectory(Path.GetDirectoryName(hc))
         File.Copy(CrearBaseDatos("hc.FDB", {"003_Agenda/src/hc.sql"}), hc, True)

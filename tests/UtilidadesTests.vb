@@ -56,6 +56,24 @@ Public Class UtilidadesTests
         Assert.Equal("Ana", dr("txt"))
     End Sub
 
+    ' Listas "campo=valor,": un número vacío se escribe como 0 y una coma en el último valor no pierde la fila
+    <Fact>
+    Public Sub EscribeNumeroVacioYComaEnElUltimoValor()
+        Dim bd = Abrir("CREATE TABLE empleados (codigo INT, nombre TEXT, saldo DOUBLE);")
+        bd.Insert_BD_Local("empleados", "codigo=7,nombre=Ana,saldo=,", "", False)
+        bd.Insert_BD_Local("empleados", "codigo=8,nombre=Pérez, Ana,", "", False)
+        Dim dr = bd.ConsultaBD_DataTableReader("SELECT saldo FROM empleados WHERE codigo=7")
+        Assert.True(dr.Read)
+        Assert.Equal(0.0, CDbl(dr("saldo")))
+        Assert.True(bd.ConsultaBD_DataTableReader("SELECT * FROM empleados WHERE codigo=8").Read)
+
+        bd.Update_BD_Local("empleados", "saldo=3,", "", False, "codigo=8")
+        bd.Update_BD_Local("empleados", "saldo=,", "", False, "codigo=8")
+        dr = bd.ConsultaBD_DataTableReader("SELECT saldo FROM empleados WHERE codigo=8")
+        Assert.True(dr.Read)
+        Assert.Equal(0.0, CDbl(dr("saldo")))
+    End Sub
+
     ' U3: la traza de migración y la incidencia de un cambio con sus valores anterior y nuevo
     <Fact>
     Public Sub MigracionDejaTrazaEIncidenciaGuardaElCambio()

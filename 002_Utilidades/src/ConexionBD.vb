@@ -233,8 +233,8 @@ Partial Public Class ConexionBD
         Dim cadena_2 As String
         For i = 0 To UBound(vLineas_Ini) - 1
             If InStr(vLineas_Ini(i), "=") <= 0 Then
-                vLineas_Ini(i - 1) = vLineas_Ini(i - 1) & vLineas_Ini(i)
-                vLineas_Ini(i) = ""
+                vLineas_Ini(i) = vLineas_Ini(i - 1) & vLineas_Ini(i)
+                vLineas_Ini(i - 1) = ""
             End If
         Next
         ReDim linIni(UBound(vLineas_Ini))
@@ -243,7 +243,7 @@ Partial Public Class ConexionBD
         For i = 0 To UBound(vLineas_Ini) - 1
             If vLineas_Ini(i) <> "" Then
                 linIni(i) = Split(vLineas_Ini(i), "=")(0)
-                datoIni(i) = Replace(Split(vLineas_Ini(i), "=")(1), ",", " ")
+                datoIni(i) = Split(vLineas_Ini(i), "=")(1).Replace(",", " ")
                 If i < UBound(vLineas_Ini) - 1 Then
                     cadenaValores = cadenaValores & linIni(i) & ", "
                 Else
@@ -298,7 +298,7 @@ Partial Public Class ConexionBD
         For i = 0 To UBound(vLineas_Ini) - 1
             If vLineas_Ini(i) <> "" Then
                 linIni(i) = Split(vLineas_Ini(i), "=")(0)
-                datoIni(i) = Replace(Split(vLineas_Ini(i), "=")(1), ",", " ")
+                datoIni(i) = Split(vLineas_Ini(i), "=")(1).Replace(",", " ")
                 If i < UBound(vLineas_Ini) - 1 Then
                     cadenaValores = cadenaValores & linIni(i) & ", "
                 Else

@@ -49,8 +49,19 @@ Partial Public Class frmProgramarAgendaCitas
         gridServicios.DataSource = (dsServicios.Tables("Servicio"))
     End Sub
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
-
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
+        _database = New Utilidades.ConexionBD(_connection)
+        Dim cliente As DataTable = LeerTabla("SELECT Nombre FROM Clientes WHERE ID = ?", _clientId)
+        If cliente.Rows.Count > 0 Then lblNomCliente.Text = cliente.Rows(0)("Nombre").ToString
+        listaServicios.Items.Clear()
+        For Each idServicio As Long In _serviceIds
+            Dim servicio As DataTable = LeerTabla("SELECT Descripcion FROM Servicio WHERE ID = ?", idServicio)
+            If servicio.Rows.Count > 0 Then listaServicios.Items.Add(servicio.Rows(0)("Descripcion").ToString)
+        Next
+        LoadServicesGrid()
+        lblFecha.Text = "Fecha " + dtpFecha.SelectionEnd.ToString("dd/MM/yyyy")
+        EmbeddedData.AppointmentQueries.rellenarAgendaConsulta(_database, gridAgenda, dtpFecha.SelectionEnd)
+        visualizarResultados()
     End Sub
 
     Private Sub HandleResumenCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridResumen.CellClick

@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports Utilidades
 
 Partial Public Class frmProgramarAgendaCitas
     Inherits System.Windows.Forms.Form
@@ -15,21 +14,6 @@ Partial Public Class frmProgramarAgendaCitas
         adaptador.Fill(tabla)
         Return tabla
     End Function
-
-    Private Sub CargarProgramacion(sender As Object, e As EventArgs) Handles MyBase.Load
-        _database = New ConexionBD(_connection)
-        Dim cliente As DataTable = LeerTabla("SELECT Nombre FROM Clientes WHERE ID = ?", _clientId)
-        If cliente.Rows.Count > 0 Then lblNomCliente.Text = cliente.Rows(0)("Nombre").ToString
-        listaServicios.Items.Clear()
-        For Each idServicio As Long In _serviceIds
-            Dim servicio As DataTable = LeerTabla("SELECT Descripcion FROM Servicio WHERE ID = ?", idServicio)
-            If servicio.Rows.Count > 0 Then listaServicios.Items.Add(servicio.Rows(0)("Descripcion").ToString)
-        Next
-        LoadServicesGrid()
-        lblFecha.Text = "Fecha " + dtpFecha.SelectionEnd.ToString("dd/MM/yyyy")
-        EmbeddedData.AppointmentQueries.rellenarAgendaConsulta(_database, gridAgenda, dtpFecha.SelectionEnd)
-        visualizarResultados()
-    End Sub
 
     ''' <summary>Citas programadas del cliente, con sus botones de imprimir y eliminar.</summary>
     Private Sub visualizarResultados()

@@ -41,7 +41,8 @@ Partial Public Class frm_AltaCita
 
         Dim numCita As Long = SelectedAppointmentId
         If numCita > 0 Then
-            Dim borrar As New OleDbCommand("DELETE FROM citas WHERE num_cita = ?", AgendaConnection)
+            Dim borrar As New OleDbCommand("DELETE FROM citas WHERE num_cita = ? OR ID_Cita = ?", AgendaConnection)
+            borrar.Parameters.AddWithValue("?", numCita)
             borrar.Parameters.AddWithValue("?", numCita)
             borrar.ExecuteNonQuery()
         Else
@@ -51,7 +52,8 @@ Partial Public Class frm_AltaCita
         Dim inicio As Date = dtpFechaCita.Value.Date.Add(CDate(cbHoraCita.Text).TimeOfDay)
         Dim fin As Date = inicio.AddMinutes(Val(txtDuracion.Text))
         For Each fila As DataGridViewRow In gridServiciosCita.Rows
-            Dim grabar As New OleDbCommand("INSERT INTO citas (num_cita, num_cliente, num_empleado, fecha, hasta, observaciones, color, num_servicio, nombre_servicio) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?)", AgendaConnection)
+            ' Cada fila lleva también los nombres que lee LoadAppointment (ID_Cita, Hora_Inicio, ID_Mapero...).
+            Dim grabar As New OleDbCommand("INSERT INTO citas (num_cita, num_cliente, num_empleado, fecha, hasta, observaciones, color, num_servicio, nombre_servicio, ID_Cita, ID_Cliente, ID_Mapero, Fecha_Inicio, Hora_Inicio, ID_Servicio, Servicio, Duracion) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", AgendaConnection)
             grabar.Parameters.AddWithValue("?", numCita)
             grabar.Parameters.AddWithValue("?", CLng(txtnombre.Tag))
             grabar.Parameters.AddWithValue("?", CLng(Val(CStr(lblNomEmpleado.Tag))))
@@ -61,6 +63,14 @@ Partial Public Class frm_AltaCita
             grabar.Parameters.AddWithValue("?", If(lblColor.Tag Is Nothing, CObj(DBNull.Value), CStr(lblColor.Tag)))
             grabar.Parameters.AddWithValue("?", CLng(fila.Cells(0).Value))
             grabar.Parameters.AddWithValue("?", CStr(fila.Cells(1).Value))
+            grabar.Parameters.AddWithValue("?", numCita)
+            grabar.Parameters.AddWithValue("?", CLng(txtnombre.Tag))
+            grabar.Parameters.AddWithValue("?", CLng(Val(CStr(lblNomEmpleado.Tag))))
+            grabar.Parameters.AddWithValue("?", inicio.ToString("yyyy-MM-dd HH:mm:ss"))
+            grabar.Parameters.AddWithValue("?", cbHoraCita.Text)
+            grabar.Parameters.AddWithValue("?", CLng(fila.Cells(0).Value))
+            grabar.Parameters.AddWithValue("?", CStr(fila.Cells(1).Value))
+            grabar.Parameters.AddWithValue("?", CInt(Val(CStr(fila.Cells(2).Value))))
             grabar.ExecuteNonQuery()
         Next
 

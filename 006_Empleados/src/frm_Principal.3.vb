@@ -3,9 +3,17 @@ Imports System.Data.OleDb
 
 Partial Public Class frm_Principal
     Inherits System.Windows.Forms.Form
+    Private c_Utilidades As Utilidades.Utilidades1
+    Private cConexion As Utilidades.ConexionBD
+    Private cbuscandoEmpleado As Boolean
+    Private cCodEmpleado As String
     Private cEmpleadoId As Long
+    Private cModoCambios As Boolean
+    Private cModoNuevoEmpleado As Boolean
     Private cSelIdLinea As Long
     Private cCambiosEnTablaNO As Boolean
+    Private cn As OleDbConnection
+    Private cRedimensionar As Utilidades.Redimensionar
 
     Private cEntidadEmisora_CIF As String
     Private cEntidadEmisora_RazonSocial As String
