@@ -79,4 +79,12 @@ Public Class EmpleadosTests
         End Using
     End Sub
 
+    ' E6: un empleado sin foto guardada da una ruta vacía
+    <Fact>
+    Public Sub EmpleadoSinFotoDaRutaVacia()
+        Using frm = Arrancar()
+            Assert.Equal("", CType(Privado("buscarRuta"), MethodInfo).Invoke(frm, {"1"}))
+        End Using
+    End Sub
+
 End Class

@@ -252,10 +252,10 @@ Partial Public Class frm_Principal
         Dim reader2 As DataTableReader
         reader2 = _cConexion.ConsultaBD_DataTableReader("Select ruta from empleados where codigo =" & Val(codigo))
         If reader2.Read() Then
-            dir = reader2("ruta")
+            dir = reader2("ruta").ToString
         End If
 
-        ' Returns an empty string when no record matches.
+        ' Returns an empty string when no record matches or the employee has no photo.
         Return dir
     End Function
 

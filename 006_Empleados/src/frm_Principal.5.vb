@@ -15,18 +15,21 @@ Partial Class frm_Principal
 
         Dim conLocal As New OleDb.OleDbConnection(dbLocal)
         conLocal.Open()
+        Try
 
-        Dim bd As New Utilidades.ConexionBD(conLocal)
+            Dim bd As New Utilidades.ConexionBD(conLocal)
 
-        Dim datosDisco As DataTableReader = bd.ConsultaBD_DataTableReader("SELECT * FROM DATOS_DISCO")
-        ' Only the first row is read; any further rows are ignored.
-        If datosDisco.Read Then
-            ' A null in either column makes CStr raise an error instead of yielding an empty
-            ' string.
-            disco = CStr(datosDisco("DISCO")) : procesador = CStr(datosDisco("PROCESADOR"))
-        End If
+            Dim datosDisco As DataTableReader = bd.ConsultaBD_DataTableReader("SELECT * FROM DATOS_DISCO")
+            ' Only the first row is read; any further rows are ignored.
+            If datosDisco.Read Then
+                ' A null in either column makes CStr raise an error instead of yielding an empty
+                ' string; the local connection is closed all the same.
+                disco = CStr(datosDisco("DISCO")) : procesador = CStr(datosDisco("PROCESADOR"))
+            End If
 
-        conLocal.Close()
+        Finally
+            conLocal.Close()
+        End Try
 
     End Sub
 

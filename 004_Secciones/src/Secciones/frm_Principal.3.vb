@@ -31,7 +31,7 @@ Partial Public Class frm_Principal
         rs = _dbConnection.ConsultaBD_DataTableReader(sql)
 
         If rs.Read = True Then
-            If IsNumeric(rs.Item(EmbeddedStringReader.ReadString(1688))) = True Then
+            If IsNumeric(rs.Item(EmbeddedStringReader.ReadString(1688))) = False Then
                 txtcodigo.Text = EmbeddedStringReader.ReadString(1697)
             Else
                 txtcodigo.Text = rs.Item(EmbeddedStringReader.ReadString(1688)) + EmbeddedDataReader.ReadInt32(224)
@@ -222,7 +222,7 @@ Partial Public Class frm_Principal
 
             ' Sections are reloaded before BuscarEnTabla so the saved row can be found and shown.
             LoadSections()
-            BuscarEnTabla(_currentCode)
+            BuscarEnTabla(txtcodigo.Text)
             MostrarSeccion()
 
             guardar_datos = 1

@@ -35,9 +35,9 @@ Partial Public Class frm_Principal
     Private Sub ScaleWhenMaximized(sender As Object, e As EventArgs) Handles Me.Resize
         Dim AnchoAnterior, AltoAnterior As Double
 
-        ' Minimized and Maximized states are skipped, so this rescales only while the window is in
-        ' the Normal state.
-        If Me.WindowState = FormWindowState.Normal Then
+        ' Drags in the Normal state are handled in ResizeEnd; this rescales when the window is
+        ' maximized.
+        If Me.WindowState = FormWindowState.Maximized Then
             AnchoAnterior = Me.Width
             AltoAnterior = Me.Height
 
