@@ -84,7 +84,7 @@ Partial Public Class frm_Citas
         ' Runs on every close during the first day, so repeated closes rewrite the same value.
         ' AddMonths(1) taken in December gives January.
         If DateTime.Now.Day = 1 Then 'si es el dia 1 de cada mes, guardamos el mes en la BD para que no vuelva a mandar los posibles avisos.
-            _database.GrabacionBD("update control_aplicacion set mesAviso=" & Format(DateTime.Now.AddMonths(1), "00") & cs_PuntoComa)
+            _database.GrabacionBD("update control_aplicacion set mesAviso=" & Format(DateTime.Now.AddMonths(1).Month, "00") & cs_PuntoComa)
         End If
 
         _instance = Nothing

@@ -28,6 +28,8 @@ Partial Public Class frm_Citas
 
         While miDataTableReader.Read
             Dim nota As String = miDataTableReader("numcita").ToString()
+            ' Only the first row of each appointment is written, so each one needs the operator name.
+            isNuevoId = (codmincu <> CLng(miDataTableReader("numcita")))
             ' The start is always 08:00:00 on the appointment date, whatever its time.
             inicio = Format(miDataTableReader("fecha"), "yyyy-MM-dd 08:00:00")
             fin = Format(miDataTableReader("hora_prevista"), "yyyy-MM-dd HH:mm:ss")
@@ -99,9 +101,10 @@ Partial Public Class frm_Citas
             End If
         End While
         miDataTableReaderServ.Close()
-        ' Text of 5 characters or fewer is returned unchanged.
-        If (text.Length > 5) Then
-            text = text.Substring(0, text.Length - 5)
+        ' Only the line break after the last name is cut. Text of 2 characters or fewer is
+        ' returned unchanged.
+        If (text.Length > 2) Then
+            text = text.Substring(0, text.Length - 2)
             text.Replace(vbCrLf, " ")
         End If
         Return text

@@ -41,11 +41,11 @@ Partial Public Class frm_Citas
         guardado = True
 
         If estadoAviso = "0h" Then
-            _database.Update_BD_Local("CITAS", "ESTADOAVISO", LastQuery, IsRefreshing, "TXTMENSAJE = " & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
+            _database.Update_BD_Local("CITAS", "ESTADOAVISO", LastQuery, IsRefreshing, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
         ElseIf estadoAviso = "0y" Then
-            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), LastQuery, IsRefreshing, "TXTMENSAJE = " & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
+            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), LastQuery, IsRefreshing, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
         ElseIf Notas.EsNota_Cancelacion_Cita(_database, numCita) Then
-            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), LastQuery, IsRefreshing, "TXTMENSAJE = " & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
+            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), LastQuery, IsRefreshing, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
         Else
             Dim numCitaNueva As Long = ObtenerNumcita()
             Dim numCitaDia As Long = ObtenerNumCitaDia(CDate(lblFecha.Tag))
@@ -78,9 +78,7 @@ Partial Public Class frm_Citas
                         End Sub)
 
             If resultado = 1 Then
-                If i = 6 Then
-                    _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=A,", LastQuery, IsRefreshing)
-                End If
+                _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=A,", LastQuery, IsRefreshing)
                 Exit For
             ElseIf i >= 6 Then
                 _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=P,", LastQuery, IsRefreshing)

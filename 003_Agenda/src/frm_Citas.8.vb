@@ -85,7 +85,7 @@ Partial Public Class frm_Citas
             Dim fechaColumna As Date
             fechaColumna = CDate(columna.HeaderText)
             For Each items As DataGridViewRow In gridAgenda.Rows
-                IdClientes = IdClientes & "'" & items.Index + 1 & ","
+                IdClientes = IdClientes & "[" & items.Index + 1 & "],"
 
                 nombreClientes = nombreClientes & "'" & Replace(CStr(items.HeaderCell.Value), "'", "''") & "' ,"
 
@@ -95,7 +95,7 @@ Partial Public Class frm_Citas
                 possMesaEmpleado_Campos = 3
                 possMesaEmpleado_Campos = possMesaEmpleado_Campos + (items.Index + 1)
 
-                IdClientes_CamposBD = IdClientes_CamposBD & "'" & possMesaEmpleado_Campos & ","
+                IdClientes_CamposBD = IdClientes_CamposBD & "[" & possMesaEmpleado_Campos & "],"
 
 
                 nombreServicio = ""
@@ -106,9 +106,9 @@ Partial Public Class frm_Citas
                 If celda1.Value Is Nothing Then
                 Else
                     If celda1.Value.ToString.Length > 0 Then
-                        ' The service id is read from the cell's Tag. The cell's Value only shows
-                        ' that the slot is taken.
-                        idServicio = CStr(celda1.Tag)
+                        ' The cell's Tag holds its booking numbers; the service id is that of the
+                        ' first booking. The cell's Value only shows that the slot is taken.
+                        idServicio = Valor(_database, "SELECT servicios.id FROM citas INNER JOIN servicios ON servicios.num_servicio = citas.num_servicio WHERE citas.num_cita = ?", CLng(Val(Split(CStr(celda1.Tag), caracter_ENTER)(0))))
                         ' This call also overwrites txtObs.Text, so after the loop it holds the
                         ' notes of the last occupied cell.
                         nombreServicio = CStr(BuildObservations(idServicio))
@@ -131,7 +131,7 @@ Partial Public Class frm_Citas
             IdClientesValor = Mid(IdClientesValor, 1, IdClientesValor.Length - 1) 'Le quitamos la última coma
 
             Dim sSqlFinal As String
-            sSqlFinal = "INSERT INTO AgendaDiaria (" & IdClientes & "," & IdClientes_CamposBD & ",codAgenda,user,Empleado,hora,minutos,fecha) values ('" & columna.Index & "','" & Replace(LastMessage, "'", "''") & "','" & Replace(Description, "'", "''") & "','" & fechaColumna.ToShortTimeString & "','" & fechaColumna.AddMinutes(DurationMinutes).ToShortTimeString & "','" & lblFecha.Tag & "' ," & nombreClientes & "," & IdClientesValor & ")"
+            sSqlFinal = "INSERT INTO AgendaDiaria (codAgenda,user,Empleado,hora,minutos,fecha," & IdClientes & "," & IdClientes_CamposBD & ") values ('" & columna.Index & "','" & Replace(LastMessage, "'", "''") & "','" & Replace(Description, "'", "''") & "','" & fechaColumna.ToShortTimeString & "','" & fechaColumna.AddMinutes(DurationMinutes).ToShortTimeString & "','" & lblFecha.Tag & "' ," & nombreClientes & "," & IdClientesValor & ")"
 
             filas = gbd.GrabacionBD(sSqlFinal)
 

@@ -87,13 +87,13 @@ Partial Public Class frm_Citas
     Private Sub OnGridCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridCitas.CellClick
 
         If e.RowIndex > EmbeddedDataReader.ReadInt32(22828) Then
-            ' These cells must hold values that convert to Long or String; DBNull does not
-            ' convert.
+            ' The id and client cells must hold values that convert to Long or String; DBNull does
+            ' not convert. A null concept, comment or phone is read as an empty string.
             Dim IDCita As Long = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(38438)).Value
             Dim Cliente As String = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(38411)).Value
-            Dim cConcepto As String = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(32389)).Value
-            Dim cComentario As String = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(32423)).Value
-            Dim cTelefono1 As String = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(7391)).Value
+            Dim cConcepto As String = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(32389)).Value.ToString
+            Dim cComentario As String = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(32423)).Value.ToString
+            Dim cTelefono1 As String = gridCitas.Rows(e.RowIndex).Cells(StringTable.GetString(7391)).Value.ToString
 
             Select Case e.ColumnIndex
                 Case gridCitas.Columns(StringTable.GetString(38505)).Index ' enviar sms

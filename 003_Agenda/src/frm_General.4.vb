@@ -52,7 +52,7 @@ Partial Public Class frm_General
                     Select Case BD
                         Case "General"
                             Dim campoSql As New Text.StringBuilder
-                            Dim arrayCampos As String() = "Codigo Nombre CodigoArticulo ctd Hora Lunes Martes Miercoles Jueves Viernes Sabado Domingo Obs CodigoPadre Sentido CC".Split()
+                            Dim arrayCampos As String() = "Codigo Nombre CodigoArticulo ctd Hora Lunes Martes Miercoles Jueves Viernes Sabado Domingo Obs CodigoPadre Sentido".Split()
                             arrayCampos(0) = "CodigoPadre"
                             arrayCampos(1) = "Nombre"
                             arrayCampos(2) = "CodigoArticulo"
@@ -103,7 +103,8 @@ Partial Public Class frm_General
                                     If dic.ContainsKey(campo) Then
                                         Dim valor As String = dic.Item(campo)
                                         If campo.Equals("Obs") Then valor = Codificador(valor)
-                                        campoSql.Append(campo).Append("='").Append(valor.Replace("'", "''")).Append("',")
+                                        ' Update_BD_Local quotes the value and doubles its quotes itself.
+                                        campoSql.Append(campo).Append("=").Append(valor).Append(",")
                                     End If
                                 Next
 
@@ -238,7 +239,7 @@ Partial Public Class frm_General
 
         While _dtReader.Read = True
 
-            Dim indiceColumna As Integer = gridAgenda.Columns.Add(_dtReader.Item("Codigo"), _dtReader.Item("Nombre") & _dtReader.Item("CC").ToString & Mid(_dtReader.Item("Obs"), 1, 12) & ".")
+            Dim indiceColumna As Integer = gridAgenda.Columns.Add(_dtReader.Item("Codigo"), _dtReader.Item("Nombre") & _dtReader.Item("CC").ToString & Mid(_dtReader.Item("Obs").ToString, 1, 12) & ".")
             imagen = Nothing
 
             If IsDBNull(_dtReader.Item("Foto")) = False Then

@@ -200,6 +200,7 @@ Partial Public Class frm_General
                 ' instant.
                 eTiempo = gridAgenda.Rows(fi).HeaderCell.Value
                 lColorear = Constantes.COLOR_HUECO
+                lHora = Constantes.TIEMPO_LECTURA
                 query = Constantes.SELECT_HORARIO_DOCTOR1 & id_doctor & Constantes.SELECT_HORARIO_DOCTOR2 & CStr(diaSemana) & Constantes.SELECT_HORARIO_DOCTOR3
 
                 Dim dataTable = _database.ConsultaBD_DataTableReader(query)

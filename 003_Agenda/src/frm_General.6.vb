@@ -54,9 +54,10 @@ Partial Public Class frm_General
         If Not (gridAgenda.SelectedCells.Count <= 0 OrElse gridAgenda.Columns(Me.gridAgenda.Columns.Count - 1).Index = gridAgenda.CurrentCell.ColumnIndex) Then
             If AnyCellUnassigned(gridAgenda.SelectedCells) Then
                 ' The current cell holds an appointment while part of the selection is free, so
-                ' the selected range is offered as a new appointment.
+                ' the selected range is offered as a new appointment, except on the ADMINISTRADOR
+                ' database.
                 If gridAgenda.CurrentCell.Tag IsNot Nothing AndAlso gridAgenda.CurrentCell.Tag.ToString() <> "" AndAlso gridAgenda.CurrentCell.Tag.ToString() <> CAD_BLANCO Then
-                    If gridAgenda.CurrentCell.Tag IsNot Nothing OrElse _localDbName <> ADMINISTRADOR Then
+                    If gridAgenda.CurrentCell.Tag IsNot Nothing AndAlso _localDbName <> ADMINISTRADOR Then
                         ComputeSelectedTimeRange()
                         EditAppointment()
                         ' Removes the range text the selection handler wrote into the cell.
