@@ -6,12 +6,11 @@
 CREATE TABLE PROMOCIONES (ID INTEGER PRIMARY KEY, disco_num TEXT, estado_promo_ok TEXT, tipo_promo INTEGER,
   descuento_promo DOUBLE, solo_si INTEGER, num_base INTEGER, orden INTEGER, id_promo INTEGER,
   inicio_promo DATE, fin_promo DATE, horas_limite INTEGER);
-INSERT INTO PROMOCIONES (disco_num) VALUES ('DISCO1PROC1');
 
 -- frmPromocion: the offers of each terminal (turno_codigo) and its users.
 CREATE TABLE PROMOCION (PRM_Estado INTEGER, turno_codigo TEXT, PRM_Tipo TEXT, PRM_Fecha_Creacion DATETIME,
   PRM_observacion TEXT);
-CREATE TABLE USUARIO (USR_Codigo INTEGER, turno_codigo TEXT, PRM_Tipo TEXT, USR_ESTADO INTEGER);
+CREATE TABLE USUARIO (USR_Codigo INTEGER, turno_codigo TEXT, USR_ESTADO INTEGER);
 
 -- ComprobarActualizacion: the refresh schedule (company 90); dates as yyyyMMdd text.
 CREATE TABLE EstadisticasMayoristas (Compañia INTEGER, Dias_Totales INTEGER, Dia_Actualizacion TEXT,

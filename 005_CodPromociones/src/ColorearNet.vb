@@ -562,8 +562,8 @@ Public Class ColorearNet
                         Dim sSql As String = "Select imagen from Imagen_Cliente"
                         Dim Dr As DataTableReader = Conex.ConsultaBD_DataTableReader(sSql)
                         If Dr.Read() Then
-                            If File.Exists(Application.StartupPath & "\data\" & Dr.Item("pic_Logo")) Then
-                                Pic.Load(Application.StartupPath & "\data\" & Dr.Item("pic_Logo"))
+                            If File.Exists(Application.StartupPath & "\data\" & Dr.Item("imagen")) Then
+                                Pic.Load(Application.StartupPath & "\data\" & Dr.Item("imagen"))
                             End If
                         End If
                     End If
@@ -683,8 +683,8 @@ Public Class ColorearNet
                         Dim sSql As String = "Select imagen from Imagen_Cliente"
                         Dim Dr As DataTableReader = Conex.ConsultaBD_DataTableReader(sSql)
                         If Dr.Read() Then
-                            If File.Exists(Application.StartupPath & "\data\" & Dr.Item("pic_Logo")) Then
-                                Pic.Load(Application.StartupPath & "\data\" & Dr.Item("pic_Logo"))
+                            If File.Exists(Application.StartupPath & "\data\" & Dr.Item("imagen")) Then
+                                Pic.Load(Application.StartupPath & "\data\" & Dr.Item("imagen"))
                             End If
                         End If
                     End If
@@ -723,7 +723,7 @@ Public Class ColorearNet
             If Not grup < val Then
                 grup = 0
             End If
-            sSql = "UPDATE un_usuario SET orden=" & CStr(grup + 1) & " Where (nombreusu='" & Replace(strcoddiscoColorear & strcodprocesoColorear, "'", "''") & "'"
+            sSql = "UPDATE un_usuario SET orden=" & CStr(grup + 1) & " Where (nombreusu='" & Replace(strcoddiscoColorear & strcodprocesoColorear, "'", "''") & "')"
             cmdIndi = New OleDbCommand(sSql, Conex)
             cmdIndi.ExecuteNonQuery()
         Catch ex As Exception

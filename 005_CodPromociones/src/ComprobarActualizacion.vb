@@ -33,7 +33,7 @@ Public Class ComprobarActualizacion
     Public Function EsDiaDeActualizacion() As Boolean
         Dim bOk As Boolean = False
         ' The date is kept as yyyyMMdd text, so the check against the stored value is a plain
-        ' string equality.
+        ' string comparison.
         Dim fecha_hoy As String = DateTime.Now.ToString("yyyyMMdd")
 
         Dim Instruccion As String = ""
@@ -67,9 +67,9 @@ Public Class ComprobarActualizacion
                 End If
 
             Else
-                ' Only when the stored date equals today does the count move on and the next check
-                ' date move to tomorrow; on any other day nothing is written.
-                If fecha_comprobacion = fecha_hoy Then
+                ' Only when the stored date is today or already past does the count move on and the
+                ' next check date move to tomorrow; before that date nothing is written.
+                If fecha_comprobacion <= fecha_hoy Then
                     Instruccion = "Dias_Totales[+]" & num_dias_estadisticas + 1 & ";"
                     Instruccion &= "Dia_Actualizacion[+]" & System.DateTime.Now.AddDays(1).ToString("yyyyMMdd") & ";"
                     Dim número_resp_Update As Integer = miconexionNet.Update_BD_Local("EstadisticasMayoristas", Instruccion, "", False,

@@ -102,9 +102,9 @@ Public Class ComprobarPromocion
     '
     ' Borramos la promoción
     '
-    _ConexionAPP.GrabacionBD("DELETE FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & " <> ''")
-    Dim resultProm2 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET estado_promo_ok = '' WHERE disco_num = '" & _disco_num & _procAzure & " <> ''")
-    Dim resultProm3 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET tipo_promo = 0, descuento_promo = 0, solo_si = 0 WHERE disco_num = '" & _disco_num & _procAzure & " <> ''")
+    _ConexionAPP.GrabacionBD("DELETE FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & "'")
+    Dim resultProm2 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET estado_promo_ok = '' WHERE disco_num = '" & _disco_num & _procAzure & "'")
+    Dim resultProm3 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET tipo_promo = 0, descuento_promo = 0, solo_si = 0 WHERE disco_num = '" & _disco_num & _procAzure & "'")
 
   End Sub
 
@@ -144,12 +144,15 @@ Public Class ComprobarPromocion
         horasLimite = 24
       End If
 
-      Dim resultProm1 As Integer = _ConexionAPP.GrabacionBD("DELETE FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & " <> ''")
-      _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET estado_promo_ok = '' WHERE disco_num = '" & _disco_num & _procAzure & " <> ''")
-      Dim resultProm3 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET tipo_promo = 0, descuento_promo = 0, solo_si = 0 WHERE disco_num = '" & _disco_num & _procAzure & " <> ''")
+      Dim resultProm1 As Integer = _ConexionAPP.GrabacionBD("DELETE FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & "'")
+      _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET estado_promo_ok = '' WHERE disco_num = '" & _disco_num & _procAzure & "'")
+      Dim resultProm3 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET tipo_promo = 0, descuento_promo = 0, solo_si = 0 WHERE disco_num = '" & _disco_num & _procAzure & "'")
+      Dim cmdNueva As New OleDb.OleDbCommand("INSERT INTO PROMOCIONES (disco_num) VALUES (?)", _conex)
+      cmdNueva.Parameters.AddWithValue("disco_num", _disco_num & _procAzure)
+      cmdNueva.ExecuteNonQuery()
       Dim resultProm4 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET num_base = " & nBBDD & ", orden = " & ordenPromo & ", inicio_promo = " & idxFecha & " WHERE disco_num = '" & _disco_num & _procAzure & "'")
       Dim resultProm5 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET id_promo = " & nBBDD & ", descuento_promo = " & descuento & " WHERE disco_num = '" & _disco_num & _procAzure & "'")
-      Dim resultProm6 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET tipo_promo = " & nBBDD & ", fin_promo = " & FechaFin & " WHERE disco_num = '" & _disco_num & _procAzure & "' AND (horas_limite IS NULL OR horas_limite <> " & horasLimite & ")")
+      Dim resultProm6 As Integer = _ConexionAPP.GrabacionBD("UPDATE PROMOCIONES SET tipo_promo = " & nBBDD & ", fin_promo = " & FechaFin & ", horas_limite = " & horasLimite & " WHERE disco_num = '" & _disco_num & _procAzure & "' AND (horas_limite IS NULL OR horas_limite <> " & horasLimite & ")")
 
     End If
 
@@ -206,7 +209,7 @@ Public Class ComprobarPromocion
     '
     ' Consultamos si existe la promoción
     '
-    Dim consulta As String = "SELECT ID, inicio_promo, fin_promo, descuento_promo, tipo_promo, fin_promo - inicio_promo AS dif_anos FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & " <> ''"
+    Dim consulta As String = "SELECT ID, inicio_promo, fin_promo, descuento_promo, tipo_promo, fin_promo - inicio_promo AS dif_anos FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & "'"
     Dim CDataR As DataTableReader = _ConexionAPP.ConsultaBD_DataTableReader(consulta)
     If CDataR.Read Then
       _haypromocion = True
@@ -236,21 +239,21 @@ Public Class ComprobarPromocion
       '
       ' Obtenemos el descuento de la promoción
       '
-      consulta = "SELECT descuento_promo FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & " <> ''"
+      consulta = "SELECT descuento_promo FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & "'"
       CDataR = _ConexionAPP.ConsultaBD_DataTableReader(consulta)
       If CDataR.Read Then
-        _descuento_promo = CDataR.Item("inicio_promo")
+        _descuento_promo = CDataR.Item("descuento_promo")
       End If
       CDataR.Close()
 
       '
       ' Obtenemos el fin de la promoción y el límite de horas
       '
-      consulta = "SELECT ID, fin_promo - inicio_promo AS dif_anos FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & " <> ''"
+      consulta = "SELECT ID, fin_promo, horas_limite, fin_promo - inicio_promo AS dif_anos FROM PROMOCIONES WHERE disco_num = '" & _disco_num & _procAzure & "'"
       CDataR = _ConexionAPP.ConsultaBD_DataTableReader(consulta)
       If CDataR.Read Then
-        _fin_promo = CDataR.Item("inicio_promo")
-        _tipoPromo = CDataR.Item("ID")
+        _fin_promo = CDataR.Item("fin_promo")
+        _tipoPromo = CDataR.Item("horas_limite")
       End If
       CDataR.Close()
 

@@ -99,6 +99,7 @@ Public Class ConexionNet
             reader = Command.ExecuteReader()
 
         Catch ex As OleDbException
+            MsgBox(ex.ToString())
         Catch ex As Exception
             MsgBox(ex.ToString())
         End Try
@@ -124,10 +125,9 @@ Public Class ConexionNet
             Dim Filas As Integer = Command.Fill(dt)
             reader = dt.CreateDataReader
         Catch ex As OleDbException
-            If esDBMyAccess = True Then
-                MsgBox("CONSULTA : " & consulta & vbCrLf + ex.ToString + vbCrLf + ". Error SQL: " & ex.ErrorCode, MsgBoxStyle.Information, "Error consulta")
-            End If
+            MsgBox("CONSULTA : " & consulta & vbCrLf + ex.ToString + vbCrLf + ". Error SQL: " & ex.ErrorCode, MsgBoxStyle.Information, "Error consulta")
         Catch ex As Exception
+            MsgBox(ex.ToString())
         End Try
         Return reader
     End Function
@@ -149,7 +149,9 @@ Public Class ConexionNet
             Dim Filas As Integer = Command.Fill(dt)
 
         Catch ex As OleDbException
+            MsgBox(ex.ToString())
         Catch ex As Exception
+            MsgBox(ex.ToString())
         End Try
         Return dt
     End Function
@@ -167,6 +169,7 @@ Public Class ConexionNet
             Command = New OleDbCommand(consulta, _conexion)
             iNumRegistros = Command.ExecuteNonQuery()
         Catch ex As OleDbException
+            MsgBox(ex.ToString())
         Catch ex As Exception
             MsgBox(ex.ToString())
         End Try
@@ -303,9 +306,9 @@ Public Class ConexionNet
                     Dim condicion2 As String = ""
                     For i = 0 To losWhere.Count - 1
                         If (i = losWhere.Count - 1) Then
-                            condicion2 = condicion2 + " m.descripcion" + losWhere(i).ToString
+                            condicion2 = condicion2 + losWhere(i).ToString
                         Else
-                            condicion2 = condicion2 + " m.descripcion" + losWhere(i).ToString + "descripcion"
+                            condicion2 = condicion2 + losWhere(i).ToString + "m.descripcion"
                         End If
                     Next
                     consulta = consulta + " where " + condicion2
@@ -478,7 +481,7 @@ Public Class ConexionNet
     'campos son los nombres de los campos
     'valores son los valores que les vamos a meter
     Private Function rellenaBD_StringsValores_Update(ByVal tabla As String, ByVal campos() As String, ByVal valores() As String) As String
-        Dim cadenarayas As String = "'"
+        Dim cadenarayas As String = "m"
         Dim i As Integer
         Dim t As Integer
         Dim cadenareturn As String = ""
@@ -602,7 +605,7 @@ Public Class ConexionNet
                 valorNuevo1 = temporal
                 BuscaCampoModificar = True
             End If
-            If Err() IsNot Nothing Then
+            If Err.Number <> 0 Then
                 If (Trim(UCase(rs(0))) = Trim(temporal)) Then
 
                 Else
@@ -626,7 +629,7 @@ Public Class ConexionNet
                     valorNuevo2 = temporal
                     BuscaCampoModificar = True
                 End If
-                If Err() IsNot Nothing Then
+                If Err.Number <> 0 Then
                     If (Trim(UCase(rs(1))) = Trim(temporal)) Then
 
                     Else
@@ -651,7 +654,7 @@ Public Class ConexionNet
                     valorNuevo3 = temporal
                     BuscaCampoModificar = True
                 End If
-                If Err() IsNot Nothing Then
+                If Err.Number <> 0 Then
                     If (Trim(UCase(rs(2))) = Trim(ObtenerValorCampo(cadenaValores, campo3))) Then
 
                     Else
@@ -679,7 +682,7 @@ Public Class ConexionNet
         Dim valor As String = ""
         i = 0
         If UBound(pares) > 0 Then
-            While i < UBound(pares) And Not encontrado
+            While i <= UBound(pares) And Not encontrado
                 If Trim(UCase(Split(pares(i), "=")(0))) = UCase(campo) Then
                     valor = UCase(Split(pares(i), "=")(1))
                     valor = Trim(valor)
@@ -707,14 +710,14 @@ Public Class ConexionNet
 
         'Quitamos las comillas de la consulta
         consulta = Replace(consulta, "'", "")
-        ruta = ObtenerRutaAplicacion(False)
+        ruta = ObtenerRutaAplicacion(True)
         ruta = ruta
         numFichero = FreeFile()
         Dim nombreFichero As String
         If (tienda = "Insertados") Then
-            nombreFichero = Dir(ruta + "sem_16.sql")
+            nombreFichero = ruta + "sem_16.sql"
         Else
-            nombreFichero = Dir(ruta + "sem_17.sql")
+            nombreFichero = ruta + "sem_17.sql"
         End If
         Dim fic As New StreamWriter(nombreFichero, True)
         fic.WriteLine(consulta)

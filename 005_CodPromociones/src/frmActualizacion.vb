@@ -125,6 +125,7 @@ Public Class frmActualizacion
     End Sub
 
     Private Sub cmdSalir_Click(sender As Object, e As EventArgs) Handles cmdSalir.Click
+        tmrAbrir.Enabled = False
         tmrCerrar.Enabled = True
     End Sub
 

@@ -114,7 +114,7 @@ Public Class frmPromocion
                 sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =2 AND turno_codigo = '" & nom_bd & procS & "'"
                 datareader = conBD.ConsultaBD_DataTableReader(sql)
                 If datareader.Read() Then
-                    dias_dif = datareader.Item("PRM_Fecha_Creacion")
+                    dias_dif = DateDiff(DateInterval.Day, datareader.Item("PRM_Fecha_Creacion"), DateTime.Now)
                 End If
                 datareader.Close()
 
@@ -139,7 +139,7 @@ Public Class frmPromocion
                     datareader = conBD.ConsultaBD_DataTableReader(sql)
 
                     If datareader.Read Then
-                        If Not IsDBNull(datareader.Item("PRM_Tipo")) Then
+                        If Not IsDBNull(datareader.Item("USR_ESTADO")) Then
                             ya_abierto = datareader.Item("USR_ESTADO")
                         End If
                     End If
@@ -260,6 +260,7 @@ Public Class frmPromocion
     End Sub
 
     Private Sub cmdSalir_Click(sender As Object, e As EventArgs) Handles cmdSalir.Click
+        tmrAbrir.Enabled = False
         tmrCerrar.Enabled = True
     End Sub
 
