@@ -117,22 +117,37 @@ Public Class AgendaTests
         Assert.Equal(0, New Utilidades.ConexionBD(cn).ConsultaBD_DataTable("SELECT * FROM H_CITA").Rows.Count)
     End Sub
 
-    ' A12: vincular un correo crea la cuenta, muestra el QR y guarda la sesión en el almacén y en agenda.bd
+    ' A12: vincular un correo (también de dominio de país, .es) crea la cuenta, muestra el QR y guarda la
+    ' sesión en el almacén, en agenda.bd y en Conectados de conexiones_smartphones.bd, con la fecha del QR
     <Fact>
     Public Sub VincularMovilConUnCorreo()
         Dim almacenDir = PrepararMoviles()
-        Dim f = Vincular("ana@negocio.com")
+        Dim f As Agenda.frmConexionAndroid = Nothing
+        ' Un aviso (correo rechazado) se cierra, y las comprobaciones de abajo fallan
+        EnDialogos(Sub() f = Vincular("ana@negocio.es"), Sub(aviso) aviso.Close())
 
         Dim uid As String = Hijo(Of TextBox)(f, "txtIdUsuario").Text
         Assert.Equal(32, uid.Length)
         Assert.NotNull(Hijo(Of PictureBox)(f, "picQr").Image)
         Assert.True(Hijo(Of Panel)(f, "frSesionIniciada").Visible)
         Dim datos = Almacen(almacenDir)
-        Assert.Equal(uid, CStr(datos("Cuentas")("ana@negocio,com")("Uid")))
-        Assert.Equal("ana@negocio.com", CStr(datos(uid)("Email")("datos")))
+        Assert.Equal(uid, CStr(datos("Cuentas")("ana@negocio,es")("Uid")))
+        Assert.Equal("ana@negocio.es", CStr(datos(uid)("Email")("datos")))
         Assert.Equal("DISCO1PROC1", CStr(datos(uid)("UUID_Administrador")("datos")))
         Dim administradores = Consultar(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "agenda.bd"), "SELECT * FROM Administradores")
         Assert.Equal(uid, administradores.Rows.Cast(Of DataRow).Single()("id_UUID"))
+        Dim conectado = Consultar(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "conexiones_smartphones.bd"), "SELECT * FROM Conectados").Rows.Cast(Of DataRow).Single()
+        Assert.Equal(uid, conectado("id_UUID_Administrador"))
+        Assert.Equal("ana@negocio.es", conectado("Email"))
+        Assert.Equal(Date.Today.ToShortDateString, conectado("Fecha_Codigo_QR"))
+        Assert.Equal(Date.Today.ToShortDateString, Hijo(Of Label)(f, "lblSesion").Text)
+    End Sub
+
+    ' Leer del almacén una ruta sin datos devuelve un texto vacío
+    <Fact>
+    Public Sub LeerRutaSinDatosDevuelveVacio()
+        CarpetaPropia("FIREBASE_LOCAL_DIR")
+        Assert.Equal("", Agenda.FuncionesFirebase.ObtenerDatos("sin/datos").Result)
     End Sub
 
     ' Un correo mal escrito se rechaza sin crear cuenta

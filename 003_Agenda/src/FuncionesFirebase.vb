@@ -88,9 +88,10 @@ Public Module FuncionesFirebase
         Dim response As FirebaseResponse = Await Client.GetAsync(ruta)
 
         ' Expects a body shaped {"datos": "..."}, as written by GuardarDatos; a missing path
-        ' returns a null body, so datos is Nothing and the next line throws.
+        ' returns a null body, so datos is Nothing and the result is empty.
         Dim datos As Datos = JsonConvert.DeserializeObject(Of Datos)(response.Body)
 
+        If datos Is Nothing Then Return ""
         Return datos.datos
 
     End Function

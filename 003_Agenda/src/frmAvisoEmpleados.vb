@@ -23,6 +23,7 @@ Public Class frmAvisoEmpleados
         Dim f As New Empleados.frm_Principal(conex._conexion, ut.disco_num, ut.Procedure, r, "Español")
         ' ShowDialog blocks, so this notice closes only after the employee window does.
         f.ShowDialog()
+        f.Dispose()
         Me.Close()
     End Sub
 

@@ -24,7 +24,12 @@ Partial Public Class frmConexionAndroid
 
                 Dim emailApp As String = txtEmail.Text.Trim()
                 Dim apiKey As String = "YOUR_FIREBASE_API_KEY"
-                Dim newPass As String = "YOUR_ACCOUNT_PASSWORD"
+                ' Each account gets its own random password, so none is written in the program.
+                Dim bytesClave(23) As Byte
+                Using generadorClave As New System.Security.Cryptography.RNGCryptoServiceProvider()
+                    generadorClave.GetBytes(bytesClave)
+                End Using
+                Dim newPass As String = Convert.ToBase64String(bytesClave)
                 lblAviso.Visible = True
                 btnGuardar.Enabled = False
                 Try
@@ -100,13 +105,13 @@ Partial Public Class frmConexionAndroid
     End Function
 
     ''' <summary>
-    ''' Throws FormatException when the text is not valid base64.
+    ''' Throws FormatException when the text is not valid base64. The stream stays open, since the
+    ''' image reads from it for as long as it lives.
     ''' </summary>
     Private Function DecodeQrImage(base64 As String) As System.Drawing.Image
         Dim bytes As Byte() = Convert.FromBase64String(base64)
-        Using ms As New MemoryStream(bytes)
-            Return System.Drawing.Image.FromStream(ms)
-        End Using
+        Dim ms As New MemoryStream(bytes)
+        Return System.Drawing.Image.FromStream(ms)
     End Function
 
     ''' <summary>
@@ -138,6 +143,8 @@ Partial Public Class frmConexionAndroid
             ' or ignore", a second link for the same administrator keeps the first row.
             _queryText = "CREATE TABLE if not exists Conectados (id_UUID_Administrador	TEXT,id_UUID_Movil	TEXT	DEFAULT ' ',Email	TEXT	DEFAULT ' ',Fecha_Codigo_QR	TEXT	DEFAULT ' ',Fecha_Ultima_Conexion	TEXT	DEFAULT ' ',	PRIMARY KEY(id_UUID_Administrador))"
 
+            ' No mobile has connected yet, so its id and last connection stay blank; the QR code is
+            ' dated today, the date CargarFechaInicio shows.
             _queryText = _queryText & ";insert or ignore into Conectados ("
 
             _queryText = _queryText &
@@ -148,7 +155,10 @@ Partial Public Class frmConexionAndroid
                                                 "Fecha_Ultima_Conexion)" &
                                                 "Values(" &
                                                  "'" & Replace(txtIdUsuario.Text, "'", "''") & "'," &
-                                                "'" & Replace(txtEmail.Text, "'", "''") & "')"
+                                                "'" & Replace(txtEmail.Text, "'", "''") & "'," &
+                                                "' '," &
+                                                "'" & _today.ToShortDateString & "'," &
+                                                "' ')"
 
             Delete_BD_Local("Administradores", "", True, "", _operationName)
 

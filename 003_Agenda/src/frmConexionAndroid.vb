@@ -128,7 +128,7 @@ Partial Public Class frmConexionAndroid
                 Dim part2 As String = Split(correo, "@")(1)
                 If part.Length > 0 And part2.Length > 0 Then
                     If (part2.Contains(".")) Then
-                        If Split(part2, ".")(0).Length > 0 And Split(part2, ".")(1).Length > 2 Then
+                        If Split(part2, ".")(0).Length > 0 And Split(part2, ".")(1).Length > 0 Then
                             retval = True
                         End If
                     End If

@@ -4,6 +4,11 @@ Partial Public Class frmHorarioEmpleados
 
     Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
+        ' No database was chosen (see New): there is nothing to show.
+        If BD_conexion Is Nothing Then
+            Close()
+            Exit Sub
+        End If
         DatabaseAccess = New ConexionBD(BD_conexion)
 
         ' cargando is True only while LoadDefaults runs, so handlers fired by filling controls can
@@ -94,6 +99,8 @@ Partial Public Class frmHorarioEmpleados
                                                            "Apellido1" & ", " & _
                                                            _db & "." & tblEmpleado & "." & _
                                                            "Apellido2" & ", " & _
+                                                           _db & "." & tblEmpleado & "." & _
+                                                           "Direccion" & ", " & _
                                                            _db & "." & tblEmpleado & "." & _
                                                            "Telefono1")
         While dtReader.Read

@@ -107,6 +107,9 @@ Partial Public Class frmHorarioEmpleados
         Disco_Procesador = Disco & Procesador
         AbroConexionInformes()
         AbroConexion()
+        ' With the dialog cancelled there is no database: the form is not built and closes as it
+        ' loads.
+        If BD_conexion Is Nothing Then Exit Sub
         NombreBD = obtenerNombreBD()
         lanzarPrincipal()
         InitializeComponent()

@@ -109,14 +109,14 @@ Public Class frmMotivo
         ' An empty reason saves nothing and only shows a message.
         If Not txtMotivo.Text.Length = 0 Then
 
-            ' If the last record number is already taken, the highest ID is used and the H_CITA
-            ' counter is set one above it.
+            ' If the last record number is already taken, the number after the highest ID is used
+            ' and the H_CITA counter is set one above it.
             numcita = gest.UltimoRegistro()
 
 
             If gest.Existe(numcita) Then
 
-                numcita = gest.MaxID()
+                numcita = gest.MaxID() + 1
 
                 gest.Update_BD_Local("H_CITA", "NumCita=" & numcita + 1 & ",", "", False, "1", False, "", "", "", 0)
 

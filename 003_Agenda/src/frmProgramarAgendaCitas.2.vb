@@ -21,14 +21,17 @@ Partial Public Class frmProgramarAgendaCitas
     ''' </summary>
     Public Sub New()
         ObtenerDisco_Procesador(_diskSerial, _processorId)
-        ' If the dialog is cancelled, _connection is never assigned, yet the steps below read it.
+        ' If the dialog is cancelled or the file does not open, _connection stays Nothing: the
+        ' steps below, which read it, are skipped and the form closes as it loads.
         SelectDatabaseFile()
+        If _connection Is Nothing Then Exit Sub
         _hardwareId = _diskSerial & _processorId
         AbroConexionInformes()
         _databaseName = obtenerNombreBD()
         lanzarPrincipal()
         LoadLanguage()
         _clientId = EmbeddedDataReader.ReadInt32(16504)
+        _serviceIds = New List(Of Long)
         _serviceIds.Add(EmbeddedDataReader.ReadInt32(16508))
         ' When the connection string contains either marker, the flag and title set above are
         ' replaced. The same test is used in obtenerNombreBD.
@@ -73,12 +76,10 @@ Partial Public Class frmProgramarAgendaCitas
                     'Carga la base de datos en la variable conexión
                     Dim CadenaConexion As String
                     CadenaConexion = StringTable.GetString(1050) & nombreArchivo
-                    _connection = New OleDb.OleDbConnection(CadenaConexion)
-                    Try
-                        _connection.Open()
-                    Catch ex As Exception
-
-                    End Try
+                    ' Kept only once open: a file that fails to open shows the error below.
+                    Dim conexionElegida As New OleDb.OleDbConnection(CadenaConexion)
+                    conexionElegida.Open()
+                    _connection = conexionElegida
 
                 End If
             Catch Ex As Exception

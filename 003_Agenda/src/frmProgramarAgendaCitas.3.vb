@@ -36,10 +36,10 @@ Partial Public Class frmProgramarAgendaCitas
         For Each itemServicio As Long In _serviceIds
             servicios = servicios & itemServicio & ","
         Next
-        ' Drops the trailing comma left by the loop.
-        servicios = Mid(servicios, 1, servicios.Length - 1)
-        ' Lists only the services whose ID is not already in _serviceIds.
-        Dim consultaSQL As String = "SELECT * FROM Servicio WHERE ID NOT IN(" & servicios & ")"
+        ' Lists only the services whose ID is not already in _serviceIds (all of them while it is
+        ' empty), dropping the trailing comma left by the loop.
+        Dim consultaSQL As String = "SELECT * FROM Servicio"
+        If servicios.Length > 0 Then consultaSQL = consultaSQL & " WHERE ID NOT IN(" & Mid(servicios, 1, servicios.Length - 1) & ")"
         Dim adaptadorServicios As OleDb.OleDbDataAdapter
         Dim dsServicios As System.Data.DataSet
         dsServicios = New System.Data.DataSet()
@@ -50,6 +50,11 @@ Partial Public Class frmProgramarAgendaCitas
     End Sub
 
     Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' No database was chosen (see New): there is nothing to show.
+        If _connection Is Nothing Then
+            Close()
+            Exit Sub
+        End If
         _database = New Utilidades.ConexionBD(_connection)
         Dim cliente As DataTable = LeerTabla("SELECT Nombre FROM Clientes WHERE ID = ?", _clientId)
         If cliente.Rows.Count > 0 Then lblNomCliente.Text = cliente.Rows(0)("Nombre").ToString

@@ -123,14 +123,12 @@ Partial Public Class frm_AltaCita
             Try
                 Dim ruta As String = dialogo.FileName
                 ' Paths not longer than this limit are ignored, and AgendaConnection is left
-                ' unchanged.
+                ' unchanged. So is it when the file does not open: the error is shown below.
                 If ruta.Length > EmbeddedDataReader.ReadInt32(16528) Then
                     Dim cadena As String = StringTable.GetString(1050) & ruta
-                    AgendaConnection = New OleDbConnection(cadena)
-                    Try
-                        AgendaConnection.Open()
-                    Catch exApertura As Exception
-                    End Try
+                    Dim conexionElegida As New OleDbConnection(cadena)
+                    conexionElegida.Open()
+                    AgendaConnection = conexionElegida
                 End If
             Catch ex As Exception
                 MessageBox.Show(StringTable.GetString(1312) & ex.Message)

@@ -14,22 +14,23 @@ Partial Class frm_AltaCita
         ' to the installed executable, not the current working directory.
         Dim strcone As String = EmbeddedData.StringTable.GetString(1050) & System.Windows.Forms.Application.StartupPath & EmbeddedData.StringTable.GetString(1143)
 
-        Dim con As New System.Data.OleDb.OleDbConnection(strcone)
-        con.Open()
+        ' Using closes the connection even when the query or a conversion below throws.
+        Using con As New System.Data.OleDb.OleDbConnection(strcone)
+            con.Open()
 
-        Dim cons As New Utilidades.ConexionBD(con)
-        Dim consulta_Disco As String = EmbeddedData.StringTable.GetString(1449)
-        Dim dtr As System.Data.DataTableReader = cons.ConsultaBD_DataTableReader(consulta_Disco)
+            Dim cons As New Utilidades.ConexionBD(con)
+            Dim consulta_Disco As String = EmbeddedData.StringTable.GetString(1449)
+            Dim dtr As System.Data.DataTableReader = cons.ConsultaBD_DataTableReader(consulta_Disco)
 
-        ' Only the first row is used, and any further rows are ignored.
-        If dtr.Read Then
-            ' CStr throws InvalidCastException on DBNull, so both columns must hold values in the
-            ' row read.
-            disco = CStr(dtr(EmbeddedData.StringTable.GetString(1510)))
-            procesador = CStr(dtr(EmbeddedData.StringTable.GetString(1521)))
-        End If
-        dtr.Close()
-        con.Close()
+            ' Only the first row is used, and any further rows are ignored.
+            If dtr.Read Then
+                ' CStr throws InvalidCastException on DBNull, so both columns must hold values in the
+                ' row read.
+                disco = CStr(dtr(EmbeddedData.StringTable.GetString(1510)))
+                procesador = CStr(dtr(EmbeddedData.StringTable.GetString(1521)))
+            End If
+            dtr.Close()
+        End Using
     End Sub
 
     Friend WithEvents Panel3 As System.Windows.Forms.Panel

@@ -121,13 +121,13 @@ Partial Public Class frm_AltaCita
         If CodCliente = StringTable.GetString(34387) Then
             Dim TlfCliente As Long = NuevoCliente()
 
+            ' A cancelled registration (0) keeps the client already chosen, with its Tag.
             If TlfCliente > 0 Then
                 Me.txtnombre.Text = AppointmentQueries.cargar_nombre_cliente(Database, TlfCliente)
                 Me.lblTlfCliente.Text = StringTable.GetString(34398) & AppointmentQueries.cargar_telefono_cliente(Database, CInt(TlfCliente))
                 Me.cmdEditarTlf.Visible = True
+                Me.txtnombre.Tag = TlfCliente
             End If
-            ' Set even when NuevoCliente returns 0, so a cancelled registration leaves Tag at 0.
-            Me.txtnombre.Tag = TlfCliente
         ElseIf CodCliente <> StringTable.GetString(32471) Then
             ' The search result carries the client code before the separator.
             Dim codigo As String = Split(CodCliente, StringTable.GetString(20035))(0)

@@ -66,8 +66,9 @@ Partial Public Class frm_AltaCita
 
 
     ''' <summary>
-    ''' The button and label show while the mouse moves over the label, and UpdateEmployeeControls
-    ''' hides them when it leaves the button.
+    ''' The button and label show while the mouse moves over the label. UpdateEmployeeControls
+    ''' hides the button when the mouse leaves it, and the label stays shown so it can bring the
+    ''' button back.
     ''' </summary>
     Private Sub ShowEmployeeControls(sender As Object, e As MouseEventArgs) Handles lblNomEmpleado.MouseMove
         cmdCambiarEmpleado.Visible = True
@@ -79,7 +80,7 @@ Partial Public Class frm_AltaCita
 
     Private Sub UpdateEmployeeControls(sender As Object, e As EventArgs) Handles cmdCambiarEmpleado.MouseLeave
         cmdCambiarEmpleado.Visible = False
-        lblNomEmpleado.Visible = False
+        lblNomEmpleado.Visible = True
     End Sub
 
     Private Sub OnServiceCellClickNoOp(sender As Object, e As DataGridViewCellEventArgs) Handles gridServiciosCita.CellContentClick

@@ -65,9 +65,9 @@ Partial Public Class frm_AltaCita
                 ' whatever its top byte holds.
                 objpanel_Secc.ColorBoton = Color.FromArgb(255, Color.FromArgb(dtr(ColorBoton)))
             Else
-                ' Used only when the row has no stored color.
+                ' Used only when the row has no stored color. ResolveColor knows codes 0 to 3 only.
                 colorsecc = contador Mod 13
-                objpanel_Secc.ColorBoton = ResolveColor(colorsecc)
+                objpanel_Secc.ColorBoton = ResolveColor(colorsecc Mod 4)
             End If
 
 
@@ -233,6 +233,8 @@ Partial Public Class frm_AltaCita
 
     End Sub
     Private Sub OnServiceGridCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridServicios.CellClick
+        ' Header clicks report row -1 and add nothing.
+        If e.RowIndex < 0 Then Exit Sub
         AddServiceToAppointment(CLng(gridServicios.CurrentRow.Cells(NombreColumnaBD_Servicio.CODIGO).Value), CStr(gridServicios.CurrentRow.Cells(NOMBRESERVICIO).Value), CInt(gridServicios.CurrentRow.Cells(DURACIONSERVICIO).Value))
     End Sub
     Private Sub OnServicesGridCellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridServicios.CellContentClick
