@@ -17,6 +17,13 @@ Public Class UtilidadesTests
         Return New Utilidades.ConexionBD(Conectar(sql))
     End Function
 
+    ' Ejecuta la acción cerrando cada aviso que abra; devuelve cuántos abrió
+    Private Shared Function Avisos(ByVal accion As Action) As Integer
+        Dim n As Integer = 0
+        EnDialogos(accion, Sub(f) n += 1)
+        Return n
+    End Function
+
     ' U3: un registro escrito, cambiado, leído y borrado desde listas "campo=valor,"
     <Fact>
     Public Sub EscribeLeeYBorraFilasDesdeListasCampoValor()
@@ -74,6 +81,55 @@ Public Class UtilidadesTests
         Assert.Equal(0.0, CDbl(dr("saldo")))
     End Sub
 
+    ' Listas "campo=valor," con la coma decimal de la cultura, comas o un "=" en un texto, espacio tras la
+    ' coma y una condición de actualización con join
+    <Fact>
+    Public Sub EscribeValoresConComasYActualizaConJoin()
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Dim bd = Abrir("CREATE TABLE empleados (codigo INT, nombre TEXT, d DECIMAL, f DOUBLE, obs TEXT);" &
+                           "CREATE TABLE altas (codigo INT);INSERT INTO altas VALUES (7);")
+            Assert.Equal(0, Avisos(Sub() bd.Insert_BD_Local("empleados", "codigo=7, nombre=Pérez, Ana,d=1,5,f=2,25,obs=pago=contado,", "", False)))
+            Dim dr = bd.ConsultaBD_DataTableReader("SELECT * FROM empleados WHERE codigo=7")
+            Assert.True(dr.Read)
+            Assert.Equal("Pérez, Ana", dr("nombre"))
+            Assert.Equal(1.5D, CDec(dr("d")))
+            Assert.Equal(2.25, CDbl(dr("f")))
+            Assert.Equal("pago=contado", dr("obs"))
+
+            Assert.Equal(0, Avisos(Sub() bd.Update_BD_Local("empleados", "d=2,75,f=0,5,", "", False, "codigo IN (SELECT e.codigo FROM empleados e inner join altas a ON a.codigo = e.codigo)")))
+            dr = bd.ConsultaBD_DataTableReader("SELECT d, f FROM empleados WHERE codigo=7")
+            Assert.True(dr.Read)
+            Assert.Equal(2.75D, CDec(dr("d")))
+            Assert.Equal(0.5, CDbl(dr("f")))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
+    ' U3: una escritura que la base rechaza se avisa y no queda en la traza de migración
+    <Fact>
+    Public Sub EscrituraRechazadaSeAvisaYNoSeTraza()
+        Dim bd = Abrir("CREATE TABLE empleados (codigo INT PRIMARY KEY, nombre TEXT);")
+        Dim traza As String = Path.Combine(Path.GetDirectoryName(GetType(Utilidades.ConexionBD).Assembly.Location), "CTRL-TIENDA.txt")
+        If File.Exists(traza) Then File.Delete(traza)
+        bd.Insert_BD_Local("empleados", "codigo=7,nombre=Ana,", "", True)
+        Assert.Equal(1, Avisos(Sub() bd.Insert_BD_Local("empleados", "codigo=7,nombre=Eva,", "", True)))
+        Assert.Contains("Ana", File.ReadAllText(traza))
+        Assert.DoesNotContain("Eva", File.ReadAllText(traza))
+    End Sub
+
+    ' U3: la incidencia de un borrado se guarda aunque la base no tenga la tabla de códigos de incidencia
+    <Fact>
+    Public Sub IncidenciaSinTablaDeCodigosSeGuarda()
+        Dim bd = Abrir("DROP TABLE codigos_incidencias;")
+        bd.GuardarIncidenciaModificacionEliminacion("empleados", "codigo=3", "LUIS", "", "5", 9)
+        Dim dr = bd.ConsultaBD_DataTableReader("SELECT CAMPO1, DATO_ANT1 FROM incidencias")
+        Assert.True(dr.Read)
+        Assert.Equal({"0", "LUIS"}, {dr("CAMPO1"), dr("DATO_ANT1")})
+    End Sub
+
     ' U3: la traza de migración y la incidencia de un cambio con sus valores anterior y nuevo
     <Fact>
     Public Sub MigracionDejaTrazaEIncidenciaGuardaElCambio()
@@ -104,9 +160,11 @@ Public Class UtilidadesTests
         lector.Close()
         Assert.Equal(2, bd.ConsultaBD_DataTable("SELECT * FROM series").Rows.Count)
         Assert.Equal("DATOS", bd.obtenerNombreBD())
-        ' Una consulta que la base rechaza no llega al llamador: devuelve vacío
+        ' Una consulta que la base rechaza devuelve vacío; una grabación rechazada se avisa y devuelve -1
         Assert.Null(bd.ConsultaBD("SELECT * FROM no_existe"))
-        Assert.Equal(0, bd.GrabacionBD("UPDATE no_existe SET n=1"))
+        Dim filas As Integer
+        Assert.Equal(1, Avisos(Sub() filas = bd.GrabacionBD("UPDATE no_existe SET n=1")))
+        Assert.Equal(-1, filas)
     End Sub
 
     ' U1 y U2 con PostgreSQL: la contraseña CLAVE_01 abre bd_principal y las reescrituras CInt / string.concat llegan al servidor
@@ -120,6 +178,7 @@ Public Class UtilidadesTests
         bd.GrabacionBD("CREATE TABLE prueba_reescritura (codigo TEXT, nombre TEXT)")
         bd.Insert_BD_Local("prueba_reescritura", "codigo=42,nombre=Ana,", "", False)
         bd.Update_BD_Local("prueba_reescritura", "nombre=Eva,", "", False, "codigo='42'")
+        bd.Update_BD_Local("prueba_reescritura", "codigo=42, nombre=Eva,", "", False, "codigo='42'")
         Dim dr = bd.ConsultaBD_DataTableReader("Select CInt(codigo) + 1 AS siguiente, string.concat(nombre) AS etiqueta From prueba_reescritura")
         Assert.True(dr.Read)
         Assert.Equal(43, CInt(dr("siguiente")))

@@ -212,7 +212,11 @@ Partial Public Class ConexionBD
             oOleDbCommand = New OleDbCommand(consulta, Me._conexion)
             numFilasActualizadas = oOleDbCommand.ExecuteNonQuery()
         Catch ex As OleDbException
+            numFilasActualizadas = -1
+            MsgBox("Grabación" & vbCrLf & consulta & vbCrLf & "Exc." & ex.ToString & vbCrLf & "Cod." & ex.ErrorCode, vbOKOnly, "ERROR")
         Catch ex As Exception
+            numFilasActualizadas = -1
+            MsgBox("Grabación" & vbCrLf & consulta & vbCrLf & "Exc." & ex.ToString, vbOKOnly, "ERROR")
         End Try
 
         If Not oOleDbCommand Is Nothing = True Then
@@ -233,7 +237,7 @@ Partial Public Class ConexionBD
         Dim cadena_2 As String
         For i = 0 To UBound(vLineas_Ini) - 1
             If InStr(vLineas_Ini(i), "=") <= 0 Then
-                vLineas_Ini(i) = vLineas_Ini(i - 1) & vLineas_Ini(i)
+                vLineas_Ini(i) = vLineas_Ini(i - 1) & "," & vLineas_Ini(i)
                 vLineas_Ini(i - 1) = ""
             End If
         Next
@@ -243,7 +247,7 @@ Partial Public Class ConexionBD
         For i = 0 To UBound(vLineas_Ini) - 1
             If vLineas_Ini(i) <> "" Then
                 linIni(i) = Split(vLineas_Ini(i), "=")(0)
-                datoIni(i) = Split(vLineas_Ini(i), "=")(1).Replace(",", " ")
+                datoIni(i) = Mid(vLineas_Ini(i), InStr(vLineas_Ini(i), "=") + 1)
                 If i < UBound(vLineas_Ini) - 1 Then
                     cadenaValores = cadenaValores & linIni(i) & ", "
                 Else
@@ -265,7 +269,7 @@ Partial Public Class ConexionBD
 
             cadena_2 = String.Concat("INSERT INTO ", Tabla, " ", cadenaValores, " VALUES ", cadena_1)
             Dim numFilas As Integer = GrabacionBD(cadena_2)
-            If Migracion = True Then
+            If Migracion = True And numFilas >= 0 Then
                 Traza(cadena_2, tienda)
             End If
         End If
@@ -288,7 +292,7 @@ Partial Public Class ConexionBD
         Dim cadena_2 As String
         For i = 0 To UBound(vLineas_Ini) - 1
             If InStr(vLineas_Ini(i), "=") <= 0 Then
-                vLineas_Ini(i - 1) = vLineas_Ini(i - 1) & vLineas_Ini(i)
+                vLineas_Ini(i - 1) = vLineas_Ini(i - 1) & "," & vLineas_Ini(i)
                 vLineas_Ini(i) = ""
             End If
         Next
@@ -298,7 +302,7 @@ Partial Public Class ConexionBD
         For i = 0 To UBound(vLineas_Ini) - 1
             If vLineas_Ini(i) <> "" Then
                 linIni(i) = Split(vLineas_Ini(i), "=")(0)
-                datoIni(i) = Split(vLineas_Ini(i), "=")(1).Replace(",", " ")
+                datoIni(i) = Mid(vLineas_Ini(i), InStr(vLineas_Ini(i), "=") + 1)
                 If i < UBound(vLineas_Ini) - 1 Then
                     cadenaValores = cadenaValores & linIni(i) & ", "
                 Else
@@ -329,9 +333,9 @@ Partial Public Class ConexionBD
                     Dim condI = ""
                     For i = 0 To arrCondiciones.Count - 1
                         If i = arrCondiciones.Count - 1 Then
-                            condI += " join " + arrCondiciones(i).ToString()
+                            condI += arrCondiciones(i).ToString()
                         Else
-                            condI += " join " + arrCondiciones(i).ToString() + "join"
+                            condI += arrCondiciones(i).ToString() + "join"
                         End If
                     Next
 
@@ -347,7 +351,7 @@ Partial Public Class ConexionBD
         End If
 
         Dim numFilas As Integer = GrabacionBD(cadena_2)
-        If Migracion = True Then
+        If Migracion = True And numFilas >= 0 Then
             Traza(cadena_2, tienda)
         End If
 
@@ -361,7 +365,7 @@ Partial Public Class ConexionBD
             cadena_2 = "DELETE " & " FROM " & Tabla & " WHERE " & condicion
         End If
         Dim numFilas As Integer = GrabacionBD(cadena_2)
-        If Migracion = True Then
+        If Migracion = True And numFilas >= 0 Then
             Traza(cadena_2, tienda)
         End If
     End Sub
@@ -387,7 +391,7 @@ Partial Public Class ConexionBD
                     End If
                 End If
 
-                Select Case oDataset.Tables("tabla").Columns(lin(i)).DataType.ToString
+                Select Case oDataset.Tables("tabla").Columns(Trim(lin(i))).DataType.ToString
                     Case "System.Int16"
                         cadena = cadena & dato(i) & ", "
                         Continue For
@@ -416,7 +420,7 @@ Partial Public Class ConexionBD
                         Continue For
 
                     Case "System.Double"
-                        cadena = cadena & IIf(dato(i).Length = 0, 0, dato(i)) & ", "
+                        cadena = cadena & IIf(dato(i).Length = 0, 0, IIf(SEPARADOR_DECIMAL = ",", dato(i).Replace(".", "").Replace(",", "."), dato(i).Replace(",", ""))) & ", "
                         Continue For
 
                     Case "System.DateTime"
@@ -465,7 +469,7 @@ Partial Public Class ConexionBD
                     End If
                 End If
 
-                Select Case oDataset.Tables("tabla").Columns(lin(i)).DataType.ToString
+                Select Case oDataset.Tables("tabla").Columns(Trim(lin(i))).DataType.ToString
                     Case "System.Int16"
                         cadena = cadena & lin(i) & "=" & dato(i) & ", "
                         Continue For
@@ -494,7 +498,7 @@ Partial Public Class ConexionBD
                         Continue For
 
                     Case "System.Double"
-                        cadena = cadena & lin(i) & "=" & IIf(dato(i).Length = 0, 0, dato(i)) & ", "
+                        cadena = cadena & lin(i) & "=" & IIf(dato(i).Length = 0, 0, IIf(SEPARADOR_DECIMAL = ",", dato(i).Replace(".", "").Replace(",", "."), dato(i).Replace(",", ""))) & ", "
                         Continue For
 
                     Case "System.DateTime"
@@ -572,7 +576,7 @@ Partial Public Class ConexionBD
                         Continue For
 
                     Case "System.Double"
-                        cadena = cadena & prefijoTabla & "." & Trim(lin(i)) & "=" & IIf(dato(i).Length = 0, 0, Trim(dato(i))) & ", "
+                        cadena = cadena & prefijoTabla & "." & Trim(lin(i)) & "=" & IIf(dato(i).Length = 0, 0, IIf(SEPARADOR_DECIMAL = ",", Trim(dato(i)).Replace(".", "").Replace(",", "."), Trim(dato(i)).Replace(",", ""))) & ", "
                         Continue For
 
                     Case "System.DateTime"
@@ -670,7 +674,7 @@ Partial Public Class ConexionBD
                                " AND condicion='" & EscaparLiteral(condicionsql) & "'"
         Dim drIncidencia As System.Data.DataTableReader = ConsultaBD_DataTableReader(strSQL)
 
-        If drIncidencia.Read Then
+        If drIncidencia IsNot Nothing AndAlso drIncidencia.Read Then
             If IsDBNull(drIncidencia("situacion")) = False Then
                 lngId = drIncidencia("situacion") + 1
             End If

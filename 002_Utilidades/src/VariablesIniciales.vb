@@ -39,11 +39,12 @@ Public Class VariablesIniciales
         Try
             Dim llaveProcesador As String = String.Empty
                 Dim SelectQuery As System.Management.SelectQuery = New System.Management.SelectQuery("Win32_Processor")
-                Dim search As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher(SelectQuery)
-                ' With several processors, the id of the last one listed is kept.
-                For Each info As System.Management.ManagementObject In search.Get()
-                    llaveProcesador = info("ProcessorId").ToString
-                Next
+                Using search As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher(SelectQuery), procesadores As System.Management.ManagementObjectCollection = search.Get()
+                    ' With several processors, the id of the last one listed is kept.
+                    For Each info As System.Management.ManagementObject In procesadores
+                        llaveProcesador = info("ProcessorId").ToString
+                    Next
+                End Using
             resultadoProcesador = RevertirValorProcesador(llaveProcesador)
 
             valorBaseProcesador = RetornarValorMediosProcesador(llaveProcesador)
