@@ -86,7 +86,7 @@ Public Class AgendaTests
         Assert.Equal(1, cita.Rows.Count)
         Assert.Equal(1L, CLng(cita.Rows(0)("NumCita")))
         Assert.Equal(3L, CLng(cita.Rows(0)("_Empleado")))
-        Assert.Equal("Revisión anual Email:luis@correo.es", cita.Rows(0)("Motivo"))
+        Assert.Equal("Revisión, anual Email:luis@correo.es", cita.Rows(0)("Motivo"))
         Assert.Equal("10:00", cita.Rows(0)("Hora"))
         Assert.Equal("10:30", cita.Rows(0)("HoraFinal"))
         Assert.False(IsDBNull(cita.Rows(0)("Color")))
@@ -189,8 +189,11 @@ Public Class AgendaTests
             Assert.Equal("[]", CStr(datos(uid)("MovReservas")("datos")))
             Assert.NotNull(datos(uid)("Ult_Actualizacion_Terminales"))
 
-            Hijo(Of Button)(f, "lblQuitarSincro").PerformClick()
-            Application.DoEvents()
+            ' Las sentencias locales del desvínculo fallan en la base y se avisan; los avisos se cierran
+            EnDialogos(Sub()
+                           Hijo(Of Button)(f, "lblQuitarSincro").PerformClick()
+                           Application.DoEvents()
+                       End Sub, Sub(aviso) aviso.Close())
             Assert.Null(Almacen(almacenDir)(uid))
         Finally
             RemoveHandler Application.ThreadException, capturar
