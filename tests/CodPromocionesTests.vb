@@ -259,20 +259,13 @@ Public Class CodPromocionesTests
     <Fact>
     Public Sub P4_UnaSentenciaQueFallaSeAvisa()
         Dim bd As New ConexionNet(Abrir())
-        Assert.Single(Avisos(Sub() bd.ConsultaBD("SELECT * FROM no_existe")))
-        Assert.Single(Avisos(Sub() bd.ConsultaBD_DataTable("SELECT * FROM no_existe")))
-        Assert.Single(Avisos(Sub() bd.GrabacionBD("UPDATE no_existe SET n = 1")))
+        Assert.Single(CerrandoAvisos(Sub() bd.ConsultaBD("SELECT * FROM no_existe")))
+        Assert.Single(CerrandoAvisos(Sub() bd.ConsultaBD_DataTable("SELECT * FROM no_existe")))
+        Assert.Single(CerrandoAvisos(Sub() bd.GrabacionBD("UPDATE no_existe SET n = 1")))
         Dim pg As New OleDbConnection("Provider=PostgreSQL OLE DB Provider;Server=servidor-bd.example;Port=5432;Database=bd_principal;User Id=x;Password=x;")
         pg.Open()
-        Dim avisosPg = Avisos(Sub() Assert.Null(New ConexionNet(pg).ConsultaBD_DataTableReader("SELECT * FROM no_existe")))
+        Dim avisosPg = CerrandoAvisos(Sub() Assert.Null(New ConexionNet(pg).ConsultaBD_DataTableReader("SELECT * FROM no_existe")))
         Assert.Contains("no_existe", Assert.Single(avisosPg))
     End Sub
-
-    ' Ejecuta la acción cerrando cada MsgBox que abra; devuelve sus textos (el MessageBox de Mono los guarda en msgbox_text).
-    Private Shared Function Avisos(ByVal accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        EnDialogos(accion, Sub(f) textos.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f))))
-        Return textos
-    End Function
 
 End Class

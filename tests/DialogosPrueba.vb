@@ -42,6 +42,13 @@ Public Module DialogosPrueba
         End Try
     End Sub
 
+    ' Ejecuta la acción cerrando cada MsgBox que abra; devuelve sus textos (el MessageBox de Mono los guarda en msgbox_text).
+    Public Function CerrandoAvisos(ByVal accion As Action) As List(Of String)
+        Dim textos As New List(Of String)
+        EnDialogos(accion, Sub(f) textos.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f))))
+        Return textos
+    End Function
+
     Private Function PrimerTextBox(ByVal padre As Control) As TextBox
         For Each c As Control In padre.Controls
             If TypeOf c Is TextBox Then Return c

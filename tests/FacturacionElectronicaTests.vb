@@ -47,13 +47,6 @@ Public Class FacturacionElectronicaTests
         Return Path.Combine(Application.StartupPath, "XmlRespuestaH", Now.Year.ToString, Now.Month.ToString, consecutivo & sufijo)
     End Function
 
-    ' Ejecuta la acción cerrando cada MsgBox que abra; devuelve sus textos (el MessageBox de Mono los guarda en msgbox_text).
-    Private Shared Function CerrandoAvisos(ByVal accion As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        EnDialogos(accion, Sub(f) textos.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f))))
-        Return textos
-    End Function
-
     <Fact>
     Public Sub ClaveConocidaGuardaRespuestasYActualizaFactura()
         PrepararBaseDatos("INSERT INTO Factura (Clave, Estado) VALUES ('" & CLAVE_CONOCIDA & "', '');")

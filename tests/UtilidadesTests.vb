@@ -17,13 +17,6 @@ Public Class UtilidadesTests
         Return New Utilidades.ConexionBD(Conectar(sql))
     End Function
 
-    ' Ejecuta la acción cerrando cada aviso que abra; devuelve cuántos abrió
-    Private Shared Function Avisos(ByVal accion As Action) As Integer
-        Dim n As Integer = 0
-        EnDialogos(accion, Sub(f) n += 1)
-        Return n
-    End Function
-
     ' U3: un registro escrito, cambiado, leído y borrado desde listas "campo=valor,"
     <Fact>
     Public Sub EscribeLeeYBorraFilasDesdeListasCampoValor()
@@ -90,7 +83,7 @@ Public Class UtilidadesTests
         Try
             Dim bd = Abrir("CREATE TABLE empleados (codigo INT, nombre TEXT, d DECIMAL, f DOUBLE, obs TEXT);" &
                            "CREATE TABLE altas (codigo INT);INSERT INTO altas VALUES (7);")
-            Assert.Equal(0, Avisos(Sub() bd.Insert_BD_Local("empleados", "codigo=7, nombre=Pérez, Ana,d=1,5,f=2,25,obs=pago=contado,", "", False)))
+            Assert.Equal(0, CerrandoAvisos(Sub() bd.Insert_BD_Local("empleados", "codigo=7, nombre=Pérez, Ana,d=1,5,f=2,25,obs=pago=contado,", "", False)).Count)
             Dim dr = bd.ConsultaBD_DataTableReader("SELECT * FROM empleados WHERE codigo=7")
             Assert.True(dr.Read)
             Assert.Equal("Pérez, Ana", dr("nombre"))
@@ -98,7 +91,7 @@ Public Class UtilidadesTests
             Assert.Equal(2.25, CDbl(dr("f")))
             Assert.Equal("pago=contado", dr("obs"))
 
-            Assert.Equal(0, Avisos(Sub() bd.Update_BD_Local("empleados", "d=2,75,f=0,5,", "", False, "codigo IN (SELECT e.codigo FROM empleados e inner join altas a ON a.codigo = e.codigo)")))
+            Assert.Equal(0, CerrandoAvisos(Sub() bd.Update_BD_Local("empleados", "d=2,75,f=0,5,", "", False, "codigo IN (SELECT e.codigo FROM empleados e inner join altas a ON a.codigo = e.codigo)")).Count)
             dr = bd.ConsultaBD_DataTableReader("SELECT d, f FROM empleados WHERE codigo=7")
             Assert.True(dr.Read)
             Assert.Equal(2.75D, CDec(dr("d")))
@@ -115,7 +108,7 @@ Public Class UtilidadesTests
         Dim traza As String = Path.Combine(Path.GetDirectoryName(GetType(Utilidades.ConexionBD).Assembly.Location), "CTRL-TIENDA.txt")
         If File.Exists(traza) Then File.Delete(traza)
         bd.Insert_BD_Local("empleados", "codigo=7,nombre=Ana,", "", True)
-        Assert.Equal(1, Avisos(Sub() bd.Insert_BD_Local("empleados", "codigo=7,nombre=Eva,", "", True)))
+        Assert.Equal(1, CerrandoAvisos(Sub() bd.Insert_BD_Local("empleados", "codigo=7,nombre=Eva,", "", True)).Count)
         Assert.Contains("Ana", File.ReadAllText(traza))
         Assert.DoesNotContain("Eva", File.ReadAllText(traza))
     End Sub
@@ -163,7 +156,7 @@ Public Class UtilidadesTests
         ' Una consulta que la base rechaza devuelve vacío; una grabación rechazada se avisa y devuelve -1
         Assert.Null(bd.ConsultaBD("SELECT * FROM no_existe"))
         Dim filas As Integer
-        Assert.Equal(1, Avisos(Sub() filas = bd.GrabacionBD("UPDATE no_existe SET n=1")))
+        Assert.Equal(1, CerrandoAvisos(Sub() filas = bd.GrabacionBD("UPDATE no_existe SET n=1")).Count)
         Assert.Equal(-1, filas)
     End Sub
 
