@@ -420,7 +420,7 @@ Partial Public Class ConexionBD
                         Continue For
 
                     Case "System.Double"
-                        cadena = cadena & IIf(dato(i).Length = 0, 0, IIf(SEPARADOR_DECIMAL = ",", dato(i).Replace(".", "").Replace(",", "."), dato(i).Replace(",", ""))) & ", "
+                        cadena = cadena & IIf(dato(i).Length = 0, 0, NumeroSQL(dato(i))) & ", "
                         Continue For
 
                     Case "System.DateTime"
@@ -498,7 +498,7 @@ Partial Public Class ConexionBD
                         Continue For
 
                     Case "System.Double"
-                        cadena = cadena & lin(i) & "=" & IIf(dato(i).Length = 0, 0, IIf(SEPARADOR_DECIMAL = ",", dato(i).Replace(".", "").Replace(",", "."), dato(i).Replace(",", ""))) & ", "
+                        cadena = cadena & lin(i) & "=" & IIf(dato(i).Length = 0, 0, NumeroSQL(dato(i))) & ", "
                         Continue For
 
                     Case "System.DateTime"
@@ -576,7 +576,7 @@ Partial Public Class ConexionBD
                         Continue For
 
                     Case "System.Double"
-                        cadena = cadena & prefijoTabla & "." & Trim(lin(i)) & "=" & IIf(dato(i).Length = 0, 0, IIf(SEPARADOR_DECIMAL = ",", Trim(dato(i)).Replace(".", "").Replace(",", "."), Trim(dato(i)).Replace(",", ""))) & ", "
+                        cadena = cadena & prefijoTabla & "." & Trim(lin(i)) & "=" & IIf(dato(i).Length = 0, 0, NumeroSQL(Trim(dato(i)))) & ", "
                         Continue For
 
                     Case "System.DateTime"
@@ -681,6 +681,12 @@ Partial Public Class ConexionBD
         End If
 
         Return lngId
+    End Function
+
+    REM Número escrito con el separador decimal de la cultura, con punto decimal y sin miles como lo lee SQL
+    Private Function NumeroSQL(ByVal valor As String) As String
+        If SEPARADOR_DECIMAL = "," Then Return valor.Replace(".", "").Replace(",", ".")
+        Return valor.Replace(",", "")
     End Function
 
     REM Duplica las comillas simples de un valor que va dentro de un literal de texto

@@ -13,9 +13,8 @@ Partial Class frm_Principal
         ' program runs as x86. The database file must sit beside the executable.
         Dim dbLocal As String = "PROVIDER = Microsoft.Jet.OLEDB.4.0; Data Source =" & Application.StartupPath & "\Datos.mdb"
 
-        Dim conLocal As New OleDb.OleDbConnection(dbLocal)
-        conLocal.Open()
-        Try
+        Using conLocal As New OleDb.OleDbConnection(dbLocal)
+            conLocal.Open()
 
             Dim bd As New Utilidades.ConexionBD(conLocal)
 
@@ -27,9 +26,7 @@ Partial Class frm_Principal
                 disco = CStr(datosDisco("DISCO")) : procesador = CStr(datosDisco("PROCESADOR"))
             End If
 
-        Finally
-            conLocal.Close()
-        End Try
+        End Using
 
     End Sub
 
