@@ -40,17 +40,17 @@ Partial Public Class frm_Principal
         ' The database path is built around the executable's startup folder, so the file is looked
         ' up next to the running program, not in the current working directory.
         cadConexionBD = ReadString(2659) & Application.StartupPath & ReadString(2752)
-        Dim conexionBD As New OleDbConnection(cadConexionBD)
-        conexionBD.Open()
-        Dim con As New ConexionBD(conexionBD)
-        Dim dtrDiscos As DataTableReader = con.ConsultaBD_DataTableReader(ReadString(4510))
-        If dtrDiscos.Read Then
-            ' Item returns an Object that is converted to String on assignment, so a null in this
-            ' column fails here instead of giving an empty string.
-            disco = dtrDiscos.Item(ReadString(4571))
-            procesador = dtrDiscos.Item(ReadString(4582))
-        End If
-        conexionBD.Close()
+        Using conexionBD As New OleDbConnection(cadConexionBD)
+            conexionBD.Open()
+            Dim con As New ConexionBD(conexionBD)
+            Dim dtrDiscos As DataTableReader = con.ConsultaBD_DataTableReader(ReadString(4510))
+            If dtrDiscos.Read Then
+                ' Item returns an Object that is converted to String on assignment, so a null in this
+                ' column fails here instead of giving an empty string; the connection is closed all the same.
+                disco = dtrDiscos.Item(ReadString(4571))
+                procesador = dtrDiscos.Item(ReadString(4582))
+            End If
+        End Using
     End Sub
 
 End Class
