@@ -14,15 +14,15 @@ Partial Public Class frmHorarioEmpleados
     Public Sub ObtenerDisco_Procesador(ByRef disco As String, ByRef procesador As String)
         disco = ""
         procesador = ""
-        Dim Conn As New OleDbConnection("Provider=" & proveedor & ";Data Source=" & Application.StartupPath & "\..\..\BD\hc.FDB;uid=;pwd=")
-        Conn.Open()
-        Dim oReader As DataTableReader = New ConexionBD(Conn).ConsultaBD_DataTableReader("select * from NBTG_NUMERO_SERIE")
-        If oReader.Read Then
-            disco = oReader("Disco")
-            procesador = oReader("Procesador")
-        End If
-        oReader.Close()
-        Conn.Close()
+        Using Conn As New OleDbConnection("Provider=" & proveedor & ";Data Source=" & Application.StartupPath & "\..\..\BD\hc.FDB;uid=;pwd=")
+            Conn.Open()
+            Dim oReader As DataTableReader = New ConexionBD(Conn).ConsultaBD_DataTableReader("select * from NBTG_NUMERO_SERIE")
+            If oReader.Read Then
+                disco = oReader("Disco")
+                procesador = oReader("Procesador")
+            End If
+            oReader.Close()
+        End Using
     End Sub
 
     ''' <summary>Pregunta por la base de datos con la que se trabaja y la abre.</summary>

@@ -129,18 +129,18 @@ Partial Public Class frmProgramarAgendaCitas
         CadenaConexion = StringTable.GetString(1050) & Application.StartupPath & "\Presupuestos.accdb"
         ' This uses its own connection to the local settings file, opened and closed here, so it
         ' does not depend on the user's database.
-        Dim conP As New OleDb.OleDbConnection(CadenaConexion)
-        conP.Open()
-        Dim Acceso As New ConexionBD(conP)
-        Dim dr As System.Data.DataTableReader
-        ' The pattern has no wildcard, so LIKE matches only that exact prefix.
-        dr = Acceso.ConsultaBD_DataTableReader("SELECT * FROM PANTALLA WHERE PAN_PREFIJO like 'C4357'")
-        If dr.Read Then
-            disco = dr.Item("PAN_DISCO")
-            procesador = dr.Item("PAN_PLACABASE")
-        End If
-        dr.Close()
-        conP.Close()
+        Using conP As New OleDb.OleDbConnection(CadenaConexion)
+            conP.Open()
+            Dim Acceso As New ConexionBD(conP)
+            Dim dr As System.Data.DataTableReader
+            ' The pattern has no wildcard, so LIKE matches only that exact prefix.
+            dr = Acceso.ConsultaBD_DataTableReader("SELECT * FROM PANTALLA WHERE PAN_PREFIJO like 'C4357'")
+            If dr.Read Then
+                disco = dr.Item("PAN_DISCO")
+                procesador = dr.Item("PAN_PLACABASE")
+            End If
+            dr.Close()
+        End Using
 
 
     End Sub

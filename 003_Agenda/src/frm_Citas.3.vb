@@ -78,22 +78,23 @@ Partial Class frm_Citas
         strConnection = "Provider=" & proveedor & ";" &
               "Data Source=" & Application.StartupPath & "\..\..\BD\hc.FDB;uid=;pwd="
         Conn = New OleDb.OleDbConnection(strConnection)
-        Conn.Open()
+        Using Conn
+            Conn.Open()
 
-        Dim sSQL As String
-        Dim oBD As New Utilidades.ConexionBD(Conn)
+            Dim sSQL As String
+            Dim oBD As New Utilidades.ConexionBD(Conn)
 
-        Dim oReader As System.Data.DataTableReader
+            Dim oReader As System.Data.DataTableReader
 
-        sSQL = "select * from NBTG_NUMERO_SERIE"
-        oReader = oBD.ConsultaBD_DataTableReader(sSQL)
-        ' Only the first row is read.
-        If oReader.Read Then
-            disco = oReader("Disco")
-            procesador = oReader("Procesador")
-        End If
-        oReader.Close()
-        Conn.Close()
+            sSQL = "select * from NBTG_NUMERO_SERIE"
+            oReader = oBD.ConsultaBD_DataTableReader(sSQL)
+            ' Only the first row is read.
+            If oReader.Read Then
+                disco = oReader("Disco")
+                procesador = oReader("Procesador")
+            End If
+            oReader.Close()
+        End Using
 
     End Sub
 End Class

@@ -70,16 +70,16 @@ Partial Class frm_General
         disco = ""
         procesador = ""
         Dim connectionString As String = EmbeddedData.StringTable.GetString(1050) & System.Windows.Forms.Application.StartupPath & EmbeddedData.StringTable.GetString(1143)
-        Dim connection As New System.Data.OleDb.OleDbConnection(connectionString)
-        connection.Open()
-        Dim conexion As New Utilidades.ConexionBD(connection)
-        Dim reader As System.Data.DataTableReader = conexion.ConsultaBD_DataTableReader(EmbeddedData.StringTable.GetString(1449))
-        If reader.Read() Then
-            disco = CStr(reader(EmbeddedData.StringTable.GetString(1510)))
-            procesador = CStr(reader(EmbeddedData.StringTable.GetString(1521)))
-        End If
-        reader.Close()
-        connection.Close()
+        Using connection As New System.Data.OleDb.OleDbConnection(connectionString)
+            connection.Open()
+            Dim conexion As New Utilidades.ConexionBD(connection)
+            Dim reader As System.Data.DataTableReader = conexion.ConsultaBD_DataTableReader(EmbeddedData.StringTable.GetString(1449))
+            If reader.Read() Then
+                disco = CStr(reader(EmbeddedData.StringTable.GetString(1510)))
+                procesador = CStr(reader(EmbeddedData.StringTable.GetString(1521)))
+            End If
+            reader.Close()
+        End Using
     End Sub
 
 End Class
