@@ -3,7 +3,7 @@ Imports FacturacionElectronica
 Imports Xunit
 
 ''' <summary>
-''' F1: consulta del estado de una factura en Hacienda, contra el sustituto local (stubs/Hacienda) en el puerto
+''' Consulta del estado de una factura en Hacienda, contra el sustituto local (stubs/Hacienda) en el puerto
 ''' al que apuntan los ajustes de FacturacionElectronica.
 ''' </summary>
 Public Class FacturacionElectronicaTests
