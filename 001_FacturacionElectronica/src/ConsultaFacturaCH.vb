@@ -48,20 +48,20 @@ Public Class ConsultaFacturaCH
             End If
             Dim accessToken As String = ""
             accessToken = getToken()
-            Dim objTokenHacienda As Comunicacion = New Comunicacion()
-            objTokenHacienda.ConsultaEstatus(accessToken, clave)
+            Dim objComunicacion As Comunicacion = New Comunicacion()
+            objComunicacion.ConsultaEstatus(accessToken, clave)
             Dim json As String = ""
-            json = objTokenHacienda.jsonRespuesta
+            json = objComunicacion.jsonRespuesta
             ' Overwrites any earlier reply for the same name; the JSON file is written even when
             ' empty.
             Dim writer As StreamWriter = New StreamWriter(ruta & nombreArchivo & "_Respuesta_Jason.json")
             writer.Write(json)
             writer.Close()
-            If Not IsNothing(objTokenHacienda.xmlRespuesta) Then
-                objTokenHacienda.xmlRespuesta.Save(ruta & nombreArchivo & "_Respuesta.xml")
+            If Not IsNothing(objComunicacion.xmlRespuesta) Then
+                objComunicacion.xmlRespuesta.Save(ruta & nombreArchivo & "_Respuesta.xml")
             Else
             End If
-            Dim MsgError As String = "" & objTokenHacienda.mensajeRespuesta & ""
+            Dim MsgError As String = "" & objComunicacion.mensajeRespuesta & ""
             Dim Actualizacionexitosa As String = "Concluyo la consulta de " & clave & ", con el estado: "
             Usuario._conexion.Update_BD_Local("Factura", "Estado=" & MsgError & ",", "", False, "Clave='" & clave & "'", False, "", "", "", -1)
         Catch ex As Exception
