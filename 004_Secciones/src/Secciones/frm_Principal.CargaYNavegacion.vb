@@ -44,7 +44,7 @@ Partial Public Class frm_Principal
         Me.Close()
     End Sub
 
-    Private Sub OnFormLoad2(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub OnFormLoad(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' The connection must exist before the licence manager, which takes it, and before
         ' PantallaInicial, which uses both.
@@ -184,7 +184,7 @@ Partial Public Class frm_Principal
 
     End Sub
 
-    Private Sub OnNavigateStep(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSiguiente.Click
+    Private Sub OnNavigateNext(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSiguiente.Click
         _currentIndex = _currentIndex + EmbeddedDataReader.ReadInt32(160)
         ' Clamp to the last row so that stepping past the end stays on the final record.
         If If(_currentIndex < SectionDataSet.Tables(EmbeddedStringReader.ReadString(851)).Rows.Count, 1, 0) = EmbeddedDataReader.ReadInt32(164) Then

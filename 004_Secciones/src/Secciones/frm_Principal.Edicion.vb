@@ -122,7 +122,7 @@ Partial Public Class frm_Principal
 
     End Sub
 
-    Private Sub OnFormLoad3(sender As Object, e As EventArgs) Handles cmdCancelar.Click
+    Private Sub OnCancelClick(sender As Object, e As EventArgs) Handles cmdCancelar.Click
 
         RefreshSectionView()
         RestrictModify = FormColorizer.ObtenerRestriccionModificar(Me.Name)
@@ -166,7 +166,7 @@ Partial Public Class frm_Principal
 
     End Sub
 
-    Private Sub OnLicenseCheck(sender As Object, e As EventArgs) Handles cmdEliminar.Click
+    Private Sub OnDeleteClick(sender As Object, e As EventArgs) Handles cmdEliminar.Click
 
         Select Case CStr(LicenseManager.ObtenerTipoLic())
 

@@ -87,7 +87,7 @@ Partial Public Class frm_Principal
         End If
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRecuperar.Click
+    Private Sub OnRecoverClick(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRecuperar.Click
         'Esta funcion,cuando localiza la linea a partir de la descripcion ,muestra el resultado
         'de la linea encontrada y si no lo encuentra mostrará una descripcion.
 
@@ -197,7 +197,7 @@ Partial Public Class frm_Principal
         SharedInstance = Nothing
     End Sub
 
-    Private Sub OnLoadShowDll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImagenTitulo.Click
+    Private Sub ShowDllName(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImagenTitulo.Click
 
         lblDll.Text = Reflection.Assembly.GetExecutingAssembly.GetName.Name
         lblDll.Visible = True

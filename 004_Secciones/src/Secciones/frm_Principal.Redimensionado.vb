@@ -55,7 +55,7 @@ Partial Public Class frm_Principal
     ''' <summary>
     ''' This runs on each click of fr_Zoom1.
     ''' </summary>
-    Private Sub ReduceResolutionOnLoad(sender As Object, e As EventArgs) Handles fr_Zoom1.Click
+    Private Sub ReduceResolution(sender As Object, e As EventArgs) Handles fr_Zoom1.Click
         FormResizer.ReducirResolucion(Me)
     End Sub
 
@@ -113,7 +113,7 @@ Partial Public Class frm_Principal
         FormColorizer.ColorearFormulario(Me)
     End Sub
 
-    Private Sub IgnoreLoad(sender As Object, e As EventArgs) Handles fr_Zoom3.Click
+    Private Sub IgnoreZoom3Click(sender As Object, e As EventArgs) Handles fr_Zoom3.Click
 
 
     End Sub
