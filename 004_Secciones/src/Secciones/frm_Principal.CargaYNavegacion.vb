@@ -7,7 +7,7 @@ Partial Public Class frm_Principal
 
     Public Sub CargarDatosMigracion()
 
-        Me._migrationMessage = ""
+        Me._migrationStore = ""
         ' This default stays in place when the query returns no row or the state matches none of
         ' the known values.
         Me._migrationPending = EmbeddedDataReader.ReadInt32(0) <> 0
@@ -17,21 +17,21 @@ Partial Public Class frm_Principal
         If data.Read Then
             If IsDBNull(data.Item(EmbeddedStringReader.ReadString(235))) Then
                 _migrationPending = EmbeddedDataReader.ReadInt32(4) <> 0
-                _migrationMessage = ""
+                _migrationStore = ""
             Else
                 ' These are separate Ifs, not ElseIf, so each comparison is checked. The field is
                 ' compared as text.
                 If data.Item(EmbeddedStringReader.ReadString(235)) = "" Then
                     _migrationPending = EmbeddedDataReader.ReadInt32(12) <> 0
-                    _migrationMessage = ""
+                    _migrationStore = ""
                 End If
                 If data.Item(EmbeddedStringReader.ReadString(235)) = EmbeddedStringReader.ReadString(258) Then
                     _migrationPending = EmbeddedDataReader.ReadInt32(20) <> 0
-                    _migrationMessage = data.Item(EmbeddedStringReader.ReadString(261))
+                    _migrationStore = data.Item(EmbeddedStringReader.ReadString(261))
                 End If
                 If data.Item(EmbeddedStringReader.ReadString(235)) = EmbeddedStringReader.ReadString(286) Then
                     _migrationPending = EmbeddedDataReader.ReadInt32(28) <> 0
-                    _migrationMessage = data.Item(EmbeddedStringReader.ReadString(261))
+                    _migrationStore = data.Item(EmbeddedStringReader.ReadString(261))
                 End If
             End If
         End If
@@ -92,7 +92,7 @@ Partial Public Class frm_Principal
         End If
         dr = _dbConnection.ConsultaBD_DataTableReader(EmbeddedStringReader.ReadString(706) & _connectionKey & EmbeddedStringReader.ReadString(831))
         If dr.Read Then
-            Me._recordTotal = dr.Item(EmbeddedStringReader.ReadString(834))
+            Me._authorEmployeeCode = dr.Item(EmbeddedStringReader.ReadString(834))
         End If
 
     End Sub
@@ -101,14 +101,14 @@ Partial Public Class frm_Principal
 
         ' This flag is set before the fields are filled and set again at the end. Writing
         ' lblPos.Text raises TextChanged at once, so OnEditCheck sees the value set here.
-        ShowingOnStartup = EmbeddedDataReader.ReadInt32(72) <> 0
+        TrackChanges = EmbeddedDataReader.ReadInt32(72) <> 0
         If SectionDataSet.Tables(EmbeddedStringReader.ReadString(851)).Rows.Count > EmbeddedDataReader.ReadInt32(76) Then
             Dim registro As DataRow
             ' CInt narrows the Long index, so an index past the Integer range throws an
             ' OverflowException. Any index outside 0 to Rows.Count - 1 throws when the row is
             ' read.
             registro = SectionDataSet.Tables(EmbeddedStringReader.ReadString(851)).Rows(CInt(_currentIndex))
-            Me._currentCode = registro(EmbeddedStringReader.ReadString(870))
+            Me._currentSectionId = registro(EmbeddedStringReader.ReadString(870))
             ' IIf evaluates both arms, so the field is always read. Only the chosen arm is
             ' assigned, which keeps DBNull out of the TextBox.
             Me.txtcodigo.Text = IIf(IsDBNull(registro.Item(EmbeddedStringReader.ReadString(883))), "", registro.Item(EmbeddedStringReader.ReadString(883)))
@@ -136,8 +136,8 @@ Partial Public Class frm_Principal
             End If
             registro = Nothing
         End If
-        ShowingOnStartup = EmbeddedDataReader.ReadInt32(104) <> 0
-        Me._connectionText = ""
+        TrackChanges = EmbeddedDataReader.ReadInt32(104) <> 0
+        Me._editMode = ""
 
     End Sub
     ''' <summary>
@@ -146,7 +146,7 @@ Partial Public Class frm_Principal
     ''' </summary>
     Private Sub OnEditCheck(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPos.TextChanged
         If RestrictModify Then
-            If ShowingOnStartup Then
+            If TrackChanges Then
                 ModoCambios()
             End If
         End If
@@ -224,7 +224,7 @@ Partial Public Class frm_Principal
             ClearFields()
             LoadInitialCode()
             Me.txtnombre.Focus()
-            Me._connectionText = EmbeddedStringReader.ReadString(1137)
+            Me._editMode = EmbeddedStringReader.ReadString(1137)
         Else
             frm = New Avisos.frmAvisoLimite(MainConnection, DiskName, ProcName, FormResizer, TranslationLanguage, EmbeddedStringReader.ReadString(1122))
             frm.ShowDialog()

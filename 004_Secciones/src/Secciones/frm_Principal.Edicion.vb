@@ -8,15 +8,15 @@ Partial Public Class frm_Principal
 
     Private Sub LoadInitialCode()
 
-        Dim identificador As String = EmbeddedStringReader.ReadString(1148)
+        Dim sqlUltimoId As String = EmbeddedStringReader.ReadString(1148)
 
-        Dim rs As DataTableReader = _dbConnection.ConsultaBD_DataTableReader(identificador)
+        Dim rs As DataTableReader = _dbConnection.ConsultaBD_DataTableReader(sqlUltimoId)
 
         If rs.Read = True Then
             ' A null value counts as 0, so the next code then becomes 1.
-            _currentCode = Long.Parse(CStr(IIf(IsDBNull(rs.Item(EmbeddedStringReader.ReadString(1225))), 0, rs.Item(EmbeddedStringReader.ReadString(1225))))) + 1
+            _currentSectionId = Long.Parse(CStr(IIf(IsDBNull(rs.Item(EmbeddedStringReader.ReadString(1225))), 0, rs.Item(EmbeddedStringReader.ReadString(1225))))) + 1
         Else
-            _currentCode = 1
+            _currentSectionId = 1
         End If
 
         Dim sql As String = EmbeddedStringReader.ReadString(1232)
@@ -43,21 +43,21 @@ Partial Public Class frm_Principal
         If txtcodigo.Text = "" Then txtcodigo.Text = EmbeddedStringReader.ReadString(1697)
 
         Dim lCod As Long
-        lCod = GetCodeValue(txtcodigo.Text)
+        lCod = FindSectionIdByCode(txtcodigo.Text)
 
         ' lCod is either the ID of another section that holds this code or the fallback from
-        ' GetCodeValue.
+        ' FindSectionIdByCode.
         If lCod > EmbeddedDataReader.ReadInt32(236) Then
 
             txtcodigo.Text = lCod
 
-            If GetCodeValue(txtcodigo.Text) > EmbeddedDataReader.ReadInt32(240) Then
+            If FindSectionIdByCode(txtcodigo.Text) > EmbeddedDataReader.ReadInt32(240) Then
                 Dim contador As Long
                 contador = lCod + EmbeddedDataReader.ReadInt32(244)
                 txtcodigo.Text = contador
                 ' The loop ends only once the candidate text resolves to a value at or below the
                 ' limit. Each pass moves the counter forward by a fixed step.
-                While GetCodeValue(txtcodigo.Text) > EmbeddedDataReader.ReadInt32(252)
+                While FindSectionIdByCode(txtcodigo.Text) > EmbeddedDataReader.ReadInt32(252)
                     contador = contador + EmbeddedDataReader.ReadInt32(248)
                     txtcodigo.Text = contador
                 End While
@@ -68,11 +68,11 @@ Partial Public Class frm_Principal
     End Sub
 
 
-    Private Function GetCodeValue(ByVal codigo As String) As Long
+    Private Function FindSectionIdByCode(ByVal codigo As String) As Long
 
         Dim dr As DataTableReader
         ' Doubling the single quotes keeps the typed code inside its SQL string literal.
-        dr = _dbConnection.ConsultaBD_DataTableReader(EmbeddedStringReader.ReadString(1700) & codigo.Replace("'", "''") & EmbeddedStringReader.ReadString(1801) & _currentCode & EmbeddedStringReader.ReadString(1834))
+        dr = _dbConnection.ConsultaBD_DataTableReader(EmbeddedStringReader.ReadString(1700) & codigo.Replace("'", "''") & EmbeddedStringReader.ReadString(1801) & _currentSectionId & EmbeddedStringReader.ReadString(1834))
         Dim ID As Long = EmbeddedDataReader.ReadInt32(280)
         If dr.Read Then
             ID = dr.Item(EmbeddedStringReader.ReadString(870))
@@ -104,7 +104,7 @@ Partial Public Class frm_Principal
 
     Private Sub RefreshMode(sender As Object, e As EventArgs) Handles txtnombre.TextChanged, txtcodigo.TextChanged
         ' ModoCambios runs only when both flags are true.
-        If RestrictModify Then If ShowingOnStartup = True Then ModoCambios()
+        If RestrictModify Then If TrackChanges = True Then ModoCambios()
     End Sub
 
     Public Sub ModoCambios()
@@ -116,8 +116,8 @@ Partial Public Class frm_Principal
         fm_boton.Visible = True
 
         ' Only an unset mode is filled in, so a mode chosen earlier is kept.
-        If _connectionText = "" Then
-            _connectionText = EmbeddedStringReader.ReadString(1892)
+        If _editMode = "" Then
+            _editMode = EmbeddedStringReader.ReadString(1892)
         End If
 
     End Sub
@@ -138,9 +138,9 @@ Partial Public Class frm_Principal
 
     Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles cmdAceptar.Click
 
-        Dim Cod As Long = GetCodeValue(txtcodigo.Text)
+        Dim Cod As Long = FindSectionIdByCode(txtcodigo.Text)
 
-        Select Case _connectionText
+        Select Case _editMode
 
             Case EmbeddedStringReader.ReadString(1137)
                 If Cod = EmbeddedDataReader.ReadInt32(336) Then
@@ -160,7 +160,7 @@ Partial Public Class frm_Principal
                     MsgBox(EmbeddedStringReader.ReadString(1928) & obtenernomSeccionXCodigo(Str(Cod)), CType(EmbeddedDataReader.ReadInt32(348), MsgBoxStyle), EmbeddedStringReader.ReadString(2047))
                 End If
             Case EmbeddedStringReader.ReadString(1911)
-                UpdateCounter()
+                MarkSectionDeleted()
                 RefreshSectionView()
         End Select
 
@@ -181,9 +181,9 @@ Partial Public Class frm_Principal
 
                 ModoCambios()
 
-                ' This is set after ModoCambios, which fills _connectionText only when it is
+                ' This is set after ModoCambios, which fills _editMode only when it is
                 ' empty, so delete mode always replaces the earlier mode here.
-                _connectionText = EmbeddedStringReader.ReadString(1911)
+                _editMode = EmbeddedStringReader.ReadString(1911)
                 lblMensajeEliminar.Visible = True
 
         End Select
@@ -200,7 +200,7 @@ Partial Public Class frm_Principal
 
         If ValidateName() = True Then
 
-            sql = sql & EmbeddedStringReader.ReadString(2083) & _currentCode & EmbeddedStringReader.ReadString(2098)
+            sql = sql & EmbeddedStringReader.ReadString(2083) & _currentSectionId & EmbeddedStringReader.ReadString(2098)
             sql = sql & EmbeddedStringReader.ReadString(2101) & txtcodigo.Text.Replace("'", "''") & EmbeddedStringReader.ReadString(2098)
             sql = sql & EmbeddedStringReader.ReadString(2130) & txtnombre.Text.Replace("'", "''") & EmbeddedStringReader.ReadString(2098)
             sql = sql & EmbeddedStringReader.ReadString(2145) & cmdColor.Tag & EmbeddedStringReader.ReadString(2098)
@@ -208,15 +208,15 @@ Partial Public Class frm_Principal
 
 
             ' Only the insert path appends the extra clause. The update path filters on
-            ' _currentCode and adds _currentDescription while a migration is pending.
-            If _connectionText = EmbeddedStringReader.ReadString(1137) Then
+            ' _currentSectionId and adds _currentDescription while a migration is pending.
+            If _editMode = EmbeddedStringReader.ReadString(1137) Then
                 sql += EmbeddedStringReader.ReadString(2177)
 
-                _dbConnection.Insert_BD_Local(EmbeddedStringReader.ReadString(2204), sql, _migrationMessage, _migrationPending, "")
+                _dbConnection.Insert_BD_Local(EmbeddedStringReader.ReadString(2204), sql, _migrationStore, _migrationPending, "")
 
-            ElseIf _connectionText = EmbeddedStringReader.ReadString(1892) Then
+            ElseIf _editMode = EmbeddedStringReader.ReadString(1892) Then
 
-                _dbConnection.Update_BD_Local(EmbeddedStringReader.ReadString(2204), sql, _migrationMessage, _migrationPending, EmbeddedStringReader.ReadString(2219) & _currentCode & IIf(_migrationPending, EmbeddedStringReader.ReadString(2238) & _currentDescription & EmbeddedStringReader.ReadString(831), ""), EmbeddedDataReader.ReadInt32(384) <> 0, CStr(EmbeddedDataReader.ReadInt32(388)), EmbeddedStringReader.ReadString(2269), "", _recordTotal)
+                _dbConnection.Update_BD_Local(EmbeddedStringReader.ReadString(2204), sql, _migrationStore, _migrationPending, EmbeddedStringReader.ReadString(2219) & _currentSectionId & IIf(_migrationPending, EmbeddedStringReader.ReadString(2238) & _currentDescription & EmbeddedStringReader.ReadString(831), ""), EmbeddedDataReader.ReadInt32(384) <> 0, CStr(EmbeddedDataReader.ReadInt32(388)), EmbeddedStringReader.ReadString(2269), "", _authorEmployeeCode)
 
             End If
 
@@ -248,14 +248,14 @@ Partial Public Class frm_Principal
 
     End Function
 
-    Private Sub UpdateCounter()
+    Private Sub MarkSectionDeleted()
 
         Dim sqlinsertar As String
 
         sqlinsertar = EmbeddedStringReader.ReadString(2329) & EmbeddedDataReader.ReadInt32(428) & EmbeddedStringReader.ReadString(2098)
 
         ' Delete mode updates the row instead of removing it.
-        _dbConnection.Update_BD_Local(EmbeddedStringReader.ReadString(2204), sqlinsertar, _migrationMessage, _migrationPending, EmbeddedStringReader.ReadString(2219) & _currentCode, EmbeddedDataReader.ReadInt32(432) <> 0, CStr(EmbeddedDataReader.ReadInt32(436)), "", "", _recordTotal)
+        _dbConnection.Update_BD_Local(EmbeddedStringReader.ReadString(2204), sqlinsertar, _migrationStore, _migrationPending, EmbeddedStringReader.ReadString(2219) & _currentSectionId, EmbeddedDataReader.ReadInt32(432) <> 0, CStr(EmbeddedDataReader.ReadInt32(436)), "", "", _authorEmployeeCode)
         LoadSections()
         MostrarSeccion()
 

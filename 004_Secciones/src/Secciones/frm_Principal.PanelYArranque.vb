@@ -161,7 +161,7 @@ Partial Public Class frm_Principal
                 ' ModoCambios runs only when modifying is restricted and startup loading has
                 ' finished.
                 If RestrictModify Then
-                    If ShowingOnStartup Then
+                    If TrackChanges Then
                         Call ModoCambios()
                     End If
                 End If
@@ -251,7 +251,7 @@ Partial Public Class frm_Principal
     End Sub
 
     Public Sub lanzarPrincipal()
-        ShowingOnStartup = True
+        TrackChanges = True
         FormColorizer = New Utilidades.Colorear(MainConnection, DiskName, ProcName, Reflection.Assembly.GetExecutingAssembly.GetName.Name & NOM_ARCH & Me.GetType().ToString)
         FormColorizer.ColorearFormulario(Me)
         ' The screen is resized from the design dimensions, and the new size becomes the base kept

@@ -31,22 +31,22 @@ Partial Public Class frm_Principal
     'Dataset para obtener los textos de windows (la traduccion)
     Private SectionDataSet As New DataSet
     Private _migrationPending As Boolean = CType(EmbeddedResources.EmbeddedDataReader.ReadInt32(1164), Boolean)
-    Private _migrationMessage As String = ""
+    Private _migrationStore As String = ""
     ''' <summary>
     ''' The Int32 read is widened to Long, so the conversion cannot overflow.
     ''' </summary>
-    Private _recordTotal As Long = CType(EmbeddedResources.EmbeddedDataReader.ReadInt32(1168), Long)
+    Private _authorEmployeeCode As Long = CType(EmbeddedResources.EmbeddedDataReader.ReadInt32(1168), Long)
     Private _selectedCode As String = ""
 
     'PARA EL WORK FLOW
     Private RestrictModify As Boolean = CType(EmbeddedResources.EmbeddedDataReader.ReadInt32(1172), Boolean)
 
     'PARA EL BUSCAR
-    Dim ShowingOnStartup As Boolean = CType(EmbeddedResources.EmbeddedDataReader.ReadInt32(1176), Boolean)
+    Dim TrackChanges As Boolean = CType(EmbeddedResources.EmbeddedDataReader.ReadInt32(1176), Boolean)
 
     'LOS MANTENIMIENTOS VAN EN ESTA LINEA
-    Private _currentCode As Long
-    Private _connectionText As String
+    Private _currentSectionId As Long
+    Private _editMode As String
     Private _currentDescription As String = ""
     ''' <summary>
     ''' CType turns the stored integer into its decimal text, so a stored 42 becomes "42" here. This
