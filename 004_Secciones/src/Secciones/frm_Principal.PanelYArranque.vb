@@ -18,11 +18,10 @@ Partial Public Class frm_Principal
         Dim listObjetosPanel As New List(Of Object)
         Dim sql As String = cadenaSQL.Seccion.getCadSQLListaSecciones
         Dim adap As New OleDb.OleDbDataAdapter(sql, MainConnection)
-        Dim l As Integer
         ' Reset drops the table and its schema, so Fill rebuilds it and a reload never adds a
         ' second set of buttons for the same sections.
         SectionDataSet.Reset()
-        l = adap.Fill(SectionDataSet, cadenaSQL.Seccion.nomTabla)
+        adap.Fill(SectionDataSet, cadenaSQL.Seccion.nomTabla)
         For Each fila As Data.DataRow In SectionDataSet.Tables(cadenaSQL.Seccion.nomTabla).Rows
             ' A null codID becomes 0; every other column is taken as text.
             Dim oSeccion As New Seccion(fila.Item(cadenaSQL.Seccion.nomListaSecciones.codigo).ToString,
@@ -32,7 +31,6 @@ Partial Public Class frm_Principal
                                            fila.Item(cadenaSQL.Seccion.nomListaSecciones.color).ToString,
                                            CInt(IIf(IsDBNull(fila.Item(cadenaSQL.Seccion.nomListaSecciones.codID)), 0, fila.Item(cadenaSQL.Seccion.nomListaSecciones.codID).ToString)))
 
-            objpanel_Seccion = New PanelTactil.ObjetoPanel
             objpanel_Seccion = CrearObjetoPanel(oSeccion, primeraFila, tam_Letra_Normal)
             objpanel_Seccion.ColorMarcoBoton = ButtonBorderColor
             AddHandler objpanel_Seccion.ClickBoton, AddressOf OnSectionButtonClick
@@ -48,12 +46,12 @@ Partial Public Class frm_Principal
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function CrearObjetoPanel(ByVal valor As Object, ByVal i As Integer, ByVal tamLetra As Integer) As PanelTactil.ObjetoPanel
-        Dim objetoPanel As New PanelTactil.ObjetoPanel
+        Dim objetoPanel As PanelTactil.ObjetoPanel
         Dim oSeccion As Seccion = valor
         'Por cada fila se crea un objeto Panel
 
         objetoPanel = New PanelTactil.ObjetoPanel
-        objetoPanel.VisibleLabel = CBool(AcepTacil.VISIBLE)
+        objetoPanel.VisibleLabel = AcepTacil.VISIBLE
         objetoPanel.AlineacionTextoLabel = AcepTacil.ALINEACION_TEXTO_CENTRADO_LABEL
         objetoPanel.ColorLetraLabel = lblTitulo.ForeColor
         objetoPanel.ModoTamañoImagenPictureBox = AcepTacil.ESCALAR_IMAGEN_PICTUREBOX
@@ -68,21 +66,20 @@ Partial Public Class frm_Principal
         End If
         objetoPanel.TextoLabel = oSeccion.nombre
         objetoPanel.TextoBoton = ""
-        objetoPanel.MostrarImagen = CBool(AcepTacil.VISIBLE)
-        objetoPanel.Anchor = CInt(AcepTacil.TODOS_LADOS)
+        objetoPanel.MostrarImagen = AcepTacil.VISIBLE
+        objetoPanel.Anchor = AcepTacil.TODOS_LADOS
         objetoPanel.Valor = oSeccion
         Return objetoPanel
     End Function
 
     Private Sub OnSectionButtonClick(sender As Object, e As Object)
-        Dim panel As New PanelTactil.ObjetoPanel
+        Dim panel As PanelTactil.ObjetoPanel
         ' The clicked ObjetoPanel arrives as e; a panel with no Valor does nothing.
         panel = e
         If panel.Valor Is Nothing Then
         Else
             Dim oSeccion As Seccion = panel.Valor
-            Dim encontrado As Boolean
-            encontrado = BuscarEnTabla(oSeccion.codigo)
+            BuscarEnTabla(oSeccion.codigo)
             Call MostrarSeccion()
         End If
     End Sub
