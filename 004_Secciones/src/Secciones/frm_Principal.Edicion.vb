@@ -131,7 +131,7 @@ Partial Public Class frm_Principal
 
     Private Sub RefreshSectionView()
 
-        fm_boton.Visible = 0
+        fm_boton.Visible = False
         MostrarSeccion()
 
     End Sub
@@ -193,9 +193,8 @@ Partial Public Class frm_Principal
     Public Function guardar_datos() As Boolean
 
         Dim sql As String = ""
-        ' 0 and 1 convert to False and True. The result is True only after ValidateName passes and
-        ' the data is reloaded.
-        guardar_datos = 0
+        ' The result is True only after ValidateName passes and the data is reloaded.
+        guardar_datos = False
 
 
         If ValidateName() = True Then
@@ -225,21 +224,21 @@ Partial Public Class frm_Principal
             BuscarEnTabla(txtcodigo.Text)
             MostrarSeccion()
 
-            guardar_datos = 1
+            guardar_datos = True
 
         End If
 
     End Function
 
     Public Function BuscarEnTabla(codigo As String) As Boolean
-        BuscarEnTabla = 0
+        BuscarEnTabla = False
 
         _currentIndex = 0
 
         If codigo = String.Empty Then
-            Return 1
+            Return True
         ElseIf SectionDataSet.Tables(EmbeddedStringReader.ReadString(851)).Rows.Count = 0 Then
-            Return 1
+            Return True
         Else
             ' Select(...)(0) throws when no row matches the code. The function returns True only
             ' for an empty code or an empty table, and False after a successful lookup.

@@ -131,7 +131,7 @@ Partial Public Class frm_Principal
 
 
     Private Function ValidateName() As Boolean
-        ' The length must be strictly greater; with a minimum of 3, four characters are needed.
+        ' The length must be strictly greater; with a minimum of 2, three characters are needed.
         If txtnombre.Text.Length() > tam_Min_para_Txt_Buscar Then Return True
 
         MsgBox(cadenaMsg.Seccion.msgTextoBusquedaMuyCorto, MsgBoxStyle.OkOnly, cadenaMsg.Seccion.msgTextoBusquedaMuyCortoTit)
