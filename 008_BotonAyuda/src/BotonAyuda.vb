@@ -24,13 +24,13 @@ Public Class BotonAyuda
             If Not IO.File.Exists(destino) Then destino = ""
         End If
         If destino.Length = 0 Then
-            Dim result As MsgBoxResult = MsgBox("No se ha encontrado la ayuda", MsgBoxStyle.Information, "Ayuda")
+            MsgBox("No se ha encontrado la ayuda", MsgBoxStyle.Information, "Ayuda")
             Exit Sub
         End If
         Try
             Process.Start(destino)
         Catch ex As Exception
-            Dim result As MsgBoxResult = MsgBox("No se ha podido abrir la ayuda: " & destino, MsgBoxStyle.Information, "Ayuda")
+            MsgBox("No se ha podido abrir la ayuda: " & destino, MsgBoxStyle.Information, "Ayuda")
         End Try
     End Sub
 
