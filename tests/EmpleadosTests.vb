@@ -32,7 +32,7 @@ Public Class EmpleadosTests
         Return GetType(Empleados.frm_Principal).GetMember(nombre, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First()
     End Function
 
-    ' E1 / E7: la base contestada se abre y el formulario toma los colores y el tamaño guardados para el equipo
+    ' La base contestada se abre y el formulario toma los colores y el tamaño guardados para el equipo
     <Fact>
     Public Sub ArrancaConLaBaseContestadaYElAspectoDelEquipo()
         Using frm = Arrancar("INSERT INTO PantallaUsuario VALUES (900, 650, 'DISCO1PROC1');")
@@ -79,7 +79,7 @@ Public Class EmpleadosTests
         End Using
     End Sub
 
-    ' E6: un empleado sin foto guardada da una ruta vacía
+    ' Un empleado sin foto guardada da una ruta vacía
     <Fact>
     Public Sub EmpleadoSinFotoDaRutaVacia()
         Using frm = Arrancar()
