@@ -47,7 +47,7 @@ Partial Public Class frm_Principal
         select_y_from = My.Resources.ConsultaPorCodigo
         ' The connection string is lower-cased so the database check ignores letter case. When it
         ' matches, a different query supplies the last code.
-        If LCase(_conexion.ConnectionString).Contains(My.Resources.ConsultaDB) Or LCase(_conexion.ConnectionString).Contains(My.Resources.ConsultaDB2) Then select_y_from = My.Resources.SelectFrom
+        If LCase(_conexion.ConnectionString).Contains(SER_ACCESS) Or LCase(_conexion.ConnectionString).Contains(PROVIDER_ACCESS) Then select_y_from = My.Resources.SelectFrom
 
         Rs = _cConexion.ConsultaBD_DataTableReader(select_y_from)
 

@@ -40,7 +40,7 @@ Partial Public Class frm_Principal
         _nombreDisco = disco
         _nombreProc = proc
         ' The Colorear key is the assembly name, a dot, and the form's full type name.
-        _lColor = New Utilidades.Colorear(_conexion, _nombreDisco, _nombreProc, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name + "." + Me.GetType.ToString)
+        _lColor = New Utilidades.Colorear(_conexion, _nombreDisco, _nombreProc, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name + NOM_ARCH + Me.GetType.ToString)
         _tamaño = tamaño
         _idiomaTrad = idiomaTrad
 
@@ -72,7 +72,7 @@ Partial Public Class frm_Principal
         _nombreBD = obtenerNombreBD()
 
         _tamaño = New Utilidades.Redimensionar(_conexion, _nombreDisco, _nombreProc)
-        _lColor = New Utilidades.Colorear(_conexion, _nombreDisco, _nombreProc, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name + "." + Me.GetType.ToString)
+        _lColor = New Utilidades.Colorear(_conexion, _nombreDisco, _nombreProc, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name + NOM_ARCH + Me.GetType.ToString)
 
         LanzarPrincipal()
 
