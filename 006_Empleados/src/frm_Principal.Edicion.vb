@@ -24,7 +24,7 @@ Partial Public Class frm_Principal
             LimpiarControles()
             NombreCuentaContable()
             txtnombre.Focus()
-            TipoListadoBuscar = My.Resources.Lista_Buscar_Etiqueta_contactos
+            TipoListadoBuscar = My.Resources.Lista_Buscar_Nuevo
         Else
             Dim frm As New frmAvisoLimite(_conexion, strUsuario, ccconsultabd, _tamaño, strDatabase, My.Resources.Limite_Trabajadores)
             frm.ShowDialog()
@@ -47,7 +47,7 @@ Partial Public Class frm_Principal
         select_y_from = My.Resources.ConsultaPorCodigo
         ' The connection string is lower-cased so the database check ignores letter case. When it
         ' matches, a different query supplies the last code.
-        If LCase(_conexion.ConnectionString).Contains(SER_ACCESS) Or LCase(_conexion.ConnectionString).Contains(PROVIDER_ACCESS) Then select_y_from = My.Resources.SelectFrom
+        If LCase(_conexion.ConnectionString).Contains(SER_ACCESS) Or LCase(_conexion.ConnectionString).Contains(PROVIDER_ACCESS) Then select_y_from = My.Resources.ConsultaPorCodigoServidor
 
         Rs = _cConexion.ConsultaBD_DataTableReader(select_y_from)
 
@@ -87,7 +87,7 @@ Partial Public Class frm_Principal
     ''' match, and callers treat it as a free code.
     ''' </summary>
     Private Function ObtenerCuentaContableCaja(CC_Cuenta As String) As Long
-        Dim Rs As DataTableReader = _cConexion.ConsultaBD_DataTableReader(My.Resources.ConsultaCuentaCaja & Replace(CC_Cuenta, "'", "''") & My.Resources.CxCuenta_igual & CStr(CuentaNueva) & My.Resources.BuscarCuentaCaja)
+        Dim Rs As DataTableReader = _cConexion.ConsultaBD_DataTableReader(My.Resources.ConsultaCuentaCaja & Replace(CC_Cuenta, "'", "''") & My.Resources.CxCuenta_distinto & CStr(CuentaNueva) & My.Resources.OrdenCuentaCaja)
         Dim ObtenerCuentaContable As Long = 0
         If Rs.Read Then ObtenerCuentaContable = Rs(My.Resources.CxCuentaCaja)
         Rs.Close()
@@ -199,7 +199,7 @@ Partial Public Class frm_Principal
         ' happens on either the new or the modify path.
         Dim codigo_nuevo As Long = ObtenerCuentaContableCaja(txtcodigo.Text)
         Select Case TipoListadoBuscar
-            Case My.Resources.Lista_Buscar_Etiqueta_contactos
+            Case My.Resources.Lista_Buscar_Nuevo
                 If codigo_nuevo = 0 Then
                     If guardar_datos() Then
                         SalirModoCambios()

@@ -103,7 +103,7 @@ Partial Class frm_Principal
         campos &= "controlhorario=" & chkControlHorario.Checked & ","
         campos &= "nivelacceso=" & chkNivelAcceso.Checked & ","
 
-        If TipoListadoBuscar = My.Resources.Lista_Buscar_Etiqueta_contactos Then
+        If TipoListadoBuscar = My.Resources.Lista_Buscar_Nuevo Then
             _cConexion.Insert_BD_Local(TABLA_NOMBRE.EMPLEADOS, "id=" & CuentaNueva & "," & campos & "activo=True,", _Migracion_Tipo, _Migracion)
         Else
             _cConexion.Update_BD_Local(TABLA_NOMBRE.EMPLEADOS, campos, _Migracion_Tipo, _Migracion, WHERE_GRID_EMPLEADOS & cSelIdLinea)
