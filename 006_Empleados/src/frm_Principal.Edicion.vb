@@ -87,7 +87,7 @@ Partial Public Class frm_Principal
     ''' match, and callers treat it as a free code.
     ''' </summary>
     Private Function ObtenerCuentaContableCaja(CC_Cuenta As String) As Long
-        Dim Rs As DataTableReader = _cConexion.ConsultaBD_DataTableReader(My.Resources.ConsultaCuentaCaja & Replace(CC_Cuenta, "'", "''") & My.Resources.CxCuenta_distinto & CStr(CuentaNueva) & My.Resources.OrdenCuentaCaja)
+        Dim Rs As DataTableReader = _cConexion.ConsultaBD_DataTableReader(My.Resources.ConsultaCuentaCaja & Replace(CC_Cuenta, "'", "''") & My.Resources.CxCuenta_distinto & CuentaNueva & My.Resources.OrdenCuentaCaja)
         Dim ObtenerCuentaContable As Long = 0
         If Rs.Read Then ObtenerCuentaContable = Rs(My.Resources.CxCuentaCaja)
         Rs.Close()

@@ -230,17 +230,17 @@ Partial Public Class frm_Principal
 
                     Return True
                 Else
-                    Dim result As MsgBoxResult = MsgBox("Debe introducir un Apellido", MsgBoxStyle.OkOnly, "Datos obligatorios incompletos")
+                    MsgBox("Debe introducir un Apellido", MsgBoxStyle.OkOnly, "Datos obligatorios incompletos")
                     txtapellidos.Focus()
                     Return False
                 End If
             Else
-                Dim result As MsgBoxResult = MsgBox("Debe introducir un Nombre", MsgBoxStyle.OkOnly, "Datos obligatorios incompletos")
+                MsgBox("Debe introducir un Nombre", MsgBoxStyle.OkOnly, "Datos obligatorios incompletos")
                 txtnombre.Focus()
                 Return False
             End If
         Else
-            Dim result As MsgBoxResult = MsgBox("Debe introducir un Código", MsgBoxStyle.OkOnly, "Datos obligatorios incompletos")
+            MsgBox("Debe introducir un Código", MsgBoxStyle.OkOnly, "Datos obligatorios incompletos")
             txtcodigo.Focus()
             Return False
         End If
