@@ -17,7 +17,7 @@ Public Class UtilidadesTests
         Return New Utilidades.ConexionBD(Conectar(sql))
     End Function
 
-    ' U3: un registro escrito, cambiado, leído y borrado desde listas "campo=valor,"
+    ' Un registro escrito, cambiado, leído y borrado desde listas "campo=valor,"
     <Fact>
     Public Sub EscribeLeeYBorraFilasDesdeListasCampoValor()
         Dim bd = Abrir("CREATE TABLE clientes (codigo INT, nombre TEXT, saldo DOUBLE, activo BOOLEAN);")
@@ -101,7 +101,7 @@ Public Class UtilidadesTests
         End Try
     End Sub
 
-    ' U3: una escritura que la base rechaza se avisa y no queda en la traza de migración
+    ' Una escritura que la base rechaza se avisa y no queda en la traza de migración
     <Fact>
     Public Sub EscrituraRechazadaSeAvisaYNoSeTraza()
         Dim bd = Abrir("CREATE TABLE empleados (codigo INT PRIMARY KEY, nombre TEXT);")
@@ -113,7 +113,7 @@ Public Class UtilidadesTests
         Assert.DoesNotContain("Eva", File.ReadAllText(traza))
     End Sub
 
-    ' U3: la incidencia de un borrado se guarda aunque la base no tenga la tabla de códigos de incidencia
+    ' La incidencia de un borrado se guarda aunque la base no tenga la tabla de códigos de incidencia
     <Fact>
     Public Sub IncidenciaSinTablaDeCodigosSeGuarda()
         Dim bd = Abrir("DROP TABLE codigos_incidencias;")
@@ -123,7 +123,7 @@ Public Class UtilidadesTests
         Assert.Equal({"0", "LUIS"}, {dr("CAMPO1"), dr("DATO_ANT1")})
     End Sub
 
-    ' U3: la traza de migración y la incidencia de un cambio con sus valores anterior y nuevo
+    ' La traza de migración y la incidencia de un cambio con sus valores anterior y nuevo
     <Fact>
     Public Sub MigracionDejaTrazaEIncidenciaGuardaElCambio()
         Dim bd = Abrir("CREATE TABLE empleados (codigo INT, nombre TEXT, telefono TEXT);" &
@@ -142,7 +142,7 @@ Public Class UtilidadesTests
         Assert.Equal(9L, CLng(dr("CODEMPLEADO_AUTOR")))
     End Sub
 
-    ' U2: consultas, grabación y nombre de la base de datos
+    ' Consultas, grabación y nombre de la base de datos
     <Fact>
     Public Sub ConsultaYGrabaSobreLaBaseAbierta()
         Dim bd = Abrir("CREATE TABLE series (n INT);")
@@ -160,7 +160,7 @@ Public Class UtilidadesTests
         Assert.Equal(-1, filas)
     End Sub
 
-    ' U1 y U2 con PostgreSQL: la contraseña CLAVE_01 abre bd_principal y las reescrituras CInt / string.concat llegan al servidor
+    ' Con PostgreSQL, la contraseña CLAVE_01 abre bd_principal y las reescrituras CInt / string.concat llegan al servidor
     <Fact>
     Public Sub Clave01AbrePostgreSQLYReescribeLasConsultas()
         ResponderDialogo("CLAVE_01")
@@ -178,7 +178,7 @@ Public Class UtilidadesTests
         Assert.Equal("Eva", dr("etiqueta"))
     End Sub
 
-    ' U1: cualquier otra contraseña es la ruta de un fichero Jet; AbrirConexionXTipoPrograma busca el fichero junto al programa
+    ' Cualquier otra contraseña es la ruta de un fichero Jet; AbrirConexionXTipoPrograma busca el fichero junto al programa
     <Fact>
     Public Sub OtraClaveAbreElFicheroJetYUnoQueNoExisteNoAbre()
         Dim fichero As String = CrearBaseDatos("Tienda.mdb", {"002_Utilidades/src/Utilidades.sql"})
@@ -188,7 +188,7 @@ Public Class UtilidadesTests
         Assert.Null(Utilidades.ConexionBD.AbrirConexionXTipoPrograma("no_existe.mdb"))
     End Sub
 
-    ' U5: el esquema de colores se carga, se colorea el formulario y el siguiente esquema se guarda y se vuelve a leer
+    ' El esquema de colores se carga, se colorea el formulario y el siguiente esquema se guarda y se vuelve a leer
     <Fact>
     Public Sub ColoreaYAvanzaElEsquemaDeColores()
         Dim cn = Conectar("INSERT INTO Parametros (IndiceCol, TermID, ProC) VALUES (50, '" & DISCO & PROC & "', 'ColoreaR');")
@@ -213,7 +213,7 @@ Public Class UtilidadesTests
         Assert.Equal(50, colores.ObtenerIndicecol())
     End Sub
 
-    ' U6: el tamaño que guarda CambiarTamaño es el que se vuelve a leer, y los controles se escalan
+    ' El tamaño que guarda CambiarTamaño es el que se vuelve a leer, y los controles se escalan
     <Fact>
     Public Sub GuardaYLeeElTamañoDelFormulario()
         Dim tamaño As New Utilidades.Redimensionar(Conectar(), DISCO, PROC)
@@ -229,7 +229,7 @@ Public Class UtilidadesTests
         End Using
     End Sub
 
-    ' U7: un texto con traducción se traduce y uno sin ella se queda igual
+    ' Un texto con traducción se traduce y uno sin ella se queda igual
     <Fact>
     Public Sub TraduceLosTextosDelFormulario()
         Dim cn = Conectar("INSERT INTO traduccion VALUES ('Salir', 'Exit');")
@@ -241,7 +241,7 @@ Public Class UtilidadesTests
         End Using
     End Sub
 
-    ' U8: filtros de teclas (dígitos, separador decimal una vez, número de decimales)
+    ' Filtros de teclas (dígitos, separador decimal una vez, número de decimales)
     <Fact>
     Public Sub FiltraLasTeclasNumericas()
         Dim c As New Utilidades.Comprobaciones
@@ -259,7 +259,7 @@ Public Class UtilidadesTests
         End Using
     End Sub
 
-    ' U9: identidad de la máquina por WMI (sustituto) y, sin System.Management, el procesador de reserva
+    ' Identidad de la máquina por WMI (sustituto) y, sin System.Management, el procesador de reserva
     <Fact>
     Public Sub ObtieneLaIdentidadDeLaMaquina()
         Dim v As New Utilidades.VariablesIniciales
@@ -270,7 +270,7 @@ Public Class UtilidadesTests
         Assert.Equal(8, procesador.Length)
     End Sub
 
-    ' U10: la ventana "Acerca de" se abre y se cierra
+    ' La ventana "Acerca de" se abre y se cierra
     <Fact>
     Public Sub AbreLaVentanaAcercaDe()
         Using f As New Utilidades.frmEscala
