@@ -29,7 +29,6 @@ Partial Public Class ConexionBD
         Dim cadenaConexion As String = ""
         Dim passwordBD As String = InputBox("Introduzca el password", "Conectar a BD", "")
         Dim strConn As String = ""
-        Dim elProgramaSeLanza As Long = 0
         Select Case Trim(passwordBD)
             Case "CLAVE_01"
                 cadenaConexion = "bd_principal"
@@ -100,7 +99,6 @@ Partial Public Class ConexionBD
 
     Public Shared Function AbrirConexionXTipoPrograma(ByVal tipoPrograma As String) As ConexionBD
         Dim cadenaConexion As String = ""
-        Dim elProgramaSeLanza As Long = 0
 
         If tipoPrograma.Length > 0 Then
             cadenaConexion = String.Concat("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=", Application.StartupPath, "\", tipoPrograma, ";Persist Security Info=False")
@@ -260,7 +258,7 @@ Partial Public Class ConexionBD
             End If
         Next
 
-        cadena_1 = dopp(Tabla, linIni, datoIni)
+        cadena_1 = doValores(Tabla, linIni, datoIni)
         If cadena_1.Length > 0 Then
             If tienda.Length > 0 Then
                 cadena_1 = Mid(cadena_1, 1, Len(cadena_1) - 1)
@@ -319,7 +317,7 @@ Partial Public Class ConexionBD
                 cadena_2 = "UPDATE " & Tabla & " SET " & cadena_1 & " WHERE " & condicion
             End If
         Else
-            cadena_1 = doOracle(Tabla, linIni, datoIni)
+            cadena_1 = doAccess(Tabla, linIni, datoIni)
             If (tienda.Length > 0) Then cadena_1 = cadena_1 & ", T.TIENDA = '" & EscaparLiteral(tienda) & "'"
             If condicion = "" = True Then
                 Dim tablaConAlias As String = "[" & Tabla & "] AS T"
@@ -328,8 +326,8 @@ Partial Public Class ConexionBD
                 Dim tablaConAlias As String = "[" & Tabla & "] AS T"
                 cadena_2 = String.Concat("UPDATE ", tablaConAlias, " SET ", cadena_1)
                 If LCase(condicion).Contains("join") Then
-                    Dim arrComa = New String() {"join"}
-                    Dim arrCondiciones = condicion.Split(arrComa, System.StringSplitOptions.RemoveEmptyEntries)
+                    Dim arrJoin = New String() {"join"}
+                    Dim arrCondiciones = condicion.Split(arrJoin, System.StringSplitOptions.RemoveEmptyEntries)
                     Dim condI = ""
                     For i = 0 To arrCondiciones.Count - 1
                         If i = arrCondiciones.Count - 1 Then
@@ -371,9 +369,8 @@ Partial Public Class ConexionBD
     End Sub
 
     REM Monta valores
-    Private Function dopp(ByVal tabla As String, ByVal lin() As String, ByVal dato() As String) As String
+    Private Function doValores(ByVal tabla As String, ByVal lin() As String, ByVal dato() As String) As String
         Dim i As Integer
-        Dim cadena_final As String = ""
         Dim cadena As String = ""
 
         Dim oDataset As New DataSet
@@ -444,14 +441,12 @@ Partial Public Class ConexionBD
 
         cadena = Mid(cadena, 1, Len(cadena) - 2)
         cadena = "(" & cadena & ")"
-        cadena_final = cadena
-        Return cadena_final
+        Return cadena
     End Function
 
     REM Monta campos y valores para PostgreSQL
     Private Function doPostgreSQL(ByVal tabla As String, ByVal lin() As String, ByVal dato() As String) As String
         Dim i As Integer
-        Dim cadena_final As String = ""
         Dim cadena As String = ""
 
         Dim oDataset As New DataSet
@@ -521,15 +516,13 @@ Partial Public Class ConexionBD
         Next
 
         cadena = Mid(cadena, 1, Len(cadena) - 2)
-        cadena_final = cadena
-        Return cadena_final
+        Return cadena
     End Function
 
     REM Monta campos y valores
-    Private Function doOracle(ByVal tabla As String, ByVal lin() As String, ByVal dato() As String) As String
+    Private Function doAccess(ByVal tabla As String, ByVal lin() As String, ByVal dato() As String) As String
         Dim prefijoTabla As String = "T"
         Dim i As Integer
-        Dim cadena_final As String = ""
         Dim cadena As String = ""
 
         Dim oDataset As New DataSet
@@ -599,8 +592,7 @@ Partial Public Class ConexionBD
         Next
 
         cadena = Mid(cadena, 1, Len(cadena) - 2)
-        cadena_final = cadena
-        Return cadena_final
+        Return cadena
     End Function
 
     Public Sub GenerarIncidencia(ByVal Tabla As String, ByVal condicion As String, ByVal cadenaValores As String,
