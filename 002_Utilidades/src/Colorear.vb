@@ -431,7 +431,7 @@ Public Class Colorear
             ' The key is disco and proc joined with no separator, so "AB"+"C" and "A"+"BC" look up
             ' the same row. Single quotes are doubled so that a quote inside either value stays
             ' within the SQL literal.
-            consulta = "SELECT * FROM Parametros WHERE TermID ='" & Replace(_discount, "'", "''") & Replace(_proc, "'", "''") & "'"
+            consulta = "SELECT * FROM Parametros WHERE TermID ='" & Replace(_disco, "'", "''") & Replace(_proc, "'", "''") & "'"
             Dim AdaptadorConsulta As OleDbDataAdapter = New OleDbDataAdapter(consulta, _connection)
             Dim tbl As DataTable = New DataTable()
             AdaptadorConsulta.Fill(tbl)
@@ -550,7 +550,7 @@ Public Class Colorear
                     & "comando = '" _
             & Replace(formulario, "'", "''") _
             & "' AND rfolio = '" _
-            & Replace(_discount, "'", "''") _
+            & Replace(_disco, "'", "''") _
             & Replace(_proc, "'", "''") _
             & "'"
 
@@ -589,7 +589,7 @@ Public Class Colorear
                     & "comando = '" _
             & Replace(Formulario, "'", "''") _
             & "' AND rfolio = '" _
-            & Replace(_discount, "'", "''") _
+            & Replace(_disco, "'", "''") _
             & Replace(_proc, "'", "''") _
             & "'"
 
@@ -633,7 +633,7 @@ Public Class Colorear
             End If
             ' Only rows whose ProC is 'ColoreaR' and whose TermID matches the disco+proc key are
             ' updated: the index is kept in the first column, where ObtenerIndicecol reads it.
-            consulta = "UPDATE Parametros SET IndiceCol = " & IndiceColor_Actual + 10 & " WHERE ProC='ColoreaR' AND TermID = '" & Replace(_discount, "'", "''") & Replace(_proc, "'", "''") & "'"
+            consulta = "UPDATE Parametros SET IndiceCol = " & IndiceColor_Actual + 10 & " WHERE ProC='ColoreaR' AND TermID = '" & Replace(_disco, "'", "''") & Replace(_proc, "'", "''") & "'"
             Comando = New OleDbCommand(consulta, _connection)
             ' Fill opens and closes a closed connection by itself, but ExecuteNonQuery does not.
             ' The caller must therefore pass an open connection, or the update throws and is
@@ -666,7 +666,7 @@ Public Class Colorear
 
     Private _indexes As List(Of String)
     Private _connection As OleDbConnection
-    Private _discount As String
+    Private _disco As String
     Private _proc As String
     Private _llamador As String
     Private _comando As Boolean
@@ -708,7 +708,7 @@ Public Class Colorear
         _comando = False
         _llamador = llamador
         _connection = Conexion
-        _discount = disco
+        _disco = disco
         _proc = proc
         _comando = EvaluarComando()
         GuardarColores(ObtenerIndicecol())
