@@ -4,7 +4,7 @@ Imports CodPromociones
 Imports Xunit
 
 ''' <summary>
-''' P1-P4: ComprobarPromocion y ComprobarActualizacion como las llama la suite (conexión abierta e identidad
+''' ComprobarPromocion y ComprobarActualizacion como las llama la suite (conexión abierta e identidad
 ''' del terminal DISCO1 + PROC1), sobre una copia propia de la base de CodPromociones.sql.
 ''' </summary>
 Public Class CodPromocionesTests
@@ -42,7 +42,7 @@ Public Class CodPromocionesTests
     End Function
 
     <Fact>
-    Public Sub P1_DiaDePromocionGrabaLaPromocionDelDiscoYUnDiaNormalNo()
+    Public Sub DiaDePromocionGrabaLaPromocionDelDiscoYUnDiaNormalNo()
         Dim cn = Abrir()
         Dim promo As New ComprobarPromocion(cn, "DISCO1", "PROC1", "28/05")
         Assert.False(promo.EsDiaPromocion(New Date(2024, 5, 26)))
@@ -60,7 +60,7 @@ Public Class CodPromocionesTests
 
     ' Al día siguiente la promoción anterior se sustituye; BorrarPromocion la quita. Otro disco no se toca.
     <Fact>
-    Public Sub P1_LaNuevaPromocionSustituyeALaAnteriorYBorrarPromocionLaQuita()
+    Public Sub LaNuevaPromocionSustituyeALaAnteriorYBorrarPromocionLaQuita()
         Dim cn = Abrir("INSERT INTO PROMOCIONES (disco_num) VALUES ('DISCO2PROC2');")
         Dim promo As New ComprobarPromocion(cn, "DISCO1", "PROC1", "28/05")
         Assert.True(promo.EsDiaPromocion(New Date(2024, 5, 27)))
@@ -73,7 +73,7 @@ Public Class CodPromocionesTests
 
     ' La promoción grabada está activa mientras no pasen sus horas límite desde las 10:00 del día de inicio.
     <Fact>
-    Public Sub P1_HayPromocionActivaMientrasNoPasanLasHorasLimite()
+    Public Sub HayPromocionActivaMientrasNoPasanLasHorasLimite()
         Dim cn = Abrir()
         Dim promo As New ComprobarPromocion(cn, "DISCO1", "PROC1", "28/05")
         Assert.False(promo.HayPromocionActiva())
@@ -86,7 +86,7 @@ Public Class CodPromocionesTests
     End Sub
 
     <Fact>
-    Public Sub P2_DialogoMuestraDescuentoYCuentaAtrasYMarcaAlUsuario()
+    Public Sub DialogoMuestraDescuentoYCuentaAtrasYMarcaAlUsuario()
         Dim cn = ConPromocion(1)
         Dim d = LeerDialogo(Sub() Call New ComprobarPromocion(cn, "DISCO1", "PROC1", "28/05").MostrarPromocion(Nothing, Nothing),
                             "lblDescuento", "Label13", "lblHoras")
@@ -105,7 +105,7 @@ Public Class CodPromocionesTests
     <InlineData(29, "20%")>
     <InlineData(36, "30%")>
     <InlineData(40, Nothing)>
-    Public Sub P2_DescuentoSegunDiasDesdeLaCreacion(ByVal dias As Integer, ByVal descuento As String)
+    Public Sub DescuentoSegunDiasDesdeLaCreacion(ByVal dias As Integer, ByVal descuento As String)
         Dim cn = ConPromocion(dias)
         Dim d = LeerDialogo(Sub() Call New ComprobarPromocion(cn, "DISCO1", "PROC1", "").MostrarPromocion(Nothing, Nothing),
                             "lblDescuento", "lblHoras")
@@ -120,7 +120,7 @@ Public Class CodPromocionesTests
 
     ' Oferta de otro tipo: el descuento son los días desde la fila de estado 2 y las horas las da la de estado 3.
     <Fact>
-    Public Sub P2_OfertaDeOtroTipoTomaDescuentoYHorasDeSusFilas()
+    Public Sub OfertaDeOtroTipoTomaDescuentoYHorasDeSusFilas()
         Dim cn = Abrir("INSERT INTO PROMOCION VALUES (-1, 'DISCO1PROC1', 'CONSOLICITUD', '" & Now.AddDays(-1).ToString("yyyy-MM-dd HH:mm:ss") & "', 'DESCUENTO: 7');" &
                        "INSERT INTO PROMOCION VALUES (2, 'DISCO1PROC1', 'CONSOLICITUD', '" & Now.AddDays(-3).ToString("yyyy-MM-dd HH:mm:ss") & "', '');" &
                        "INSERT INTO PROMOCION VALUES (3, 'DISCO1PROC1', '72', '" & Now.AddDays(-1).ToString("yyyy-MM-dd HH:mm:ss") & "', '');" &
@@ -133,7 +133,7 @@ Public Class CodPromocionesTests
     End Sub
 
     <Fact>
-    Public Sub P3_TrasNoventaDiasOfreceLaActualizacionTresDiasYVuelveACero()
+    Public Sub TrasNoventaDiasOfreceLaActualizacionTresDiasYVuelveACero()
         Dim cn = Abrir("INSERT INTO EstadisticasMayoristas VALUES (90, 90, '" & Now.ToString("yyyyMMdd") & "', 0, 2);")
         Dim act As New ComprobarActualizacion(cn, "DISCO1", "PROC1")
         Assert.True(act.EsDiaDeActualizacion())
@@ -148,7 +148,7 @@ Public Class CodPromocionesTests
     End Sub
 
     <Fact>
-    Public Sub P3_LaCuentaDeDiasAvanzaDesdeElDiaGuardado()
+    Public Sub LaCuentaDeDiasAvanzaDesdeElDiaGuardado()
         Dim cn = Abrir()
         Dim act As New ComprobarActualizacion(cn, "DISCO1", "PROC1")
         Assert.False(act.EsDiaDeActualizacion())
@@ -169,7 +169,7 @@ Public Class CodPromocionesTests
     End Sub
 
     <Fact>
-    Public Sub P4_ElDialogoTomaLosColoresDelEsquemaYElTamañoPedido()
+    Public Sub ElDialogoTomaLosColoresDelEsquemaYElTamañoPedido()
         Dim cn = Abrir("INSERT INTO un_usuario (idUsuario1, orden, clave) VALUES (1, '10-20-30', '40-50-60');")
         Dim d = LeerDialogo(Sub() Call New ComprobarActualizacion(cn, "DISCO1", "PROC1").MostrarActualizcion(New Point(10, 10), New Size(251, 106)),
                             "PromoPanel", "cmdSalir")
@@ -182,7 +182,7 @@ Public Class CodPromocionesTests
     ' pic_Logo, en el formulario o dentro de un panel, carga el logo del cliente (Imagen_Cliente.imagen, en StartupPath\data).
     ' Se mira el fichero que pide (ImageLocation): el GDI+ de Mono no abre la ruta con "\" del código.
     <Fact>
-    Public Sub P4_ElLogoDelClienteSeCargaEnElFormularioYEnUnPanel()
+    Public Sub ElLogoDelClienteSeCargaEnElFormularioYEnUnPanel()
         Dim nombre As String = Guid.NewGuid().ToString("N") & ".png"
         Dim carpeta As String = Path.Combine(Application.StartupPath, "data")
         Dim carpetaNueva As Boolean = Not Directory.Exists(carpeta)
@@ -212,7 +212,7 @@ Public Class CodPromocionesTests
     End Sub
 
     <Fact>
-    Public Sub P4_AumentarIndicecolGuardaElSiguienteEsquemaDelTerminal()
+    Public Sub AumentarIndicecolGuardaElSiguienteEsquemaDelTerminal()
         Dim cn = Abrir("INSERT INTO un_usuario (nombreusu, idUsuario1) VALUES ('DISCO1PROC1', 1);" &
                        "INSERT INTO un_usuario (nombreusu, idUsuario1) VALUES ('OTRO', 2);")
         Call New ColorearNet(cn, "DISCO1", "PROC1", "Prueba").AumentarIndicecol()
@@ -223,7 +223,7 @@ Public Class CodPromocionesTests
     ' Update_BD_Local con incidencia anota el valor anterior y el nuevo del campo pedido, también si es el último de la lista,
     ' y nada si el valor no cambia (un decimal escrito con coma en una cultura de coma decimal).
     <Fact>
-    Public Sub P4_LaIncidenciaAnotaSoloLosCambiosRealesDelCampo()
+    Public Sub LaIncidenciaAnotaSoloLosCambiosRealesDelCampo()
         Dim cn = Abrir("INSERT INTO PROMOCIONES (disco_num, estado_promo_ok, tipo_promo, descuento_promo) VALUES ('DISCO1PROC1', 'viejo', 1, 2.5);")
         Dim bd As New ConexionNet(cn)
         bd.Update_BD_Local("PROMOCIONES", "tipo_promo[+]3;estado_promo_ok[+]nuevo;", "", False, "disco_num = 'DISCO1PROC1'", True, "5", "estado_promo_ok;;")
@@ -242,7 +242,7 @@ Public Class CodPromocionesTests
 
     ' Con migración, la sentencia se añade al fichero de traza junto a CodPromociones.dll (sem_17.sql).
     <Fact>
-    Public Sub P4_ConMigracionLaSentenciaQuedaEnElFicheroDeTraza()
+    Public Sub ConMigracionLaSentenciaQuedaEnElFicheroDeTraza()
         Dim traza As String = Path.Combine(Path.GetDirectoryName(GetType(ConexionNet).Assembly.Location), "sem_17.sql")
         File.Delete(traza)
         Try
@@ -257,7 +257,7 @@ Public Class CodPromocionesTests
 
     ' Una sentencia que la base rechaza se avisa (MsgBox), en Access y en PostgreSQL, en vez de devolver vacío sin más.
     <Fact>
-    Public Sub P4_UnaSentenciaQueFallaSeAvisa()
+    Public Sub UnaSentenciaQueFallaSeAvisa()
         Dim bd As New ConexionNet(Abrir())
         Assert.Single(CerrandoAvisos(Sub() bd.ConsultaBD("SELECT * FROM no_existe")))
         Assert.Single(CerrandoAvisos(Sub() bd.ConsultaBD_DataTable("SELECT * FROM no_existe")))
