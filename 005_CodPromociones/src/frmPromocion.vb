@@ -229,7 +229,7 @@ Public Class frmPromocion
     ''' tmrEspera starts enabled at 20000 ms, so the close animation begins after 20 seconds even
     ''' without a click.
     ''' </summary>
-    Private Sub btnpromocion_Click(sender As Object, e As EventArgs) Handles tmrEspera.Tick
+    Private Sub tmrEspera_Tick(sender As Object, e As EventArgs) Handles tmrEspera.Tick
         cmdSalir_Click(sender, Nothing)
 
     End Sub
