@@ -1,7 +1,7 @@
 Public Class frmPromocion
 
     Dim conBD As ConexionNet
-    Dim nom_bd As String
+    Dim cod_disco As String
     Dim procS As String
     Dim tmr_Hora As Long = 0
 
@@ -28,7 +28,7 @@ Public Class frmPromocion
         conBD = New ConexionNet(conex)
         objTam = _tam
         promo = _promo
-        nom_bd = disco
+        cod_disco = disco
         procS = proc
         objColor = New ColorearNet(conex, disco, proc, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & " - " & Me.GetType.ToString())
         objColor.ColorearFormulario(Me)
@@ -55,7 +55,7 @@ Public Class frmPromocion
         Dim datareader As DataTableReader
         Dim sql As String
 
-        sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =-1 AND turno_codigo = '" & nom_bd & procS & "'"
+        sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =-1 AND turno_codigo = '" & cod_disco & procS & "'"
         datareader = conBD.ConsultaBD_DataTableReader(sql)
         ' Only the first matching row is read. With no row, promocion_activa stays False and the
         ' countdown never starts.
@@ -111,7 +111,7 @@ Public Class frmPromocion
                 End If
 
             Else
-                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =2 AND turno_codigo = '" & nom_bd & procS & "'"
+                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =2 AND turno_codigo = '" & cod_disco & procS & "'"
                 datareader = conBD.ConsultaBD_DataTableReader(sql)
                 If datareader.Read() Then
                     dias_dif = DateDiff(DateInterval.Day, datareader.Item("PRM_Fecha_Creacion"), DateTime.Now)
@@ -119,7 +119,7 @@ Public Class frmPromocion
                 datareader.Close()
 
                 'Busco Promoción Pasados los 72 Horas
-                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =3 AND turno_codigo = '" & nom_bd & procS & "'"
+                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =3 AND turno_codigo = '" & cod_disco & procS & "'"
                 datareader = conBD.ConsultaBD_DataTableReader(sql)
                 If datareader.Read() Then
                     fec_encuentra = datareader.Item("PRM_Fecha_Creacion")
@@ -135,7 +135,7 @@ Public Class frmPromocion
                 ' The window stays open while fewer than tmr_Hora whole hours have passed since
                 ' FechaHora.
                 If horas < tmr_Hora Then
-                    sql = "SELECT * FROM USUARIO WHERE USR_Codigo = (SELECT MAX(USR_Codigo) FROM USUARIO) AND turno_codigo = '" & nom_bd & procS & "'"
+                    sql = "SELECT * FROM USUARIO WHERE USR_Codigo = (SELECT MAX(USR_Codigo) FROM USUARIO) AND turno_codigo = '" & cod_disco & procS & "'"
                     datareader = conBD.ConsultaBD_DataTableReader(sql)
 
                     If datareader.Read Then
@@ -205,10 +205,10 @@ Public Class frmPromocion
     End Sub
 
     Friend Sub MarkPromoShown(ByVal val As Long)
-        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
+        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & cod_disco & procS & "'", False, "", "", "", -1)
     End Sub
     Friend Sub MarkPromoPurchased(ByVal val As Long)
-        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
+        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & cod_disco & procS & "'", False, "", "", "", -1)
     End Sub
 
     Private Sub frmPromocion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
