@@ -3,7 +3,7 @@ Public Class frmPromocion
     Dim conBD As ConexionNet
     Dim cod_disco As String
     Dim procS As String
-    Dim tmr_Hora As Long = 0
+    Dim horas_promo As Long = 0
 
     Dim fecha_promo As Date
     Dim altura As Integer
@@ -81,7 +81,7 @@ Public Class frmPromocion
             Dim FechaHora As Date = New DateTime(fecha_creacion.Year, fecha_creacion.Month, fecha_creacion.Day, 10, 0, 0)
             'Busco Promoción Primero 72 Horas
             If tipo_promo = "SINSOLICITUD" Then
-                tmr_Hora = 72
+                horas_promo = 72
 
                 Dim dias As Integer = 0
                 ' DateDiff by Day counts calendar-date boundaries crossed, not whole 24-hour
@@ -123,7 +123,7 @@ Public Class frmPromocion
                 datareader = conBD.ConsultaBD_DataTableReader(sql)
                 If datareader.Read() Then
                     fec_encuentra = datareader.Item("PRM_Fecha_Creacion")
-                    tmr_Hora = datareader.Item("PRM_Tipo")
+                    horas_promo = datareader.Item("PRM_Tipo")
                 End If
                 datareader.Close()
             End If
@@ -132,9 +132,9 @@ Public Class frmPromocion
             If dias_dif > 0 And FechaHora <= Date.Now Then
                 Dim horas As Integer = 0
                 horas = DateDiff(DateInterval.Hour, FechaHora, DateTime.Now)
-                ' The window stays open while fewer than tmr_Hora whole hours have passed since
+                ' The window stays open while fewer than horas_promo whole hours have passed since
                 ' FechaHora.
-                If horas < tmr_Hora Then
+                If horas < horas_promo Then
                     sql = "SELECT * FROM USUARIO WHERE USR_Codigo = (SELECT MAX(USR_Codigo) FROM USUARIO) AND turno_codigo = '" & cod_disco & procS & "'"
                     datareader = conBD.ConsultaBD_DataTableReader(sql)
 
@@ -152,7 +152,7 @@ Public Class frmPromocion
                     lblDescuento.Tag = descuento
                     Label13.Text = "Válido hasta: " & val
                     fecha_promo = FechaHora
-                    UpdateCountdown(fecha_promo, tmr_Hora, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
+                    UpdateCountdown(fecha_promo, horas_promo, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
                     ' Each tick recomputes from the clock, so timer drift does not add up.
                     tmr_Promo_1.Enabled = True
                 End If
@@ -164,7 +164,7 @@ Public Class frmPromocion
 
 
     Private Sub tmr_Promo_1_Tick(sender As Object, e As EventArgs) Handles tmr_Promo_1.Tick
-        UpdateCountdown(fecha_promo, tmr_Hora, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
+        UpdateCountdown(fecha_promo, horas_promo, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
     End Sub
 
     Friend Sub UpdateCountdown(ByVal fechaInicio As Date, ByVal horasPromo As Long, ByVal lblTiempo As Label, ByVal panelPromo As Panel, ByVal tmrPromo As Timer)
