@@ -22,9 +22,9 @@ Public Class ComprobarPromocion
   Private _procAzure As String
 
   '
-  ' Variable con el tipo de promocion
+  ' Variable con las horas límite de la promoción
   '
-  Private _tipoPromo As Int64 = 0
+  Private _horasLimite As Int64 = 0
 
   '
   ' Variable con el codigo de la promoción
@@ -253,7 +253,7 @@ Public Class ComprobarPromocion
       CDataR = _ConexionAPP.ConsultaBD_DataTableReader(consulta)
       If CDataR.Read Then
         _fin_promo = CDataR.Item("fin_promo")
-        _tipoPromo = CDataR.Item("horas_limite")
+        _horasLimite = CDataR.Item("horas_limite")
       End If
       CDataR.Close()
 
@@ -270,7 +270,7 @@ Public Class ComprobarPromocion
         '
         ' No hemos sobrepasado el nº de horas límite
         '
-        If dif_horas < _tipoPromo Then
+        If dif_horas < _horasLimite Then
           HayPromocionActiva = True
         End If
 
