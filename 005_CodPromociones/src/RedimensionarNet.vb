@@ -181,20 +181,20 @@ Public Class RedimensionarNet
 
     Public Sub ReducirResolucion(form As Control)
         Dim altoactual, anchoactual As Integer
-        altoactual = form.Width
-        anchoactual = form.Height
+        anchoactual = form.Width
+        altoactual = form.Height
 
         Dim ancho, alto As Integer
         ' At minimum size in either dimension, the form goes to the screen's working area.
         ' Otherwise it goes to its minimum size.
-        If altoactual = form.MinimumSize.Width Or anchoactual = form.MinimumSize.Height Then
+        If anchoactual = form.MinimumSize.Width Or altoactual = form.MinimumSize.Height Then
             ancho = Screen.PrimaryScreen.WorkingArea.Width
             alto = Screen.PrimaryScreen.WorkingArea.Height
         Else
             If ancho < form.MinimumSize.Width Then ancho = form.MinimumSize.Width
             If alto < form.MinimumSize.Height Then alto = form.MinimumSize.Height
         End If
-        CambiarTamaño(form, altoactual, anchoactual, ancho, alto, True)
+        CambiarTamaño(form, anchoactual, altoactual, ancho, alto, True)
 
     End Sub
 
