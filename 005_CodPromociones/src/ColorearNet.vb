@@ -284,9 +284,8 @@ Public Class ColorearNet
         Dim sSql As String
         Dim cmdIndi As New OleDbCommand
         Dim drIndi As DataTableReader = Nothing
-        Dim val As Integer = 1
         'Grupo por Columnas
-        Return val
+        Return 1
     End Function
     'Procedimiento que carga los colores desde la BD
     Private Sub CargarColores(ByVal Indi As Integer)

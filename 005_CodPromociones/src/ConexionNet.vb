@@ -122,7 +122,7 @@ Public Class ConexionNet
         Try
             Command = New OleDbDataAdapter(consulta, _conexion)
             dt = New DataTable
-            Dim Filas As Integer = Command.Fill(dt)
+            Command.Fill(dt)
             reader = dt.CreateDataReader
         Catch ex As OleDbException
             MsgBox("CONSULTA : " & consulta & vbCrLf + ex.ToString + vbCrLf + ". Error SQL: " & ex.ErrorCode, MsgBoxStyle.Information, "Error consulta")
@@ -146,7 +146,7 @@ Public Class ConexionNet
         Try
             Command = New OleDbDataAdapter(consulta, _conexion)
             dt = New DataTable
-            Dim Filas As Integer = Command.Fill(dt)
+            Command.Fill(dt)
 
         Catch ex As OleDbException
             MsgBox(ex.ToString())
@@ -342,7 +342,7 @@ Public Class ConexionNet
             consulta = "DELETE FROM " + Tabla + " where " + condicion
         End If
 
-        Dim res As Integer = GrabacionBD(consulta)
+        GrabacionBD(consulta)
         If (Migracion) Then
             Migracion_Datos_ContrasenaFichero(consulta, tienda)
         End If
@@ -424,7 +424,7 @@ Public Class ConexionNet
         Dim adaptador As OleDbDataAdapter
         adaptador = New OleDbDataAdapter("SELECT * FROM " + tabla, _conexion)
         tiendas.Reset()
-        Dim t1 As Integer = adaptador.Fill(tiendas, "COMPRAS_CABECERA")
+        adaptador.Fill(tiendas, "COMPRAS_CABECERA")
 
         For i As Integer = 0 To UBound(campos) - 1
             If campos(i) <> "" Then
@@ -557,7 +557,7 @@ Public Class ConexionNet
 
             Ssql = "insert into incidencias_secundaria values ('" & Date.Now.ToShortDateString & "','" & Date.Now.ToShortTimeString & "', " & codigoIncidencia & " ,'" & _
                                        Tabla & "','" & Replace(condicion, "'", "[sem]") & "','','','" & textolibreincidencia & "'," & codEmpleado_Autor & ")"
-            Dim resultado As Integer = GrabacionBD(Ssql)
+            GrabacionBD(Ssql)
 
         Else
             campo1 = Split(DetalleModificacion, ";")(0)
@@ -570,7 +570,7 @@ Public Class ConexionNet
                                            Tabla & "','" & Replace(condicion, "'", "[sem]") & "','" & campo1 & " : " & valorAntiguo1 & " : " & valorNuevo1 & "','" & _
                                            campo2 & " : " & valorAntiguo2 & " : " & valorNuevo2 & "','" & campo3 & " : " & valorAntiguo3 & " : " & valorNuevo3 & " : " & _
                                            textolibreincidencia & "'," & codEmpleado_Autor & ")"
-                Dim resultado As Integer = GrabacionBD(Ssql)
+                GrabacionBD(Ssql)
 
             End If
 

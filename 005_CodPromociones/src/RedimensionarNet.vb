@@ -150,7 +150,7 @@ Public Class RedimensionarNet
             consulta = "UPDATE " & disconombre & Procesosnombre & " SET [Resolución_Ancho] = " & ancho & ", [Resolución_Alto] = " & alto & " WHERE [CodCia] = 1 ;"
 
             cmd = New OleDbCommand(consulta, Conexion)
-            Dim i As Integer = cmd.ExecuteNonQuery
+            cmd.ExecuteNonQuery()
         Catch ex As Exception
         End Try
 
@@ -165,7 +165,7 @@ Public Class RedimensionarNet
             consulta = "SELECT * FROM " & disconombre & Procesosnombre & " WHERE [CodCia] = 1 ;"
             Dim da As OleDbDataAdapter = New OleDbDataAdapter(consulta, Conexion)
             Dim dt As DataTable = New DataTable
-            Dim i As Integer = da.Fill(dt)
+            da.Fill(dt)
             dr = dt.CreateDataReader
             If dr.Read Then
                 ' An empty column falls back to the primary screen's working area. If there is no
@@ -202,13 +202,11 @@ Public Class RedimensionarNet
         ' The video is used only if the connectivity check succeeds. Otherwise an existing local
         ' help file is opened.
         If urlVideo.Length > 0 AndAlso ExisteConexionInternet() Then
-            Dim MyProcess As Process
-            MyProcess = Process.Start(urlVideo)
+            Process.Start(urlVideo)
         ElseIf AyudaHtml.Length > 0 AndAlso File.Exists(AyudaHtml) Then
-            Dim MyProcess As Process
-            MyProcess = Process.Start(AyudaHtml)
+            Process.Start(AyudaHtml)
         Else
-            Dim result As MsgBoxResult = MsgBox("No se ha encontrado la ayuda", MsgBoxStyle.Information, "Ayuda")
+            MsgBox("No se ha encontrado la ayuda", MsgBoxStyle.Information, "Ayuda")
         End If
     End Sub
 
