@@ -1,9 +1,9 @@
 Public Class frmPromocion
 
     Dim conBD As ConexionNet
-    Dim nom_bd As String
+    Dim cod_disco As String
     Dim procS As String
-    Dim tmr_Hora As Long = 0
+    Dim horas_promo As Long = 0
 
     Dim fecha_promo As Date
     Dim altura As Integer
@@ -28,7 +28,7 @@ Public Class frmPromocion
         conBD = New ConexionNet(conex)
         objTam = _tam
         promo = _promo
-        nom_bd = disco
+        cod_disco = disco
         procS = proc
         objColor = New ColorearNet(conex, disco, proc, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & " - " & Me.GetType.ToString())
         objColor.ColorearFormulario(Me)
@@ -55,7 +55,7 @@ Public Class frmPromocion
         Dim datareader As DataTableReader
         Dim sql As String
 
-        sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =-1 AND turno_codigo = '" & nom_bd & procS & "'"
+        sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =-1 AND turno_codigo = '" & cod_disco & procS & "'"
         datareader = conBD.ConsultaBD_DataTableReader(sql)
         ' Only the first matching row is read. With no row, promocion_activa stays False and the
         ' countdown never starts.
@@ -81,7 +81,7 @@ Public Class frmPromocion
             Dim FechaHora As Date = New DateTime(fecha_creacion.Year, fecha_creacion.Month, fecha_creacion.Day, 10, 0, 0)
             'Busco Promoción Primero 72 Horas
             If tipo_promo = "SINSOLICITUD" Then
-                tmr_Hora = 72
+                horas_promo = 72
 
                 Dim dias As Integer = 0
                 ' DateDiff by Day counts calendar-date boundaries crossed, not whole 24-hour
@@ -111,7 +111,7 @@ Public Class frmPromocion
                 End If
 
             Else
-                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =2 AND turno_codigo = '" & nom_bd & procS & "'"
+                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =2 AND turno_codigo = '" & cod_disco & procS & "'"
                 datareader = conBD.ConsultaBD_DataTableReader(sql)
                 If datareader.Read() Then
                     dias_dif = DateDiff(DateInterval.Day, datareader.Item("PRM_Fecha_Creacion"), DateTime.Now)
@@ -119,11 +119,11 @@ Public Class frmPromocion
                 datareader.Close()
 
                 'Busco Promoción Pasados los 72 Horas
-                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =3 AND turno_codigo = '" & nom_bd & procS & "'"
+                sql = "SELECT * FROM PROMOCION WHERE PRM_Estado =3 AND turno_codigo = '" & cod_disco & procS & "'"
                 datareader = conBD.ConsultaBD_DataTableReader(sql)
                 If datareader.Read() Then
                     fec_encuentra = datareader.Item("PRM_Fecha_Creacion")
-                    tmr_Hora = datareader.Item("PRM_Tipo")
+                    horas_promo = datareader.Item("PRM_Tipo")
                 End If
                 datareader.Close()
             End If
@@ -132,10 +132,10 @@ Public Class frmPromocion
             If dias_dif > 0 And FechaHora <= Date.Now Then
                 Dim horas As Integer = 0
                 horas = DateDiff(DateInterval.Hour, FechaHora, DateTime.Now)
-                ' The window stays open while fewer than tmr_Hora whole hours have passed since
+                ' The window stays open while fewer than horas_promo whole hours have passed since
                 ' FechaHora.
-                If horas < tmr_Hora Then
-                    sql = "SELECT * FROM USUARIO WHERE USR_Codigo = (SELECT MAX(USR_Codigo) FROM USUARIO) AND turno_codigo = '" & nom_bd & procS & "'"
+                If horas < horas_promo Then
+                    sql = "SELECT * FROM USUARIO WHERE USR_Codigo = (SELECT MAX(USR_Codigo) FROM USUARIO) AND turno_codigo = '" & cod_disco & procS & "'"
                     datareader = conBD.ConsultaBD_DataTableReader(sql)
 
                     If datareader.Read Then
@@ -152,7 +152,7 @@ Public Class frmPromocion
                     lblDescuento.Tag = descuento
                     Label13.Text = "Válido hasta: " & val
                     fecha_promo = FechaHora
-                    UpdateCountdown(fecha_promo, tmr_Hora, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
+                    UpdateCountdown(fecha_promo, horas_promo, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
                     ' Each tick recomputes from the clock, so timer drift does not add up.
                     tmr_Promo_1.Enabled = True
                 End If
@@ -164,7 +164,7 @@ Public Class frmPromocion
 
 
     Private Sub tmr_Promo_1_Tick(sender As Object, e As EventArgs) Handles tmr_Promo_1.Tick
-        UpdateCountdown(fecha_promo, tmr_Hora, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
+        UpdateCountdown(fecha_promo, horas_promo, Me.lblHoras, Me.PromoPanel, Me.tmr_Promo_1)
     End Sub
 
     Friend Sub UpdateCountdown(ByVal fechaInicio As Date, ByVal horasPromo As Long, ByVal lblTiempo As Label, ByVal panelPromo As Panel, ByVal tmrPromo As Timer)
@@ -205,10 +205,10 @@ Public Class frmPromocion
     End Sub
 
     Friend Sub MarkPromoShown(ByVal val As Long)
-        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
+        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & cod_disco & procS & "'", False, "", "", "", -1)
     End Sub
     Friend Sub MarkPromoPurchased(ByVal val As Long)
-        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & nom_bd & procS & "'", False, "", "", "", -1)
+        conBD.Update_BD_Local("USUARIO", "USR_ESTADO[+]1;", "", False, "USR_Codigo = " & CStr(val) & " AND turno_codigo = '" & cod_disco & procS & "'", False, "", "", "", -1)
     End Sub
 
     Private Sub frmPromocion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -229,7 +229,7 @@ Public Class frmPromocion
     ''' tmrEspera starts enabled at 20000 ms, so the close animation begins after 20 seconds even
     ''' without a click.
     ''' </summary>
-    Private Sub btnpromocion_Click(sender As Object, e As EventArgs) Handles tmrEspera.Tick
+    Private Sub tmrEspera_Tick(sender As Object, e As EventArgs) Handles tmrEspera.Tick
         cmdSalir_Click(sender, Nothing)
 
     End Sub
