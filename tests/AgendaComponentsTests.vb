@@ -32,7 +32,7 @@ Public Class AgendaComponentsTests
         Return CType(padre.Controls.Find(nombre, True).First(), T)
     End Function
 
-    ' A9b / A5: el aviso por correo queda en la bandeja con el remitente del proveedor
+    ' El aviso por correo queda en la bandeja con el remitente del proveedor
     <Fact>
     Public Sub CorreoQuedaEnLaBandejaConElRemitenteDelProveedor()
         Dim carpeta = Bandeja()
@@ -57,7 +57,7 @@ Public Class AgendaComponentsTests
         Assert.False(Directory.Exists(carpeta) AndAlso Directory.GetFiles(carpeta).Any())
     End Sub
 
-    ' A3: alta de cliente desde la cita; el nombre es obligatorio
+    ' Alta de cliente desde la cita; el nombre es obligatorio
     <Fact>
     Public Sub AltaDeClienteGrabaYDevuelveSuId()
         Dim cn = Conectar()
@@ -78,7 +78,7 @@ Public Class AgendaComponentsTests
         Assert.Equal({"Eva", "622000111", "3"}, {fila("Nombre"), fila("Telefono"), fila("num_cliente").ToString})
     End Sub
 
-    ' A8: la ficha del cliente pedido se modifica, y Nuevo da de alta otro
+    ' La ficha del cliente pedido se modifica, y Nuevo da de alta otro
     <Fact>
     Public Sub FichaDeClienteModificaYDaDeAlta()
         Dim cn = Conectar()
@@ -96,7 +96,7 @@ Public Class AgendaComponentsTests
         Assert.Equal({"3", "Eva"}, {tabla.Rows(2)("id").ToString, tabla.Rows(2)("Nombre")})
     End Sub
 
-    ' A5 / A9b: WhatsApp y SMS al teléfono del cliente de la cita, a la bandeja de salida
+    ' WhatsApp y SMS al teléfono del cliente de la cita, a la bandeja de salida
     <Fact>
     Public Sub MensajesAlTelefonoDelClienteDeLaCita()
         Dim carpeta = Bandeja()
@@ -118,7 +118,7 @@ Public Class AgendaComponentsTests
         Assert.EndsWith("Cita mañana", texto)
     End Sub
 
-    ' A6: citas perdidas (pasadas y sin aceptar) y pendientes (desde ahora) entre dos fechas; las anuladas no salen
+    ' Citas perdidas (pasadas y sin aceptar) y pendientes (desde ahora) entre dos fechas; las anuladas no salen
     <Fact>
     Public Sub ListadoDeCitasPerdidasYPendientes()
         Dim ayer = Date.Today.AddDays(-1).ToString("yyyy-MM-dd")
@@ -141,7 +141,7 @@ Public Class AgendaComponentsTests
         Return filas
     End Function
 
-    ' A10: el ticket de una cita, exportado como texto: proveedor, número y el texto de la cita
+    ' El ticket de una cita, exportado como texto: proveedor, número y el texto de la cita
     <Fact>
     Public Sub TicketDeCitaExportado()
         Dim carpeta = Bandeja()

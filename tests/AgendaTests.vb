@@ -70,7 +70,7 @@ Public Class AgendaTests
         Return f
     End Function
 
-    ' A9b: la cita con motivo queda en H_CITA (con un color) y el aviso por correo en la bandeja
+    ' La cita con motivo queda en H_CITA (con un color) y el aviso por correo en la bandeja
     <Fact>
     Public Sub CitaConMotivoSeGuardaYAvisaPorCorreo()
         Dim bandeja = CarpetaPropia("OUTBOX_DIR")
@@ -117,7 +117,7 @@ Public Class AgendaTests
         Assert.Equal(0, New Utilidades.ConexionBD(cn).ConsultaBD_DataTable("SELECT * FROM H_CITA").Rows.Count)
     End Sub
 
-    ' A12: vincular un correo (también de dominio de país, .es) crea la cuenta, muestra el QR y guarda la
+    ' Vincular un correo (también de dominio de país, .es) crea la cuenta, muestra el QR y guarda la
     ' sesión en el almacén, en agenda.bd y en Conectados de conexiones_smartphones.bd, con la fecha del QR
     <Fact>
     Public Sub VincularMovilConUnCorreo()
@@ -215,7 +215,7 @@ Public Class AgendaTests
         Assert.Equal(DialogResult.No, programar.DialogResult)
     End Sub
 
-    ' A13: frmGrafico_Nube muestra en el visor las filas que recibe
+    ' frmGrafico_Nube muestra en el visor las filas que recibe
     <Fact>
     Public Sub GraficoMuestraLasFilasRecibidas()
         Dim f As New Agenda.frmGrafico_Nube()
