@@ -18,7 +18,7 @@ Partial Public Class frmConexionAndroid
             MsgBox("Email incorrecto", vbExclamation, "Atención")
             txtEmail.Focus()
         Else
-            If ValidateConnectionCode(txtEmail.Text) = False Then
+            If ComprobarEmail(txtEmail.Text) = False Then
                 txtEmail.Focus()
             Else
 
@@ -60,18 +60,18 @@ Partial Public Class frmConexionAndroid
                     ' only tells the user to scan the code.
                     Select Case r.Status
                         Case "CREADO"
-                            StartSessionAsync()
+                            IniciarSesion()
                         Case "CUENTA_EXISTENTE"
                             Dim result = MessageBox.Show(r.Message, "Atencion", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                            If result = DialogResult.Yes Then StartSessionAsync()
+                            If result = DialogResult.Yes Then IniciarSesion()
                         Case Else
-                            Dim resultt = MessageBox.Show("La cuenta ya está registrada en nuestra base de datos de Firebase." & vbCrLf &
+                            MessageBox.Show("La cuenta ya está registrada en nuestra base de datos de Firebase." & vbCrLf &
                                                        "Escanee el código QR con su dispositivo Android para asociarlo con la cuenta de Firebase.",
                                                        "Atencion", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Select
 
                 Catch ex As Exception
-                    Dim resulttt = MessageBox.Show(ex.Message, "Atencion", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(ex.Message, "Atencion", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 Finally
                     ' Runs on success and on any exception, so the button never stays disabled.
@@ -128,16 +128,16 @@ Partial Public Class frmConexionAndroid
         ' Only the Email write's result decides whether the local records are written.
         If _saved = True Then
             Dim _today As Date = Date.Now.Date
-            Dim _operationName As String = "agenda.bd"
+            Dim _databaseFile As String = "agenda.bd"
             Dim _queryText As String
 
             ' Doubling single quotes keeps an apostrophe from ending the SQL literal. "insert or
             ' ignore" skips a row that would break a uniqueness constraint, so repeating the link
             ' adds no duplicate.
             _queryText = "insert or ignore into Administradores (id_UUID,Enviar_SMS) values ('" & Replace(txtIdUsuario.Text, "'", "''") & "',0)"
-            GrabacionBD(_queryText, _operationName)
+            GrabacionBD(_queryText, _databaseFile)
 
-            _operationName = "conexiones_smartphones.bd"
+            _databaseFile = "conexiones_smartphones.bd"
 
             ' The table is created on first run and reused after. With the primary key and "insert
             ' or ignore", a second link for the same administrator keeps the first row.
@@ -160,9 +160,9 @@ Partial Public Class frmConexionAndroid
                                                 "'" & _today.ToShortDateString & "'," &
                                                 "' ')"
 
-            Delete_BD_Local("Administradores", "", True, "", _operationName)
+            Delete_BD_Local("Administradores", "", True, "", _databaseFile)
 
-            GrabacionBD(_queryText, _operationName)
+            GrabacionBD(_queryText, _databaseFile)
 
             CargarFechaInicio()
 
@@ -190,7 +190,7 @@ Partial Public Class frmConexionAndroid
     ''' <summary>
     ''' Inicia la sesión del móvil con la cuenta creada: la guarda en el almacén y en las bases locales.
     ''' </summary>
-    Private Sub StartSessionAsync()
+    Private Sub IniciarSesion()
         guardarNombre()
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class frmConexionAndroid
 
 #Region "Variables"
     Dim _connectionKey As String
-    Shared _lastState As frmConexionAndroid
+    Shared _instancia As frmConexionAndroid
 #End Region
     ''' <summary>
     ''' Maps the account address to its access code. Unlisted addresses get the default code with
@@ -96,7 +96,7 @@ Partial Public Class frmConexionAndroid
     ''' Clears the shared reference so it does not keep pointing at this form after it closes.
     ''' </summary>
     Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        _lastState = Nothing
+        _instancia = Nothing
     End Sub
 
 
@@ -105,7 +105,7 @@ Partial Public Class frmConexionAndroid
         InternetExplorer = Process.Start("https://repositorio.example/proyecto-agenda.git")
     End Sub
 
-    Private Sub OpenSecondLink(sender As Object, e As EventArgs) Handles Label3.Click
+    Private Sub OpenWhatsAppLink(sender As Object, e As EventArgs) Handles Label3.Click
         Dim InternetExplorer As Process
         InternetExplorer = Process.Start("https://web.whatsapp.com/send/?phone=+34600000000&text&type=phone_number&app_absent=0")
     End Sub
@@ -118,7 +118,7 @@ Partial Public Class frmConexionAndroid
     ''' Requires a non-null string. On failure it also shows an error box before returning False, so
     ''' callers need not show their own.
     ''' </summary>
-    Private Function ValidateConnectionCode(ByVal correo As String) As Boolean
+    Private Function ComprobarEmail(ByVal correo As String) As Boolean
         Dim retval As Boolean = False
         If (correo.Length > 4) Then
             If (correo.Contains("@")) Then
