@@ -122,11 +122,11 @@ Public Class frmMotivo
 
             End If
 
-            Dim capada As Long = gest.LongitudCitaDate(Me.fechaCita)
+            Dim longitud As Long = gest.LongitudCitaDate(Me.fechaCita)
             Dim strOperacion As String = ""
 
             strOperacion = "NumCita=" & numcita & ","
-            strOperacion = strOperacion & "Longitud=" & capada & ","
+            strOperacion = strOperacion & "Longitud=" & longitud & ","
             strOperacion = strOperacion & "_Empleado=" & Me._empleado & ","
             ' The e-mail address is stored inside the Motivo text, after the reason.
             If txtEmail.Text.Length > 0 Then
@@ -184,7 +184,7 @@ Public Class frmMotivo
 
                     ' Loads nombreComercial and the sender addresses used by EnviarCorreo and
                     ' ConformarCorreo.
-                    consultaPlantilla()
+                    consultarProveedor()
 
                     Dim envio As New ServicioCorreos.EnviarCorreo(gest, nombreComercial, "Confirmación cita a día " & Me.fechaCita.ToShortDateString, ConformarCorreo(), mimail, Nothing, "<parametro1>", "<parametro2>")
                     Dim res As Integer = envio.EnviarSendGrid()
@@ -323,7 +323,7 @@ Public Class frmMotivo
 
     End Sub
 
-    Private Sub consultaPlantilla()
+    Private Sub consultarProveedor()
 
         ' Only the first P_PROVEEDOR row is used, and NULL columns become empty strings.
         Dim sql As DataTableReader = gest.ConsultaBD_DataTableReader("SELECT nomComercial, E_Email, E_Email2, E_Email3, E_Contrasenia1, E_Contrasenia2,  E_Contrasenia3 FROM P_PROVEEDOR")
