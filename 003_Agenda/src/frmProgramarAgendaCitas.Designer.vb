@@ -6,7 +6,7 @@ Partial Class frmProgramarAgendaCitas
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me._components = New System.ComponentModel.Container()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmProgramarAgendaCitas))
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
@@ -75,7 +75,7 @@ Partial Class frmProgramarAgendaCitas
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.fr_SeparacionH1 = New System.Windows.Forms.Panel()
-        Me.tmrIdiomas = New System.Windows.Forms.Timer(Me._components)
+        Me.tmrIdiomas = New System.Windows.Forms.Timer(Me.components)
         Me.lblHora = New System.Windows.Forms.Label()
         Me.fr_cabecera.SuspendLayout()
         Me.Frame4.SuspendLayout()

@@ -98,12 +98,12 @@ Partial Public Class frmProgramarAgendaCitas
         _resizer = New Redimensionar(_connection, _diskSerial, _processorId)
         _colorer = New Colorear(_connection, _diskSerial, _processorId, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & "." & Me.GetType().ToString)
         _colorer.ColorearFormulario(Me)
-        _resizer.ObtenerDimensiones(_baseAmount, _discountAmount)
+        _resizer.ObtenerDimensiones(_formWidth, _formHeight)
         ' The form is scaled from the stored values passed in.
-        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, _baseAmount, _discountAmount, EmbeddedDataReader.ReadInt32(14096) <> 0)
+        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, _formWidth, _formHeight, EmbeddedDataReader.ReadInt32(14096) <> 0)
         ' After resizing, these fields hold the form's new size instead of the stored values.
-        _baseAmount = Me.Width
-        _discountAmount = Me.Height
+        _formWidth = Me.Width
+        _formHeight = Me.Height
 
     End Sub
 
@@ -146,12 +146,12 @@ Partial Public Class frmProgramarAgendaCitas
     End Sub
     Private Sub LoadLanguage()
 
-        Dim [Redim] As New ConexionBD(_connection)
+        Dim bd As New ConexionBD(_connection)
 
         _languageCode = StringTable.GetString(418)
 
         Dim dr3 As System.Data.DataTableReader
-        dr3 = [Redim].ConsultaBD_DataTableReader("SELECT * FROM PARAMETROS")
+        dr3 = bd.ConsultaBD_DataTableReader("SELECT * FROM PARAMETROS")
 
         ' Only the first PARAMETROS row is read. With no row, the default code stays.
         If dr3.Read = True Then

@@ -12,7 +12,7 @@ Partial Public Class frmProgramarAgendaCitas
     ''' Importe. Importe is not reset, so the caller's value keeps accumulating. A null Cantidad
     ''' adds 0. For example, rows (3, 10.5) and (7, null) return "3,7" and add 10.5.
     ''' </summary>
-    Private Function BuildAppointmentSummary(idDetalleEntrada As Long, ByRef Importe As Double) As String
+    Private Function BuildEntryTypeList(idDetalleEntrada As Long, ByRef Importe As Double) As String
         Dim consultaEntradas As System.Data.DataTableReader
 
         consultaEntradas = _database.ConsultaBD_DataTableReader("SELECT TipoEntrada_ID,Cantidad FROM DetalleEntradas WHERE Detalle_ID=" & idDetalleEntrada)
@@ -112,7 +112,7 @@ Partial Public Class frmProgramarAgendaCitas
     End Sub
 
 
-    Private Sub HandleServicesLoad(sender As Object, e As EventArgs) Handles cmdAceptar.Click
+    Private Sub HandleAcceptClick(sender As Object, e As EventArgs) Handles cmdAceptar.Click
 
     End Sub
 

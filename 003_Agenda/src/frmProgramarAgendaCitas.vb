@@ -17,8 +17,8 @@ Partial Public Class frmProgramarAgendaCitas
     'variables
     Private _diskSerial As String
     Private _processorId As String
-    Private _baseAmount As Double
-    Private _discountAmount As Double
+    Private _formWidth As Double
+    Private _formHeight As Double
     Private _languageCode As String
     Private _hardwareId As String
     Private _databaseName As String
@@ -39,7 +39,7 @@ Partial Public Class frmProgramarAgendaCitas
     Private Shared _activeInstance As frmProgramarAgendaCitas
 
     'Requerido por el Diseñador de Windows Forms
-    Private _components As System.ComponentModel.IContainer
+    Private components As System.ComponentModel.IContainer
 
     Private _database As Utilidades.ConexionBD
     Private _isLocal As Boolean = EmbeddedData.EmbeddedDataReader.ReadInt32(16448)
