@@ -129,7 +129,7 @@ Partial Public Class frmHorarioEmpleados
                 ' x grows by INTEVALO per employee, so each employee gets a different remainder in
                 ' 0 to 16.
                 Dim resto As Integer = x Mod 17
-                Me.objPanel_Empleado.ColorBoton = GetDayColor(resto)
+                Me.objPanel_Empleado.ColorBoton = GetEmployeeColor(resto)
             End If
 
             Me.objPanel_Empleado.AlineacionTextoLabel = ContentAlignment.TopCenter
@@ -194,28 +194,28 @@ Partial Public Class frmHorarioEmpleados
         Me.mostrarColores = Me.panelEmpleados.ColorActivado
     End Sub
 
-    Private Function GetDayColor(ByVal valor As Object) As Color
+    Private Function GetEmployeeColor(ByVal valor As Object) As Color
         Select Case valor
             Case 0
-                GetDayColor = ColorSettings.ObtenercolorHijo
+                GetEmployeeColor = ColorSettings.ObtenercolorHijo
             Case 1
-                GetDayColor = ColorSettings.ObtenercolorHijo
+                GetEmployeeColor = ColorSettings.ObtenercolorHijo
             Case 2
-                GetDayColor = ColorSettings.ObtenercolorHijo
+                GetEmployeeColor = ColorSettings.ObtenercolorHijo
             Case 3
-                GetDayColor = ColorSettings.ObtenercolorHijo
+                GetEmployeeColor = ColorSettings.ObtenercolorHijo
             Case Else
 
         End Select
     End Function
 
     Private Sub OnEmployeePanelClick(ByVal sender As Object, ByVal e As Object)
-        Dim panel As New PanelTactil.ObjetoPanel
+        Dim panel As PanelTactil.ObjetoPanel
 
         ' The clicked panel arrives as e, and its Valor holds the EmployeeItem built in
         ' LoadEmployeePanels.
         panel = CType(e, PanelTactil.ObjetoPanel)
-        Dim cValor = CType(CType(panel, PanelTactil.ObjetoPanel).Valor, EmployeeItem)
+        Dim cValor = CType(panel.Valor, EmployeeItem)
 
         Me.codEmp = cValor.codEmp
         Me.lblEmpleado.Text = cValor.nombreEmp & " " & cValor.apellidosEmp
