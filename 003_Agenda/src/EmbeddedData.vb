@@ -119,7 +119,7 @@ Namespace Global.EmbeddedData
         End Function
 
         ''' <summary>Nombre del cliente con ese número.</summary>
-        Public Shared Function DamelaRuta(ByVal bd As Utilidades.ConexionBD, ByVal numCliente As Long) As String
+        Public Shared Function DameNombreCliente(ByVal bd As Utilidades.ConexionBD, ByVal numCliente As Long) As String
             Return Valor(bd, "SELECT nombre FROM clientes WHERE num_cliente = ?", numCliente)
         End Function
 

@@ -138,9 +138,9 @@ Public Module FuncionesGenerales
     End Function
 
     ''' <summary>True cuando el empleado trabaja en el tramo (horaInicio-horaFin) del día de la fecha.</summary>
-    Public Function ExisteCliente(ByVal bd As Utilidades.ConexionBD, ByVal fecha As Date, ByVal empleado As Long, ByVal horaInicio As String, ByVal horaFin As String) As Boolean
+    Public Function EmpleadoEnHorario(ByVal bd As Utilidades.ConexionBD, ByVal fecha As Date, ByVal empleado As Long, ByVal horaInicio As String, ByVal horaFin As String) As Boolean
         Dim diaSemana As Integer = fecha.DayOfWeek
-        If diaSemana = 0 Then diaSemana = 7
+        If diaSemana = DayOfWeek.Sunday Then diaSemana = DOMINGO
         Dim existe As Boolean = False
         Dim dr As DataTableReader = Leer(bd, "SELECT HORAINITURNO, HORAFINTURNO FROM HORASEMPLEADOS WHERE IDEMPLEADO = ? AND DIASEMANA = ?", empleado, diaSemana)
         While dr.Read And Not existe
@@ -153,7 +153,7 @@ Public Module FuncionesGenerales
     End Function
 
     ''' <summary>Escribe el fichero de mensajes para los dispositivos (ruta_numDispositivos.txt).</summary>
-    Public Sub strWriting3(ByVal ruta As String, ByVal contenido As String, ByVal numDispositivos As Integer)
+    Public Sub EscribirFicheroMensajes(ByVal ruta As String, ByVal contenido As String, ByVal numDispositivos As Integer)
         Using escritor As New StreamWriter(ruta & "_" & numDispositivos & ".txt", False)
             escritor.Write(contenido)
         End Using

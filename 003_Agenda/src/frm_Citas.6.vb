@@ -70,7 +70,7 @@ Partial Public Class frm_Citas
                         Sub()
                             Threading.Thread.Sleep(i * 200)
                             Try
-                                strWriting3("C:\TALTERIX\COMPON\MENSAJES_OUT\Mensajes_TALTERIX_AVISOS", contenido, numDispositivos)
+                                EscribirFicheroMensajes("C:\TALTERIX\COMPON\MENSAJES_OUT\Mensajes_TALTERIX_AVISOS", contenido, numDispositivos)
                                 resultado = 1
                             Catch
                                 resultado = 0

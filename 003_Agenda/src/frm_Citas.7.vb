@@ -50,7 +50,7 @@ Partial Public Class frm_Citas
             ' EditLookupAppointment later reads the booking number from here.
             fr_Lupa.Tag = citas
             lblNumCitaLupa.Text = dr("num_cita")
-            lblNomCliente.Text = AppointmentQueries.DamelaRuta(_database, dr("num_cliente"))
+            lblNomCliente.Text = AppointmentQueries.DameNombreCliente(_database, dr("num_cliente"))
             Dim FechaHora As Date
             FechaHora = dr("fecha")
             lbl_hora.Text = FechaHora.ToShortTimeString
@@ -177,7 +177,7 @@ Partial Public Class frm_Citas
     End Sub
 
     Private Sub EditNewAppointment()
-        If ExisteCliente(_database, lblFecha.Tag, gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name) Then
+        If EmpleadoEnHorario(_database, lblFecha.Tag, gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name) Then
             Dim Alta As New frm_AltaCita(_mainConnection, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Tag, gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value.ToString)
             Dim dr = Alta.ShowDialog
             If dr = Windows.Forms.DialogResult.OK Then
