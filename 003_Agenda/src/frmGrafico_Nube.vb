@@ -8,7 +8,7 @@ Public Class frmGrafico_Nube
     Public Property Titulo As String
     Public Property Empresa As String
 
-    Private Sub frmListados_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmGrafico_Nube_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Drops the designer's empty source so only tabla feeds the "DatosListados" dataset.
         ReportViewer1.LocalReport.DataSources.Clear()
         Dim FuenteDeDatos2 As New ReportDataSource("DatosListados", tabla)
