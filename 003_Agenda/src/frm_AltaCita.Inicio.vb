@@ -143,11 +143,11 @@ Partial Public Class frm_AltaCita
         ' form keeps its own colours.
         _colorizer = New Colorear(AgendaConnection, CurrentLanguageCode, SelectedTimeText, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & StringTable.GetString(1419) & Me.GetType().ToString())
         _colorizer.ColorearFormulario(Me)
-        Resizer.ObtenerDimensiones(FormWidthRatio, FormHeightRatio)
-        Resizer.CambiarTamaño(Me, Me.Width, Me.Height, FormWidthRatio, FormHeightRatio, EmbeddedDataReader.ReadInt32(16532) <> 0)
-        ' From here on, the ratio fields hold the resized width and height in pixels, not ratios.
-        FormWidthRatio = Me.Width
-        FormHeightRatio = Me.Height
+        Resizer.ObtenerDimensiones(SavedWidth, SavedHeight)
+        Resizer.CambiarTamaño(Me, Me.Width, Me.Height, SavedWidth, SavedHeight, EmbeddedDataReader.ReadInt32(16532) <> 0)
+        ' From here on, the two fields hold the resized width and height in pixels.
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
     End Sub
 
     Public Function obtenerNombreBD() As String

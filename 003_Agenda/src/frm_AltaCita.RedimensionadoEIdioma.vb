@@ -8,8 +8,8 @@ Partial Public Class frm_AltaCita
     ''' ResizeEnd arrives.
     ''' </summary>
     Private Sub RememberSizeOnLoad(sender As Object, e As EventArgs) Handles Me.ResizeBegin
-        FormWidthRatio = Me.Width
-        FormHeightRatio = Me.Height
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
     End Sub
 
     Private Sub ScaleFormOnResize(sender As Object, e As EventArgs) Handles Me.ResizeEnd
@@ -19,14 +19,14 @@ Partial Public Class frm_AltaCita
 
         ' The form is put back to its pre-drag size, so CambiarTamaño gets both the old size and
         ' the target size (AnchoNuevo, AltoNuevo).
-        Me.Width = FormWidthRatio
-        Me.Height = FormHeightRatio
+        Me.Width = SavedWidth
+        Me.Height = SavedHeight
 
-        Resizer.CambiarTamaño(Me, FormWidthRatio, FormHeightRatio, AnchoNuevo, AltoNuevo, True)
+        Resizer.CambiarTamaño(Me, SavedWidth, SavedHeight, AnchoNuevo, AltoNuevo, True)
 
         ' The size that results becomes the baseline for the next resize.
-        FormWidthRatio = Me.Width
-        FormHeightRatio = Me.Height
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
 
     End Sub
 
@@ -38,13 +38,13 @@ Partial Public Class frm_AltaCita
             Dim AnchoNuevo As Double = Me.Width
             Dim AltoNuevo As Double = Me.Height
 
-            Me.Width = FormWidthRatio
-            Me.Height = FormHeightRatio
+            Me.Width = SavedWidth
+            Me.Height = SavedHeight
 
-            Resizer.CambiarTamaño(Me, FormWidthRatio, FormHeightRatio, AnchoNuevo, AltoNuevo, True)
+            Resizer.CambiarTamaño(Me, SavedWidth, SavedHeight, AnchoNuevo, AltoNuevo, True)
 
-            FormWidthRatio = Me.Width
-            FormHeightRatio = Me.Height
+            SavedWidth = Me.Width
+            SavedHeight = Me.Height
 
         End If
 

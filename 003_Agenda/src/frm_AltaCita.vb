@@ -15,8 +15,8 @@ Partial Public Class frm_AltaCita
     'Declaraciones necesarias para los Idiomas
     Private CurrentLanguageCode As String
     Private SelectedTimeText As String
-    Private FormWidthRatio As Double
-    Private FormHeightRatio As Double
+    Private SavedWidth As Double
+    Private SavedHeight As Double
     Private SavedMessage As String
     Private ActiveTheme As String
     Private ActiveStyle As String

@@ -184,13 +184,13 @@ Partial Public Class frm_Citas
 
         _colorizer.ColorearFormulario(Me)
 
-        _resizer.ObtenerDimensiones(DefaultPrice, TotalPrice)
+        _resizer.ObtenerDimensiones(SavedWidth, SavedHeight)
 
-        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, DefaultPrice, TotalPrice, False)
+        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, SavedWidth, SavedHeight, False)
         ' After resizing, both fields hold the form's actual width and height instead of the
         ' stored dimensions.
-        DefaultPrice = Me.Width
-        TotalPrice = Me.Height
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
 
     End Sub
 

@@ -6,8 +6,8 @@ Partial Class frm_Citas
     ''' ones.
     ''' </summary>
     Private Sub SaveSize(sender As Object, e As EventArgs) Handles Me.ResizeBegin
-        DefaultPrice = Me.Width
-        TotalPrice = Me.Height
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
     End Sub
 
     Private Sub ResizeForm(sender As Object, e As EventArgs) Handles Me.ResizeEnd
@@ -15,12 +15,12 @@ Partial Class frm_Citas
         Dim currentHeight As Double = Me.Height
         ' Puts the old size back first, so CambiarTamaño gets the form at its starting size along
         ' with the target size.
-        Me.Width = CInt(DefaultPrice)
-        Me.Height = CInt(TotalPrice)
-        _resizer.CambiarTamaño(Me, DefaultPrice, TotalPrice, currentWidth, currentHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(21504) <> 0)
+        Me.Width = CInt(SavedWidth)
+        Me.Height = CInt(SavedHeight)
+        _resizer.CambiarTamaño(Me, SavedWidth, SavedHeight, currentWidth, currentHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(21504) <> 0)
         ' The resized result becomes the baseline for the next resize.
-        DefaultPrice = Me.Width
-        TotalPrice = Me.Height
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
     End Sub
 
     ''' <summary>
@@ -31,11 +31,11 @@ Partial Class frm_Citas
         If CInt(WindowState) = EmbeddedData.EmbeddedDataReader.ReadInt32(21508) Then
             Dim currentWidth As Double = Me.Width
             Dim currentHeight As Double = Me.Height
-            Me.Width = CInt(DefaultPrice)
-            Me.Height = CInt(TotalPrice)
-            _resizer.CambiarTamaño(Me, DefaultPrice, TotalPrice, currentWidth, currentHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(21512) <> 0)
-            DefaultPrice = Me.Width
-            TotalPrice = Me.Height
+            Me.Width = CInt(SavedWidth)
+            Me.Height = CInt(SavedHeight)
+            _resizer.CambiarTamaño(Me, SavedWidth, SavedHeight, currentWidth, currentHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(21512) <> 0)
+            SavedWidth = Me.Width
+            SavedHeight = Me.Height
         End If
     End Sub
 

@@ -17,8 +17,8 @@ Partial Public Class frm_Citas
     Private _colorizer As Utilidades.Colorear
     Dim _userName As String
     Dim _userPassword As String
-    Dim DefaultPrice As Double
-    Dim TotalPrice As Double
+    Dim SavedWidth As Double
+    Dim SavedHeight As Double
     Dim BasePath As String
     Dim ClientName As String
     Dim ClientCode2 As String

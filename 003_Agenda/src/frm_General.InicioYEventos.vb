@@ -23,10 +23,10 @@ Partial Public Class frm_General
 
         _colorHelper = New Utilidades.Colorear(_connection, _currentUser, _currentRole, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name & "." & Me.GetType.ToString)
         _colorHelper.ColorearFormulario(Me)
-        _resizer.ObtenerDimensiones(_panelWidthRatio, _panelHeightRatio)
-        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, _panelWidthRatio, _panelHeightRatio, False)
-        _panelWidthRatio = Me.Width
-        _panelHeightRatio = Me.Height
+        _resizer.ObtenerDimensiones(_savedWidth, _savedHeight)
+        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, _savedWidth, _savedHeight, False)
+        _savedWidth = Me.Width
+        _savedHeight = Me.Height
 
         If _currentCompany <> "" Then
             _languages = New Utilidades.Idiomas

@@ -3,8 +3,8 @@ Partial Class frm_General
 
     Private Sub RememberSize(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         ' Records the current size as the baseline that later rescaling restores.
-        _panelWidthRatio = Me.Width
-        _panelHeightRatio = Me.Height
+        _savedWidth = Me.Width
+        _savedHeight = Me.Height
     End Sub
 
     Private Sub ScaleFormToSavedSize(sender As Object, e As EventArgs) Handles Me.ResizeEnd
@@ -12,15 +12,15 @@ Partial Class frm_General
         ' resizer needs the old size as well as the new one.
         Dim oldWidth As Double = Me.Width
         Dim oldHeight As Double = Me.Height
-        Me.Width = CInt(_panelWidthRatio)
-        Me.Height = CInt(_panelHeightRatio)
+        Me.Width = CInt(_savedWidth)
+        Me.Height = CInt(_savedHeight)
         ' The saved size is passed as the target and the pre-assignment size as the source, so the
         ' resizer can scale the child controls by the ratio between the two.
-        _resizer.CambiarTamaño(Me, _panelWidthRatio, _panelHeightRatio, oldWidth, oldHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(24200) <> 0)
+        _resizer.CambiarTamaño(Me, _savedWidth, _savedHeight, oldWidth, oldHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(24200) <> 0)
         ' The size is read back rather than copied from the fields, since Windows Forms may clamp
         ' Width and Height to the form's minimum and maximum size.
-        _panelWidthRatio = Me.Width
-        _panelHeightRatio = Me.Height
+        _savedWidth = Me.Width
+        _savedHeight = Me.Height
     End Sub
 
     Private Sub ScaleOnWindowStateChange(sender As Object, e As EventArgs) Handles Me.Resize
@@ -29,11 +29,11 @@ Partial Class frm_General
         If CInt(WindowState) = EmbeddedData.EmbeddedDataReader.ReadInt32(24204) Then
             Dim oldWidth As Double = Me.Width
             Dim oldHeight As Double = Me.Height
-            Me.Width = CInt(_panelWidthRatio)
-            Me.Height = CInt(_panelHeightRatio)
-            _resizer.CambiarTamaño(Me, _panelWidthRatio, _panelHeightRatio, oldWidth, oldHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(24208) <> 0)
-            _panelWidthRatio = Me.Width
-            _panelHeightRatio = Me.Height
+            Me.Width = CInt(_savedWidth)
+            Me.Height = CInt(_savedHeight)
+            _resizer.CambiarTamaño(Me, _savedWidth, _savedHeight, oldWidth, oldHeight, EmbeddedData.EmbeddedDataReader.ReadInt32(24208) <> 0)
+            _savedWidth = Me.Width
+            _savedHeight = Me.Height
         End If
     End Sub
 

@@ -18,8 +18,8 @@ Partial Public Class frm_General
     Private _initialValues As VariablesIniciales
     Private _currentUser As String
     Private _currentRole As String
-    Private _panelWidthRatio As Double
-    Private _panelHeightRatio As Double
+    Private _savedWidth As Double
+    Private _savedHeight As Double
     Private _currentCompany As String
     Private _userName As String
     Private _filterText As String
