@@ -42,16 +42,16 @@ Partial Public Class frm_AltaCita
     Friend WithEvents lblNomEmpleado As System.Windows.Forms.Label
 
     ''' <summary>
-    ''' Order matters. The language code and time text must be filled before lanzarPrincipal and
+    ''' Order matters. The disk and processor names must be filled before lanzarPrincipal and
     ''' LoadLanguageFromDatabase, and AgendaConnection must be set before obtenerNombreBD and
     ''' lanzarPrincipal use it.
     ''' </summary>
     Public Sub New(conexion As OleDbConnection, fecha As Date, hora As Date, empleado As Long, nomEmpleado As String)
-        ObtenerDisco_Procesador(CurrentLanguageCode, SelectedTimeText)
-        ActiveTheme = CurrentLanguageCode & SelectedTimeText
+        ObtenerDisco_Procesador(DiskName, ProcName)
+        UserKey = DiskName & ProcName
         AgendaConnection = conexion
         AbroConexionInformes()
-        ActiveStyle = obtenerNombreBD()
+        DatabaseName = obtenerNombreBD()
         lanzarPrincipal()
         LoadLanguageFromDatabase()
         ' The controls exist only after lanzarPrincipal has run InitializeComponent, so these
@@ -64,11 +64,11 @@ Partial Public Class frm_AltaCita
     End Sub
 
     Public Sub New(conexion As OleDbConnection, fecha As Date, num_cita As Long)
-        ObtenerDisco_Procesador(CurrentLanguageCode, SelectedTimeText)
-        ActiveTheme = CurrentLanguageCode & SelectedTimeText
+        ObtenerDisco_Procesador(DiskName, ProcName)
+        UserKey = DiskName & ProcName
         AgendaConnection = conexion
         AbroConexionInformes()
-        ActiveStyle = obtenerNombreBD()
+        DatabaseName = obtenerNombreBD()
         lanzarPrincipal()
         LoadLanguageFromDatabase()
         dtpFechaCita.Value = fecha
@@ -138,10 +138,10 @@ Partial Public Class frm_AltaCita
 
     Public Sub lanzarPrincipal()
         InitializeComponent()
-        Resizer = New Redimensionar(AgendaConnection, CurrentLanguageCode, SelectedTimeText)
+        Resizer = New Redimensionar(AgendaConnection, DiskName, ProcName)
         ' The colour settings key combines the assembly name and this form's type name, so each
         ' form keeps its own colours.
-        _colorizer = New Colorear(AgendaConnection, CurrentLanguageCode, SelectedTimeText, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & StringTable.GetString(1419) & Me.GetType().ToString())
+        _colorizer = New Colorear(AgendaConnection, DiskName, ProcName, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & StringTable.GetString(1419) & Me.GetType().ToString())
         _colorizer.ColorearFormulario(Me)
         Resizer.ObtenerDimensiones(SavedWidth, SavedHeight)
         Resizer.CambiarTamaño(Me, Me.Width, Me.Height, SavedWidth, SavedHeight, EmbeddedDataReader.ReadInt32(16532) <> 0)

@@ -13,13 +13,13 @@ Partial Public Class frm_AltaCita
     Private _colorizer As Colorear
 #Region "Declaraciones Idiomas"
     'Declaraciones necesarias para los Idiomas
-    Private CurrentLanguageCode As String
-    Private SelectedTimeText As String
+    Private DiskName As String
+    Private ProcName As String
     Private SavedWidth As Double
     Private SavedHeight As Double
     Private SavedMessage As String
-    Private ActiveTheme As String
-    Private ActiveStyle As String
+    Private UserKey As String
+    Private DatabaseName As String
     Private Languages As Idiomas
 #End Region
     ''' <summary>

@@ -57,10 +57,10 @@ Partial Public Class frm_Citas
 
         Dim rdr As DataTableReader
         ' Doubling single quotes keeps the user key inside the SQL string literal.
-        rdr = _database.ConsultaBD_DataTableReader("SELECT identifier from user_info where userkey='" & Replace(ClientName, "'", "''") & "'")
+        rdr = _database.ConsultaBD_DataTableReader("SELECT identifier from user_info where userkey='" & Replace(UserKey, "'", "''") & "'")
         If rdr.Read Then
-            ' With no matching user, ElapsedTicks keeps whatever value it already had.
-            ElapsedTicks = rdr("identifier")
+            ' With no matching user, UserIdentifier keeps whatever value it already had.
+            UserIdentifier = rdr("identifier")
         End If
         rdr.Close()
         rdr = _database.ConsultaBD_DataTableReader("select Nombre_idioma, Nombre_idiomaIng, CodIdioma from idiomas where porDefecto='SI'")

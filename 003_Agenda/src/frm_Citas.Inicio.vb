@@ -27,7 +27,7 @@ Partial Public Class frm_Citas
     Private Shared _instance As frm_Citas
     Dim IsRefreshing As Boolean = False
     Dim LastQuery As String = ""
-    Dim ElapsedTicks As Long = 0
+    Dim UserIdentifier As Long = 0
     Dim ImagePath As String = ""
     Dim LastMessage As String = ""
     Dim Description As String = ""
@@ -59,7 +59,7 @@ Partial Public Class frm_Citas
 
         'Idioma para traducirlo
         BasePath = idiomaTrad
-        ClientName = _userName + _userPassword
+        UserKey = _userName + _userPassword
 
         AbroConexionInformes()
         ClientCode2 = obtenerNombreBD()
@@ -84,7 +84,7 @@ Partial Public Class frm_Citas
     Public Sub New()
 
         ObtenerDisco_Procesador(_userName, _userPassword)
-        ClientName = _userName + _userPassword
+        UserKey = _userName + _userPassword
 
         AbroConexionInformes()
         ChooseDatabaseFile()

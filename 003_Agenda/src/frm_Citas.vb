@@ -20,7 +20,7 @@ Partial Public Class frm_Citas
     Dim SavedWidth As Double
     Dim SavedHeight As Double
     Dim BasePath As String
-    Dim ClientName As String
+    Dim UserKey As String
     Dim ClientCode2 As String
     Dim LanguageHelper As Utilidades.Idiomas
 

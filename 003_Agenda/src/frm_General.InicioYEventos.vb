@@ -13,15 +13,15 @@ Partial Public Class frm_General
 
     Public Sub New(conexion As OleDbConnection, disco As String, proc As String, tamaño As Utilidades.Redimensionar, idiomaTrad As String)
         _connection = conexion
-        _currentUser = disco
-        _currentRole = proc
+        _diskName = disco
+        _procName = proc
         _resizer = tamaño
         _currentCompany = idiomaTrad
         _cellImages = New List(Of System.Drawing.Image)
 
         InitializeComponent()
 
-        _colorHelper = New Utilidades.Colorear(_connection, _currentUser, _currentRole, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name & "." & Me.GetType.ToString)
+        _colorHelper = New Utilidades.Colorear(_connection, _diskName, _procName, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name & "." & Me.GetType.ToString)
         _colorHelper.ColorearFormulario(Me)
         _resizer.ObtenerDimensiones(_savedWidth, _savedHeight)
         _resizer.CambiarTamaño(Me, Me.Width, Me.Height, _savedWidth, _savedHeight, False)
@@ -198,7 +198,7 @@ Partial Public Class frm_General
     End Sub
 
     Private Sub AbrirAgendaDelDia(sender As Object, e As EventArgs) Handles Button5.Click
-        Dim frm As frm_Citas = frm_Citas.Instance(_connection, _currentUser, _currentRole, _resizer, _currentCompany)
+        Dim frm As frm_Citas = frm_Citas.Instance(_connection, _diskName, _procName, _resizer, _currentCompany)
         frm.Show()
         Me.Close()
     End Sub

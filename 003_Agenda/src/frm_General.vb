@@ -16,8 +16,8 @@ Partial Public Class frm_General
     Private _resizer As Redimensionar
     Private _colorHelper As Colorear
     Private _initialValues As VariablesIniciales
-    Private _currentUser As String
-    Private _currentRole As String
+    Private _diskName As String
+    Private _procName As String
     Private _savedWidth As Double
     Private _savedHeight As Double
     Private _currentCompany As String
