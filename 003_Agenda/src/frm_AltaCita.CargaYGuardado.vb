@@ -82,7 +82,7 @@ Partial Public Class frm_AltaCita
             envio.EnviarSendGrid()
         End If
         If chkEnviarWA.Checked Then
-            Dim f As New EnvioMensajes.frmMensaje(AgendaConnection, DiskName, ProcName, Resizer, SavedMessage, CInt(numCita), BuildAppointmentText())
+            Dim f As New EnvioMensajes.frmMensaje(AgendaConnection, DiskName, ProcName, Resizer, TranslationLanguage, CInt(numCita), BuildAppointmentText())
             f.ShowDialog()
         End If
 
@@ -110,7 +110,7 @@ Partial Public Class frm_AltaCita
     End Sub
 
     Private Sub AbrirConfRegional(sender As Object, e As EventArgs) Handles Bandera.Click
-        Dim frmPrincipal As ConfRegional.frm_Principal = ConfRegional.frm_Principal.Instance(AgendaConnection, DiskName, ProcName, Resizer, SavedMessage)
+        Dim frmPrincipal As ConfRegional.frm_Principal = ConfRegional.frm_Principal.Instance(AgendaConnection, DiskName, ProcName, Resizer, TranslationLanguage)
         frmPrincipal.Show()
     End Sub
 

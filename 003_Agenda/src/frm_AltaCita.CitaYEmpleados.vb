@@ -206,7 +206,7 @@ Partial Public Class frm_AltaCita
         ' With no client on the form, the default client is opened.
         Dim id_cliente As Long = IIf(IsNothing(txtnombre.Tag), sID_Cliente_por_defecto, txtnombre.Tag)
 
-        Dim fr As New Clientes.frm_Principal(AgendaConnection, DiskName, ProcName, Resizer, SavedMessage, id_cliente)
+        Dim fr As New Clientes.frm_Principal(AgendaConnection, DiskName, ProcName, Resizer, TranslationLanguage, id_cliente)
         Dim mResul = fr.ShowDialog()
 
         ' Name and phone are re-read for the id passed in, whatever the dialog result.

@@ -153,7 +153,7 @@ Partial Public Class frm_AltaCita
         tamanio = New Size(Me.frHijo.Width - Me.frDatosCita.Width, Me.frHijo.Height)
 
         Dim AltaCliente As Clientes.frmAltaClientesCaja
-        AltaCliente = New Clientes.frmAltaClientesCaja(AgendaConnection, DiskName, ProcName, Resizer, tamanio, SavedMessage, 0, StringTable.GetString(34427), punto)
+        AltaCliente = New Clientes.frmAltaClientesCaja(AgendaConnection, DiskName, ProcName, Resizer, tamanio, TranslationLanguage, 0, StringTable.GetString(34427), punto)
         ResultadoVentana = AltaCliente.ShowDialog()
 
         ' Any result other than OK returns 0, which callers treat as no client.

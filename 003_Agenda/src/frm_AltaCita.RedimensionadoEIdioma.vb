@@ -110,14 +110,14 @@ Partial Public Class frm_AltaCita
 
     Private Sub LoadLanguageFromDatabase()
         Dim conexion As New ConexionBD(AgendaConnection)
-        SavedMessage = ""
+        TranslationLanguage = ""
         Dim lector As DataTableReader = conexion.ConsultaBD_DataTableReader("")
-        ' A missing row or a DBNull value leaves SavedMessage empty, which skips translation. IIf
+        ' A missing row or a DBNull value leaves TranslationLanguage empty, which skips translation. IIf
         ' evaluates both branches, so the column is read even when it holds DBNull.
-        If lector.Read() Then SavedMessage = CStr(IIf(IsDBNull(lector("")), "", lector("")))
+        If lector.Read() Then TranslationLanguage = CStr(IIf(IsDBNull(lector("")), "", lector("")))
         ' The reader is closed before the form is translated.
         lector.Close()
-        If SavedMessage <> "" Then
+        If TranslationLanguage <> "" Then
             Languages = New Idiomas()
             Languages.TraducirFormulario(AgendaConnection, Me)
         End If

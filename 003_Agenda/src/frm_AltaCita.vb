@@ -17,7 +17,7 @@ Partial Public Class frm_AltaCita
     Private ProcName As String
     Private SavedWidth As Double
     Private SavedHeight As Double
-    Private SavedMessage As String
+    Private TranslationLanguage As String
     Private UserKey As String
     Private DatabaseName As String
     Private Languages As Idiomas

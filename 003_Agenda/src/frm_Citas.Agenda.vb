@@ -211,7 +211,7 @@ Partial Public Class frm_Citas
     End Sub
 
     Private Sub OnOpenMainFormClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bandera.Click
-        Dim frmPrincipal As ConfRegional.frm_Principal = ConfRegional.frm_Principal.Instance(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+        Dim frmPrincipal As ConfRegional.frm_Principal = ConfRegional.frm_Principal.Instance(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
         frmPrincipal.Show()
     End Sub
 

@@ -67,7 +67,7 @@ Partial Public Class frm_Citas
         ' This runs on Shown, so the form is drawn before the notice appears.
         If Not IsLicenseValid() Then
             Dim frm As Avisos.frmModCaducado
-            frm = New Avisos.frmModCaducado(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+            frm = New Avisos.frmModCaducado(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
             Dim result As DialogResult
 
             result = frm.ShowDialog()
@@ -108,7 +108,7 @@ Partial Public Class frm_Citas
         Dim pos As Point
         Dim tam_crist As Size
 
-        frm = New frmFechas(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+        frm = New frmFechas(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
         result = frm.ShowDialog()
 
         If result = DialogResult.OK Then
@@ -122,7 +122,7 @@ Partial Public Class frm_Citas
             ' The report connection stays open only while the listing is built.
             _reportConnection.Open()
 
-            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, BasePath, ClientCode2, IsRefreshing)
+            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, TranslationLanguage, ClientCode2, IsRefreshing)
             lista.CrearListadoCitas(CITAS_PERDIDAS, frm.fec_hora_inicio, frm.fec_hora_final, frm.clie)
             _reportConnection.Close()
         End If
@@ -136,7 +136,7 @@ Partial Public Class frm_Citas
         Dim pos As Point
         Dim tam_crist As Size
 
-        frm = New frmFechas(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+        frm = New frmFechas(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
         result = frm.ShowDialog()
 
         If result = DialogResult.OK Then
@@ -146,7 +146,7 @@ Partial Public Class frm_Citas
 
             AbroConexionInformes()
             _reportConnection.Open()
-            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, BasePath, ClientCode2, IsRefreshing)
+            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, TranslationLanguage, ClientCode2, IsRefreshing)
             lista.CrearListadoCitas(CITAS_PENDIENTES, frm.fec_hora_inicio, frm.fec_hora_final, frm.clie)
             _reportConnection.Close()
         End If
@@ -181,7 +181,7 @@ Partial Public Class frm_Citas
 
         msg = MensajeWA()
         Dim f As EnvioMensajes.frmMensaje
-        f = New EnvioMensajes.frmMensaje(_mainConnection, _userName, _userPassword, _resizer, BasePath, lblNomCliente.Tag, msg)
+        f = New EnvioMensajes.frmMensaje(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage, lblNomCliente.Tag, msg)
         Dim result As DialogResult
 
         result = f.ShowDialog()
@@ -205,7 +205,7 @@ Partial Public Class frm_Citas
 
             msg = MensajeWA()
             Dim f As EnvioMensajes.frmMensaje
-            f = New EnvioMensajes.frmMensaje(_mainConnection, _userName, _userPassword, _resizer, BasePath, lblNomCliente.Tag, msg)
+            f = New EnvioMensajes.frmMensaje(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage, lblNomCliente.Tag, msg)
             Dim result As DialogResult
 
             result = f.ShowDialog()

@@ -107,7 +107,7 @@ Partial Public Class frm_Citas
                     If readerSms.Read Then smsOb = CBool(EmbeddedDataReader.ReadInt32(22868))
                     If smsOb = True Then
                         Dim frmSMS As SMS.frmPrincipal = SMS.frmPrincipal.Instance(_mainConnection, _userName,
-                                                                                        _userPassword, _resizer, BasePath,
+                                                                                        _userPassword, _resizer, TranslationLanguage,
                                                                                          IDCita, smsMsg)
                         frmSMS.ShowDialog()
                     Else
@@ -117,7 +117,7 @@ Partial Public Class frm_Citas
 
                         Dim frmSMS As SMS.frmPrincipal = SMS.frmPrincipal.Instance(_mainConnection, _userName,
                                                                                          _userPassword, _resizer,
-                                                                                         BasePath, CLng(EmbeddedDataReader.ReadInt32(22876)), "")
+                                                                                         TranslationLanguage, CLng(EmbeddedDataReader.ReadInt32(22876)), "")
                         frmSMS.ShowDialog()
                     End If
 
@@ -125,7 +125,7 @@ Partial Public Class frm_Citas
                     Dim mensajeTexto As String = Cliente & StringTable.GetString(42805) & ContactEmail & StringTable.GetString(42846) & cConcepto & StringTable.GetString(33777) & cComentario & StringTable.GetString(42863) & ContactEmail2
                     ' CInt throws an OverflowException for an IDCita outside the Int32 range.
                     Dim frmMsg As New EnvioMensajes.frmMensaje(_mainConnection, _userName, _userPassword, _resizer,
-                                                                 BasePath, CInt(IDCita), mensajeTexto)
+                                                                 TranslationLanguage, CInt(IDCita), mensajeTexto)
                     frmMsg.ShowDialog()
 
                 Case gridCitas.Columns(StringTable.GetString(38555)).Index ' enviar mail de recordatorio

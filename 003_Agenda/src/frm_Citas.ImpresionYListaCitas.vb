@@ -223,7 +223,7 @@ Partial Public Class frm_Citas
 
         fechaEspera = New Point(Me.Left + fr_botones.Left + 15, Me.Top + fr_cabecera.Top + fr_botones.Top + 10)
         tamEspera = fr_botones.Size
-        frmEspera = New frmEspera(_mainConnection, fechaEspera, tamEspera, _colorizer, _resizer, BasePath)
+        frmEspera = New frmEspera(_mainConnection, fechaEspera, tamEspera, _colorizer, _resizer, TranslationLanguage)
         result = frmEspera.ShowDialog()
 
 
@@ -262,7 +262,7 @@ Partial Public Class frm_Citas
     Private Sub OpenGeneralForm(sender As Object, e As EventArgs) Handles Button5.Click
         Dim frm_Inicio As frm_General
 
-        frm_Inicio = frm_General.Instance(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+        frm_Inicio = frm_General.Instance(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
         frm_Inicio.Show()
 
         ' This form closes right after the general form is shown.
@@ -272,7 +272,7 @@ Partial Public Class frm_Citas
     Private Sub OpenClientsForm(sender As Object, e As EventArgs) Handles Button3.Click
         Dim frm_Personal As Clientes.frm_Principal
 
-        frm_Personal = Clientes.frm_Principal.Instance(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+        frm_Personal = Clientes.frm_Principal.Instance(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
         frm_Personal.Show()
     End Sub
 
@@ -344,7 +344,7 @@ Partial Public Class frm_Citas
         Dim codCliente As Long = 0
         Dim posicion As New Point(frListaCitas.Left, frListaCitas.Top + 40)
         Dim tamano As New Size(frListaCitas.Width, frListaCitas.Height - cmdBuscarClientes.Height)
-        Dim frm_alta As New Clientes.frmAltaClientesCaja(_mainConnection, _userName, _userPassword, _resizer, tamano, BasePath, 0, "", posicion)
+        Dim frm_alta As New Clientes.frmAltaClientesCaja(_mainConnection, _userName, _userPassword, _resizer, tamano, TranslationLanguage, 0, "", posicion)
         Dim resultado As DialogResult = frm_alta.ShowDialog()
 
         If resultado = DialogResult.OK Then codCliente = frm_alta.Valor

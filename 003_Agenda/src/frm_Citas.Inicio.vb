@@ -58,7 +58,7 @@ Partial Public Class frm_Citas
         _resizer = tamaño
 
         'Idioma para traducirlo
-        BasePath = idiomaTrad
+        TranslationLanguage = idiomaTrad
         UserKey = _userName + _userPassword
 
         AbroConexionInformes()
@@ -75,7 +75,7 @@ Partial Public Class frm_Citas
         ' after it.
         lanzarPrincipal()
 
-        If BasePath <> "" Then
+        If TranslationLanguage <> "" Then
             LanguageHelper = New Utilidades.Idiomas
             LanguageHelper.TraducirFormulario(_mainConnection, Me)
         End If

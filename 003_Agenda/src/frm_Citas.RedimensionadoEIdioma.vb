@@ -54,14 +54,14 @@ Partial Class frm_Citas
 
     Private Sub LoadLanguage()
         Dim oBD As New Utilidades.ConexionBD(_mainConnection)
-        BasePath = EmbeddedData.StringTable.GetString(418)
+        TranslationLanguage = EmbeddedData.StringTable.GetString(418)
         Dim oReader As System.Data.DataTableReader = oBD.ConsultaBD_DataTableReader(EmbeddedData.StringTable.GetString(1532))
-        ' BasePath keeps the default when there is no row or the column is DBNull.
-        If oReader.Read Then BasePath = CStr(IIf(IsDBNull(oReader(EmbeddedData.StringTable.GetString(1587))), EmbeddedData.StringTable.GetString(418), oReader(EmbeddedData.StringTable.GetString(1587))))
+        ' TranslationLanguage keeps the default when there is no row or the column is DBNull.
+        If oReader.Read Then TranslationLanguage = CStr(IIf(IsDBNull(oReader(EmbeddedData.StringTable.GetString(1587))), EmbeddedData.StringTable.GetString(418), oReader(EmbeddedData.StringTable.GetString(1587))))
         oReader.Close()
         ' StrComp returns -1, 0 or 1. The mask turns -1 into 4294967295, so the check is an
         ' unsigned comparison against the stored threshold.
-        If (StrComp(BasePath, EmbeddedData.StringTable.GetString(418), If(EmbeddedData.EmbeddedDataReader.ReadInt32(21516) <> 0, CompareMethod.Text, CompareMethod.Binary)) And &HFFFFFFFFL) > (EmbeddedData.EmbeddedDataReader.ReadInt32(21520) And &HFFFFFFFFL) Then
+        If (StrComp(TranslationLanguage, EmbeddedData.StringTable.GetString(418), If(EmbeddedData.EmbeddedDataReader.ReadInt32(21516) <> 0, CompareMethod.Text, CompareMethod.Binary)) And &HFFFFFFFFL) > (EmbeddedData.EmbeddedDataReader.ReadInt32(21520) And &HFFFFFFFFL) Then
             LanguageHelper = New Utilidades.Idiomas()
             LanguageHelper.TraducirFormulario(_mainConnection, Me)
         End If

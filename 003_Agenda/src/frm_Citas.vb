@@ -19,7 +19,7 @@ Partial Public Class frm_Citas
     Dim _userPassword As String
     Dim SavedWidth As Double
     Dim SavedHeight As Double
-    Dim BasePath As String
+    Dim TranslationLanguage As String
     Dim UserKey As String
     Dim ClientCode2 As String
     Dim LanguageHelper As Utilidades.Idiomas

@@ -249,7 +249,7 @@ Partial Public Class frm_General
 
     Private Sub Bandera_Click(sender As Object, e As EventArgs) Handles Bandera.Click
         Dim VtnConfRegional As ConfRegional.frm_Principal
-        VtnConfRegional = ConfRegional.frm_Principal.Instance(_connection, _diskName, _procName, _resizer, _currentCompany)
+        VtnConfRegional = ConfRegional.frm_Principal.Instance(_connection, _diskName, _procName, _resizer, _translationLanguage)
         VtnConfRegional.Show()
     End Sub
 

@@ -16,7 +16,7 @@ Partial Public Class frm_General
         _diskName = disco
         _procName = proc
         _resizer = tamaño
-        _currentCompany = idiomaTrad
+        _translationLanguage = idiomaTrad
         _cellImages = New List(Of System.Drawing.Image)
 
         InitializeComponent()
@@ -28,7 +28,7 @@ Partial Public Class frm_General
         _savedWidth = Me.Width
         _savedHeight = Me.Height
 
-        If _currentCompany <> "" Then
+        If _translationLanguage <> "" Then
             _languages = New Utilidades.Idiomas
             _languages.TraducirFormulario(_connection, Me)
         End If
@@ -198,7 +198,7 @@ Partial Public Class frm_General
     End Sub
 
     Private Sub AbrirAgendaDelDia(sender As Object, e As EventArgs) Handles Button5.Click
-        Dim frm As frm_Citas = frm_Citas.Instance(_connection, _diskName, _procName, _resizer, _currentCompany)
+        Dim frm As frm_Citas = frm_Citas.Instance(_connection, _diskName, _procName, _resizer, _translationLanguage)
         frm.Show()
         Me.Close()
     End Sub

@@ -52,13 +52,13 @@ Partial Class frm_General
 
     Private Sub LoadLanguage()
         Dim conexion As New Utilidades.ConexionBD(_connection)
-        _currentCompany = EmbeddedData.StringTable.GetString(418)
+        _translationLanguage = EmbeddedData.StringTable.GetString(418)
         Dim reader As System.Data.DataTableReader = conexion.ConsultaBD_DataTableReader(EmbeddedData.StringTable.GetString(1532))
-        If reader.Read() Then _currentCompany = CStr(IIf(IsDBNull(reader(EmbeddedData.StringTable.GetString(1587))), EmbeddedData.StringTable.GetString(418), reader(EmbeddedData.StringTable.GetString(1587))))
+        If reader.Read() Then _translationLanguage = CStr(IIf(IsDBNull(reader(EmbeddedData.StringTable.GetString(1587))), EmbeddedData.StringTable.GetString(418), reader(EmbeddedData.StringTable.GetString(1587))))
         reader.Close()
-        ' Translation runs only when a company value other than the default was found; an empty
+        ' Translation runs only when a language other than the default was found; an empty
         ' result or a NULL column keeps the default and skips it.
-        If _currentCompany <> EmbeddedData.StringTable.GetString(418) Then
+        If _translationLanguage <> EmbeddedData.StringTable.GetString(418) Then
             _languages = New Utilidades.Idiomas()
             _languages.TraducirFormulario(_connection, Me)
         End If

@@ -191,7 +191,7 @@ Partial Public Class frm_General
         Dim citasCompartidas = CitasCompartidasInfo(numCitaActual)
         LoadAppointment(numCitaActual)
 
-        Dim formModificarCita As New frmModificarCita(_connection, _diskName, _procName, _resizer, _currentCompany, CDate(lblFecha.Tag), CInt(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name), _filterA, _filterB, numCitaActual, ubicacion, tamano)
+        Dim formModificarCita As New frmModificarCita(_connection, _diskName, _procName, _resizer, _translationLanguage, CDate(lblFecha.Tag), CInt(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name), _filterA, _filterB, numCitaActual, ubicacion, tamano)
         formModificarCita.CitasCompartidas = citasCompartidas
         formModificarCita.PermitirNuevaCita = _localDbName <> ADMINISTRADOR
 

@@ -20,7 +20,7 @@ Partial Public Class frm_General
     Private _procName As String
     Private _savedWidth As Double
     Private _savedHeight As Double
-    Private _currentCompany As String
+    Private _translationLanguage As String
     Private _userName As String
     Private _filterText As String
     Private _languages As Idiomas
