@@ -29,9 +29,9 @@ Partial Public Class frm_AltaCita
 
         ' Both template texts must pass their length thresholds. Otherwise the built-in text below
         ' is used, so one usable template alone is never used.
-        If EmailAddress.Length > EmbeddedDataReader.ReadInt32(17756) And WhatsAppMessage.Length > EmbeddedDataReader.ReadInt32(17760) Then
+        If TemplateFooter.Length > EmbeddedDataReader.ReadInt32(17756) And TemplateHeader.Length > EmbeddedDataReader.ReadInt32(17760) Then
             cadena = StringTable.GetString(33871) & txtnombre.Text & StringTable.GetString(33910) & dtpFechaCita.Value.ToShortDateString & StringTable.GetString(26945) & cbHoraCita.Text & StringTable.GetString(34003) & cargarTextoServicios() & StringTable.GetString(34088) & StringTable.GetString(34125)
-            cadena = WhatsAppMessage & cadena & EmailAddress
+            cadena = TemplateHeader & cadena & TemplateFooter
         Else
             ' This text relies on EmployeeName and ContactEmail, which only LoadContactData fills.
             cadena = StringTable.GetString(27132) & EmployeeName & StringTable.GetString(34142) & txtnombre.Text & StringTable.GetString(34205) & dtpFechaCita.Value.ToShortDateString & StringTable.GetString(26945) & cbHoraCita.Text & StringTable.GetString(34003) & cargarTextoServicios() & StringTable.GetString(34288) & StringTable.GetString(34349) & ContactEmail & StringTable.GetString(34366) & StringTable.GetString(34125)
@@ -48,7 +48,7 @@ Partial Public Class frm_AltaCita
         sql = StringTable.GetString(27499)
         datos = Database.ConsultaBD_DataTableReader(sql)
         ' Templates change only when the query returns a row, both files exist and the column
-        ' matches. Otherwise WhatsAppMessage and EmailAddress keep their earlier values.
+        ' matches. Otherwise TemplateHeader and TemplateFooter keep their earlier values.
         If datos.Read Then
             Dim carpeta As String = StringTable.GetString(27600)
             If System.IO.File.Exists(Application.StartupPath & StringTable.GetString(27615) & carpeta & StringTable.GetString(27618)) And System.IO.File.Exists(Application.StartupPath & StringTable.GetString(27615) & carpeta & StringTable.GetString(27643)) Then
@@ -56,9 +56,9 @@ Partial Public Class frm_AltaCita
                 ' folder.
                 If datos(StringTable.GetString(27662)) = EmbeddedDataReader.ReadInt32(17840) Then
                     Dim nombreFichero As String = Application.StartupPath & StringTable.GetString(27615) & carpeta & StringTable.GetString(27618)
-                    WhatsAppMessage = System.IO.File.ReadAllText(nombreFichero)
+                    TemplateHeader = System.IO.File.ReadAllText(nombreFichero)
                     nombreFichero = Application.StartupPath & StringTable.GetString(27615) & carpeta & StringTable.GetString(27643)
-                    EmailAddress = System.IO.File.ReadAllText(nombreFichero)
+                    TemplateFooter = System.IO.File.ReadAllText(nombreFichero)
                 End If
             End If
         End If

@@ -34,8 +34,8 @@ Partial Public Class frm_AltaCita
     Private EndTime As String = ""
     Private Observations As String = ""
     Private TitleText As String = ""
-    Private WhatsAppMessage As String = ""
-    Private EmailAddress As String = ""
+    Private TemplateHeader As String = ""
+    Private TemplateFooter As String = ""
     Private SelectedServiceIds As New List(Of Long)
 
     Friend WithEvents dtpFechaCita As System.Windows.Forms.DateTimePicker

@@ -16,15 +16,15 @@ Partial Public Class frm_Citas
             ' Both files must exist before either is read, so the two fields are only ever set as
             ' a pair.
             If (IO.File.Exists(Application.StartupPath & RUTA_IMAGES & qr & EXT_QR) And IO.File.Exists(Application.StartupPath & RUTA_IMAGES & qr & EXT_QR_LOGO)) Then
-                ' A qr_logo of zero keeps whatever text DisplayDate and FirebaseKey already hold;
+                ' A qr_logo of zero keeps whatever text TemplateHeader and TemplateFooter already hold;
                 ' with no config row nothing changes either.
                 If dtr.Item("qr_logo") <> 0 Then
                     Dim cadena_qr As String
 
                     cadena_qr = Application.StartupPath & RUTA_IMAGES & qr & EXT_QR
-                    DisplayDate = IO.File.ReadAllText(cadena_qr)
+                    TemplateHeader = IO.File.ReadAllText(cadena_qr)
                     cadena_qr = Application.StartupPath & RUTA_IMAGES & qr & EXT_QR_LOGO
-                    FirebaseKey = IO.File.ReadAllText(cadena_qr)
+                    TemplateFooter = IO.File.ReadAllText(cadena_qr)
                 End If
             End If
         End If

@@ -152,18 +152,18 @@ Partial Public Class frm_Citas
 
     ' Componemos el correo para enviar
     Private Function BuildMessageBody(cCliente As String, cConcepto As String, cComentarios As String, cTelefono As String) As String
-        ' The lengths of FirebaseKey and DisplayDate, read after LoadTemplates, decide which of
+        ' The lengths of TemplateFooter and TemplateHeader, read after LoadTemplates, decide which of
         ' the two layouts below is used.
         LoadTemplates()
         BuildMessageBody = ""
 
-        If (FirebaseKey.Length > EmbeddedDataReader.ReadInt32(22920)) And (DisplayDate.Length > EmbeddedDataReader.ReadInt32(22924)) Then
+        If (TemplateFooter.Length > EmbeddedDataReader.ReadInt32(22920)) And (TemplateHeader.Length > EmbeddedDataReader.ReadInt32(22924)) Then
             BuildMessageBody = StringTable.GetString(33871) & cCliente & StringTable.GetString(33910) & cConcepto &
                         StringTable.GetString(26945) & cComentarios & StringTable.GetString(34003) & cTelefono &
                         StringTable.GetString(42942)
 
-            ' DisplayDate is placed before the built text and FirebaseKey after it.
-            BuildMessageBody = DisplayDate & BuildMessageBody & FirebaseKey
+            ' TemplateHeader is placed before the built text and TemplateFooter after it.
+            BuildMessageBody = TemplateHeader & BuildMessageBody & TemplateFooter
         Else
             BuildMessageBody = StringTable.GetString(27132) & ContactEmail & StringTable.GetString(34142) &
                 StringTable.GetString(34142).Substring(0, 0) & cCliente & StringTable.GetString(34205) & cConcepto &

@@ -4,7 +4,7 @@ Partial Public Class frm_Citas
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Appends one tagged record per appointment dated from yesterday onward to FirebaseAuthToken.
+    ''' Appends one tagged record per appointment dated from yesterday onward to ExportContent.
     ''' Appointments without a reference get one here, and it is saved to the database.
     ''' </summary>
     Public Sub ExportarAgenda()
@@ -79,7 +79,7 @@ Partial Public Class frm_Citas
 
                 Dim registro() As String = {textoCita, "'", strTag, "'", strParam, "'"}
                 Dim strRegistro As String = String.Concat(registro)
-                FirebaseAuthToken &= strRegistro
+                ExportContent &= strRegistro
             End If
 
         End While

@@ -187,7 +187,7 @@ Partial Public Class frm_Citas
                 If _mainConnection.ConnectionString.Contains("Agenda.accdb") And File.Exists(Application.StartupPath & "\" & nombre_BD_local) Then
                     If FirebaseBasePath.Length > MAC_MIN_CARACTERES Then
                         ExportarAgenda()
-                        crearArchivo(FirebaseAuthToken, 0)
+                        crearArchivo(ExportContent, 0)
                     End If
                 End If
                 ActualizarAgenda(_database, gridAgenda, lblFecha.Tag)
@@ -205,7 +205,7 @@ Partial Public Class frm_Citas
             If _mainConnection.ConnectionString.Contains("Agenda.accdb") And File.Exists(Application.StartupPath & "\" & nombre_BD_local) Then
                 If FirebaseBasePath.Length > MAC_MIN_CARACTERES Then
                     ExportarAgenda()
-                    crearArchivo(FirebaseAuthToken, 0)
+                    crearArchivo(ExportContent, 0)
                 End If
             End If
 

@@ -45,10 +45,10 @@ Partial Public Class frm_Citas
     Dim ClientStreet As String = ""
     Dim AppointmentStatus As String = ""
     Dim MotiveText As String = ""
-    Dim DisplayDate As String = ""
-    Dim FirebaseKey As String = ""
+    Dim TemplateHeader As String = ""
+    Dim TemplateFooter As String = ""
     Dim FirebaseBasePath As String = ""
-    Dim FirebaseAuthToken As String = ""
+    Dim ExportContent As String = ""
 
     Public Sub New(conexion As OleDb.OleDbConnection, disco As String, proc As String, tamaño As Utilidades.Redimensionar, idiomaTrad As String)
 
