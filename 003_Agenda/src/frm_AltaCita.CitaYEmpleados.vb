@@ -151,7 +151,7 @@ Partial Public Class frm_AltaCita
     Private Sub SaveEmployeeColorSetting(sender As Object, e As EventArgs) Handles panelEmpleados.ColorActivadoChanged
         Dim consulta As String = "Valor_Ent = " & panelEmpleados.ColorActivado
         Database.Update_BD_Local(TABLA_PARAMETROS,
-                  consulta, PendingMessage, HasChanges, "", , , , , 1)
+                  consulta, MigrationType, IsMigration, "", , , , , 1)
         ' Mirrors the stored toggle so the next LoadEmployeePanels starts from it.
         SendConfirmation = panelEmpleados.ColorActivado
     End Sub
@@ -186,7 +186,7 @@ Partial Public Class frm_AltaCita
         ' Stores the checkbox as 1 or 0.
         Database.Update_BD_Local(TABLA_PARAMETROS,
                   "Valor_Ent = " & IIf(ch_Imp.Checked, 1, 0),
-                  PendingMessage, HasChanges, "", , , , , 2017)
+                  MigrationType, IsMigration, "", , , , , 2017)
     End Sub
 
 

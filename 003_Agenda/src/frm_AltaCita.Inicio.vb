@@ -15,8 +15,8 @@ Partial Public Class frm_AltaCita
     '----------------------------------------------------
     Private IsLoading As Boolean = EmbeddedDataReader.ReadInt32(18372) <> 0
     Private SelectedAppointmentId As Long = EmbeddedDataReader.ReadInt32(18376)
-    Private HasChanges As Boolean = EmbeddedDataReader.ReadInt32(18380) <> 0
-    Private PendingMessage As String = ""
+    Private IsMigration As Boolean = EmbeddedDataReader.ReadInt32(18380) <> 0
+    Private MigrationType As String = ""
     Private ContactNumber As String = ""
     Private AppointmentSummary As String = ""
     Private SelectedService As String = ""

@@ -41,11 +41,11 @@ Partial Public Class frm_Citas
         guardado = True
 
         If estadoAviso = "0h" Then
-            _database.Update_BD_Local("CITAS", "ESTADOAVISO", LastQuery, IsRefreshing, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
+            _database.Update_BD_Local("CITAS", "ESTADOAVISO", MigrationType, IsMigration, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
         ElseIf estadoAviso = "0y" Then
-            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), LastQuery, IsRefreshing, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
+            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), MigrationType, IsMigration, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
         ElseIf Notas.EsNota_Cancelacion_Cita(_database, numCita) Then
-            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), LastQuery, IsRefreshing, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
+            _database.Update_BD_Local("CITAS", txtCondicion.ToString(), MigrationType, IsMigration, "TXTMENSAJE = '" & numCita.Replace("'", "''") & "'", True, "", "", "", 0)
         Else
             Dim numCitaNueva As Long = ObtenerNumcita()
             Dim numCitaDia As Long = ObtenerNumCitaDia(CDate(lblFecha.Tag))
@@ -54,7 +54,7 @@ Partial Public Class frm_Citas
             If diccionarioNota.ContainsKey("idDispSMS") = False Then
                 txtCondicion.Append("")
             End If
-            _database.Insert_BD_Local("CITAS", txtCondicion.ToString(), LastQuery, IsRefreshing, "")
+            _database.Insert_BD_Local("CITAS", txtCondicion.ToString(), MigrationType, IsMigration, "")
         End If
 
         If guardado Then PintarCuerpoMinVent(_database, gridAgenda, CDate(lblFecha.Tag))
@@ -78,10 +78,10 @@ Partial Public Class frm_Citas
                         End Sub)
 
             If resultado = 1 Then
-                _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=A,", LastQuery, IsRefreshing)
+                _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=A,", MigrationType, IsMigration)
                 Exit For
             ElseIf i >= 6 Then
-                _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=P,", LastQuery, IsRefreshing)
+                _database.Update_BD_Local("AVISOSMANUALES", "ESTADO=P,", MigrationType, IsMigration)
                 Exit For
             End If
 

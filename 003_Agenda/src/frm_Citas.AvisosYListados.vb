@@ -122,7 +122,7 @@ Partial Public Class frm_Citas
             ' The report connection stays open only while the listing is built.
             _reportConnection.Open()
 
-            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, TranslationLanguage, ClientCode2, IsRefreshing)
+            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, TranslationLanguage, ClientCode2, IsMigration)
             lista.CrearListadoCitas(CITAS_PERDIDAS, frm.fec_hora_inicio, frm.fec_hora_final, frm.clie)
             _reportConnection.Close()
         End If
@@ -146,7 +146,7 @@ Partial Public Class frm_Citas
 
             AbroConexionInformes()
             _reportConnection.Open()
-            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, TranslationLanguage, ClientCode2, IsRefreshing)
+            Dim lista As New Listados_Estadisticas_Stock_Agenda_Bonos.Listados_Agenda_Bonos(_mainConnection, _reportConnection, pos, tam_crist, _colorizer, _resizer, TranslationLanguage, ClientCode2, IsMigration)
             lista.CrearListadoCitas(CITAS_PENDIENTES, frm.fec_hora_inicio, frm.fec_hora_final, frm.clie)
             _reportConnection.Close()
         End If

@@ -25,28 +25,28 @@ Partial Public Class frm_Citas
     Inherits System.Windows.Forms.Form
 
     Public Sub CargarDatosMigracion()
-        LastQuery = ""
-        IsRefreshing = False
+        MigrationType = ""
+        IsMigration = False
         Dim rdr0 As DataTableReader
         rdr0 = _database.ConsultaBD_DataTableReader("SELECT TITULO from NOMBREEMPRESA")
         ' With no row, a null title, an empty title or any title other than the two migration
-        ' options, LastQuery stays empty and IsRefreshing stays False.
+        ' options, MigrationType stays empty and IsMigration stays False.
         If rdr0.Read Then
             If IsDBNull(rdr0("TITULO")) Then
-                IsRefreshing = False
-                LastQuery = ""
+                IsMigration = False
+                MigrationType = ""
             Else
                 If rdr0("TITULO") = "" Then
-                    IsRefreshing = False
-                    LastQuery = ""
+                    IsMigration = False
+                    MigrationType = ""
                 End If
                 If rdr0("TITULO") = OPCIONMIGRACIONPRONTOPELUQUERIAS Then
-                    IsRefreshing = False
-                    LastQuery = rdr0("TITULO")
+                    IsMigration = False
+                    MigrationType = rdr0("TITULO")
                 End If
                 If rdr0("TITULO") = OPCIONMIGRACIONPRONTOHOSTELERIA Then
-                    IsRefreshing = False
-                    LastQuery = rdr0("TITULO")
+                    IsMigration = False
+                    MigrationType = rdr0("TITULO")
                 End If
             End If
         End If

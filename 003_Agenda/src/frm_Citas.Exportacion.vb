@@ -65,7 +65,7 @@ Partial Public Class frm_Citas
                 ' the same value.
                 If String.IsNullOrEmpty(idcita) Then
                     idcita = Guid.NewGuid.ToString
-                    _database.Update_BD_Local("citas", "email_aviso='" & idcita & "'", LastQuery, IsRefreshing, "numcita=" & codmincu, False, "", "", "", 0)
+                    _database.Update_BD_Local("citas", "email_aviso='" & idcita & "'", MigrationType, IsMigration, "numcita=" & codmincu, False, "", "", "", 0)
                 End If
 
                 Dim textoCita = "CITA " & idcita & ","

@@ -27,7 +27,7 @@ Partial Public Class frm_Citas
                     MostrarModificarCita()
                 End If
             Else
-                If LastQuery = ESTADO_CITA.TODOS Then
+                If MigrationType = ESTADO_CITA.TODOS Then
 
                 Else
                     EditNewAppointment()

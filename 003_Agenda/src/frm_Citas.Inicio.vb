@@ -25,8 +25,8 @@ Partial Public Class frm_Citas
     Dim IsLoading As Boolean = False
     'Instancia unica
     Private Shared _instance As frm_Citas
-    Dim IsRefreshing As Boolean = False
-    Dim LastQuery As String = ""
+    Dim IsMigration As Boolean = False
+    Dim MigrationType As String = ""
     Dim UserIdentifier As Long = 0
     Dim ImagePath As String = ""
     Dim LastMessage As String = ""
