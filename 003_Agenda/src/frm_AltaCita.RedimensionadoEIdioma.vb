@@ -7,7 +7,7 @@ Partial Public Class frm_AltaCita
     ''' ResizeBegin fires once before a user drag, so this records the size to scale from when
     ''' ResizeEnd arrives.
     ''' </summary>
-    Private Sub RememberSizeOnLoad(sender As Object, e As EventArgs) Handles Me.ResizeBegin
+    Private Sub RememberSize(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         SavedWidth = Me.Width
         SavedHeight = Me.Height
     End Sub

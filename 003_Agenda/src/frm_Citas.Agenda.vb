@@ -229,7 +229,7 @@ Partial Public Class frm_Citas
         lblFecha.Text = diaDataLista.ToLongDateString()
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFecha.TextChanged
+    Private Sub OnDateTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFecha.TextChanged
         PintarCuerpoMinVent(_database, gridAgenda, CDate(lblFecha.Tag))
     End Sub
 End Class

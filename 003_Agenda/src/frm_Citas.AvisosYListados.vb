@@ -173,7 +173,7 @@ Partial Public Class frm_Citas
         End If
     End Sub
 
-    Private Sub OnPlaceholderClick(sender As Object, e As EventArgs) Handles Timer_prueba.Tick
+    Private Sub OnTestTimerTick(sender As Object, e As EventArgs) Handles Timer_prueba.Tick
     End Sub
 
     Private Sub SendWhatsAppMessage(sender As Object, e As EventArgs)

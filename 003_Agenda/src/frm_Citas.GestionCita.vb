@@ -219,7 +219,7 @@ Partial Public Class frm_Citas
         EditNewAppointment()
     End Sub
 
-    Private Sub ShowNextService(sender As Object, e As EventArgs) Handles btn_OtraCita.Click
+    Private Sub ShowNextAppointment(sender As Object, e As EventArgs) Handles btn_OtraCita.Click
         RowIndex = RowIndex + 1
         Dim cita As String = ""
         ' Cycles through the booking numbers in the cell's Tag. With three numbers and RowIndex 2,

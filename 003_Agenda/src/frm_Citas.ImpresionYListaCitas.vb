@@ -24,7 +24,7 @@ Partial Public Class frm_Citas
     ''' <summary>
     ''' The calendar covers ChildPanel2, and the buttons stay disabled until a date is picked.
     ''' </summary>
-    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles Button4.Click
+    Private Sub OpenCalendarPanel(sender As Object, e As EventArgs) Handles Button4.Click
         fr_calendar.Size = ChildPanel2.Size
         fr_calendar.Top = 0
         fr_calendar.Left = 0
@@ -111,7 +111,7 @@ Partial Public Class frm_Citas
                         idServicio = Valor(_database, "SELECT servicios.id FROM citas INNER JOIN servicios ON servicios.num_servicio = citas.num_servicio WHERE citas.num_cita = ?", CLng(Val(Split(CStr(celda1.Tag), caracter_ENTER)(0))))
                         ' This call also overwrites txtObs.Text, so after the loop it holds the
                         ' notes of the last occupied cell.
-                        nombreServicio = CStr(BuildObservations(idServicio))
+                        nombreServicio = CStr(GetServiceNames(idServicio))
 
 
                     End If
@@ -152,7 +152,7 @@ Partial Public Class frm_Citas
     ''' Nombre. Otherwise it returns the FSS name, then "-&gt;", then the names for each row's
     ''' codFSS, such as "A-&gt;B,C". It returns "" when no row matches.
     ''' </summary>
-    Private Function BuildObservations(codServicio As [Object]) As Object
+    Private Function GetServiceNames(codServicio As [Object]) As Object
         Dim DT_datos As DataTableReader
         Dim sSql As String
 
@@ -202,7 +202,7 @@ Partial Public Class frm_Citas
             servicio = Mid(servicio, 2)
         End If
 
-        BuildObservations = servicio
+        GetServiceNames = servicio
     End Function
 
     ''' <summary>
@@ -239,7 +239,7 @@ Partial Public Class frm_Citas
     ''' <summary>
     ''' Returns the client's Nombre, or "" when the id matches no row or Nombre is null.
     ''' </summary>
-    Private Function GetFirstValue(codCliente As String) As String
+    Private Function GetClientName(codCliente As String) As String
         Dim DT_datos As DataTableReader
         Dim sSql As String
         Dim nombreCliente As String = ""

@@ -44,7 +44,7 @@ Partial Public Class frm_General
         dr.Close()
     End Sub
 
-    Private Sub ApplyAccessRights(sender As Object, e As EventArgs) Handles bt_go.Click
+    Private Sub ShowEditPanel(sender As Object, e As EventArgs) Handles bt_go.Click
         fr_ModificarCita.Visible = True
         gridAgenda.Enabled = True
         fr_botones.Enabled = True
@@ -73,14 +73,14 @@ Partial Public Class frm_General
 
     End Sub
 
-    Private Sub NextDay2(sender As Object, e As EventArgs) Handles cmdDiaMasMod.Click
+    Private Sub NextAppointmentDay(sender As Object, e As EventArgs) Handles cmdDiaMasMod.Click
         _currentDate = _currentDate.AddDays(1).ToLongDateString
         lblFechaCita.Text = _currentDate.ToLongDateString
         lblFechaCita.Tag = _currentDate
         btn_update.Visible = True
     End Sub
 
-    Private Sub PreviousDay(sender As Object, e As EventArgs) Handles cmdDiaMenosMod.Click
+    Private Sub PreviousAppointmentDay(sender As Object, e As EventArgs) Handles cmdDiaMenosMod.Click
         _currentDate = _currentDate.AddDays(-1).ToLongDateString
         lblFechaCita.Text = _currentDate.ToLongDateString
         lblFechaCita.Tag = _currentDate

@@ -19,7 +19,7 @@ Partial Public Class frm_General
         lblFecha.Text = dtmFecha.ToLongDateString()
     End Sub
 
-    Private Sub PreviousDay2(sender As Object, e As EventArgs) Handles cmdDiaMenos.Click
+    Private Sub PreviousDay(sender As Object, e As EventArgs) Handles cmdDiaMenos.Click
         Dim dtmFecha As Date = lblFecha.Tag
         dtmFecha = dtmFecha.AddDays(-1)
         lblFecha.Tag = dtmFecha
@@ -31,7 +31,7 @@ Partial Public Class frm_General
     ''' The grid reloads whenever the date label's text changes, so both day buttons refresh it
     ''' through this handler.
     ''' </summary>
-    Private Sub RefreshAgendaClick(sender As Object, e As EventArgs) Handles lblFecha.TextChanged
+    Private Sub OnDateTextChanged(sender As Object, e As EventArgs) Handles lblFecha.TextChanged
         RefreshAgenda()
     End Sub
     Private Sub ClearAgendaCells()
