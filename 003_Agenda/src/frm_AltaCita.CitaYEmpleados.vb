@@ -177,7 +177,7 @@ Partial Public Class frm_AltaCita
             Dim fr As frmProgramarAgendaCitas = frmProgramarAgendaCitas.Instance(AgendaConnection, txtnombre.Tag, idServicios)
             fr.Show()
         Else
-            Dim msg1 = MsgBox("Debe seleccionar al menos 1 servicio", MsgBoxStyle.Exclamation, "APLICAR")
+            MsgBox("Debe seleccionar al menos 1 servicio", MsgBoxStyle.Exclamation, "APLICAR")
         End If
 
     End Sub
@@ -207,7 +207,7 @@ Partial Public Class frm_AltaCita
         Dim id_cliente As Long = IIf(IsNothing(txtnombre.Tag), sID_Cliente_por_defecto, txtnombre.Tag)
 
         Dim fr As New Clientes.frm_Principal(AgendaConnection, DiskName, ProcName, Resizer, TranslationLanguage, id_cliente)
-        Dim mResul = fr.ShowDialog()
+        fr.ShowDialog()
 
         ' Name and phone are re-read for the id passed in, whatever the dialog result.
         txtnombre.Text = getNombreCliente(Database, id_cliente)

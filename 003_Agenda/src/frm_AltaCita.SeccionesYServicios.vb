@@ -265,7 +265,7 @@ Partial Public Class frm_AltaCita
         ' The end time is included. With the defaults, 9:30 to 21:30 every 15 minutes gives 12 × 4
         ' + 1 = 49 slots. intervalo must be positive or the loop never ends.
         While (hor <= horafin)
-            Dim ind As Integer = cbHoraCita.Items.Add(hor.ToShortTimeString)
+            cbHoraCita.Items.Add(hor.ToShortTimeString)
             hor = hor.AddMinutes(intervalo)
         End While
     End Sub

@@ -64,14 +64,14 @@ Partial Public Class frm_Citas
                 lupa = True
             Else
                 If dr("num_servicio") = SERVICIO_GENERICO Then
-                    Dim NoEl = lbServiciosLupa.Items.Add(dr("nombre_servicio"))
+                    lbServiciosLupa.Items.Add(dr("nombre_servicio"))
                     lupa = True
                 Else
-                    Dim NoEl = lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
+                    lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
                     ' The join returns one row per service. The first row filled the header
                     ' fields, and the remaining rows only add services.
                     While dr.Read
-                        Dim NoEl2 = lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
+                        lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
                     End While
                 End If
             End If
@@ -194,7 +194,7 @@ Partial Public Class frm_Citas
             End If
 
         Else
-            Dim ms = MsgBox(Mensaje_dia_sin_horas_disponibles, vbOKOnly, Me.Text)
+            MsgBox(Mensaje_dia_sin_horas_disponibles, vbOKOnly, Me.Text)
         End If
     End Sub
 

@@ -65,10 +65,10 @@ Partial Public Class frm_General
     'Al cerrar la pantalla
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Date.Now.Day = 4 Then
-            Dim resultado As Integer = _database.GrabacionBD("INSERT INTO CalendarioAgendaNoMostrar (fechanomostrar) Values ('" & Format(Date.Now.AddMonths(4), "yyyy-MM") & "');")
+            _database.GrabacionBD("INSERT INTO CalendarioAgendaNoMostrar (fechanomostrar) Values ('" & Format(Date.Now.AddMonths(4), "yyyy-MM") & "');")
         End If
 
-        _instance = StatusValues.Ninguno
+        _instance = Nothing
 
         QuitarEscuchadorFireBase()
 

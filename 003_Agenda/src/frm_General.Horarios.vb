@@ -30,7 +30,7 @@ Partial Public Class frm_General
         End If
         dataTable.Close()
         'Columnas = turnos, Filas = horas
-        Dim index As Integer = gridAgenda.Columns.Add(Constantes.COLUMNA_CABECERA_HORAS, "")
+        gridAgenda.Columns.Add(Constantes.COLUMNA_CABECERA_HORAS, "")
         gridAgenda.Columns(gridAgenda.Columns.Count - 1).SortMode = DataGridViewColumnSortMode.NotSortable
         gridAgenda.Columns(gridAgenda.Columns.Count - 1).ReadOnly = 1
         gridAgenda.Columns(gridAgenda.Columns.Count - 1).DefaultCellStyle.SelectionBackColor = Color.Transparent
@@ -94,8 +94,8 @@ Partial Public Class frm_General
 
             ' Both combos get the same slots in the same order, so an item index matches a slot
             ' index.
-            Dim index As Integer = cbo_HoraInicio.Items.Add(hora_actual.ToShortTimeString)
-            Dim index2 As Integer = cbo_HoraFin.Items.Add(hora_actual.ToShortTimeString)
+            cbo_HoraInicio.Items.Add(hora_actual.ToShortTimeString)
+            cbo_HoraFin.Items.Add(hora_actual.ToShortTimeString)
             hora_actual = hora_actual.AddMinutes(_slotMinutes)
         End While
         gridAgenda.RowHeadersDefaultCellStyle.BackColor = gridAgenda.ColumnHeadersDefaultCellStyle.BackColor

@@ -13,7 +13,6 @@ Partial Public Class frm_General
         ' The Tag is updated before the Text because assigning the Text raises TextChanged, which
         ' reloads the agenda; by then the Tag already holds the new date.
         Dim dtmFecha As Date = lblFecha.Tag
-        Dim i As Integer = 1
         dtmFecha = dtmFecha.AddDays(1)
         lblFecha.Tag = dtmFecha
         lblFecha.Text = dtmFecha.ToLongDateString()
