@@ -271,20 +271,20 @@ Partial Public Class frm_AltaCita
     End Sub
 
     ''' <summary>
-    ''' precio is summed into txtDuracion, so callers pass the service duration. For example, 30 and
+    ''' duracion is summed into txtDuracion, so callers pass the service duration. For example, 30 and
     ''' then 45 shows 75.
     ''' </summary>
-    Private Sub AddServiceToAppointment(codigo As Long, nombre As String, precio As Integer)
+    Private Sub AddServiceToAppointment(codigo As Long, nombre As String, duracion As Integer)
 
         If txtnombre.Tag = "TODAS" Then
             SearchClient(cmdBuscarClientes, Nothing)
         Else
             With gridServiciosCita.Rows
-                .Add(New Object() {codigo, nombre, precio})
+                .Add(New Object() {codigo, nombre, duracion})
                 ' Selects the row just appended so the latest service is highlighted.
                 gridServiciosCita.Rows(gridServiciosCita.Rows.Count - 1).Selected = True
                 ' Val turns an empty box into 0, so the first service starts the total from zero.
-                txtDuracion.Text = Val(txtDuracion.Text) + precio
+                txtDuracion.Text = Val(txtDuracion.Text) + duracion
                 frDatosCita.Visible = True
                 fm_boton.Visible = True
             End With
