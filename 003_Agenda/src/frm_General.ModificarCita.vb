@@ -52,11 +52,11 @@ Partial Public Class frm_General
     End Sub
 
     Private Sub EditAppointment()
-        If AppointmentQueries.Con_Horarios_Autorizados(_database, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _filterA, _filterB) = True Then
+        If AppointmentQueries.Con_Horarios_Autorizados(_database, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _selectedStartTime, _selectedEndTime) = True Then
 
             Dim pos As New Point(gridAgenda.Left, Me.Height / 1.2 - (fr_botones.Height + 12) / 1.2)
             Dim size As New Size(gridAgenda.Width, fr_botones.Height + 12)
-            Dim nuevoForm As New frmMotivo(_connection, _diskName, _procName, _resizer, _translationLanguage, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _filterA, _filterB, pos, size)
+            Dim nuevoForm As New frmMotivo(_connection, _diskName, _procName, _resizer, _translationLanguage, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _selectedStartTime, _selectedEndTime, pos, size)
             If nuevoForm.ShowDialog() = DialogResult.OK Then
                 If _connection.ConnectionString.Contains(StringTable.GetString(39260)) = True And File.Exists(System.Windows.Forms.Application.StartupPath + StringTable.GetString(39265)) = True Then
                     If _exportContent.Length > 14 Then

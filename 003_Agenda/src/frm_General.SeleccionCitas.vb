@@ -92,8 +92,8 @@ Partial Public Class frm_General
                 intFilFin = Math.Max(intFilFin, selectedCell.RowIndex)
             End If
         Next
-        _filterA = CDate(gridAgenda.Rows(intFilIni).HeaderCell.Value).ToShortTimeString
-        _filterB = CDate(gridAgenda.Rows(intFilFin).HeaderCell.Value).AddMinutes(_slotMinutes).ToShortTimeString
+        _selectedStartTime = CDate(gridAgenda.Rows(intFilIni).HeaderCell.Value).ToShortTimeString
+        _selectedEndTime = CDate(gridAgenda.Rows(intFilFin).HeaderCell.Value).AddMinutes(_slotMinutes).ToShortTimeString
     End Sub
 
     ''' <summary>
@@ -190,7 +190,7 @@ Partial Public Class frm_General
         Dim citasCompartidas = CitasCompartidasInfo(numCitaActual)
         LoadAppointment(numCitaActual)
 
-        Dim formModificarCita As New frmModificarCita(_connection, _diskName, _procName, _resizer, _translationLanguage, CDate(lblFecha.Tag), CInt(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name), _filterA, _filterB, numCitaActual, ubicacion, tamano)
+        Dim formModificarCita As New frmModificarCita(_connection, _diskName, _procName, _resizer, _translationLanguage, CDate(lblFecha.Tag), CInt(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name), _selectedStartTime, _selectedEndTime, numCitaActual, ubicacion, tamano)
         formModificarCita.CitasCompartidas = citasCompartidas
         formModificarCita.PermitirNuevaCita = _localDbName <> ADMINISTRADOR
 
@@ -272,24 +272,24 @@ Partial Public Class frm_General
                     Dim limiteSuperior As String = If(gridAgenda.SelectedCells(0).RowIndex = gridAgenda.Rows.Count - 1, CDate(gridAgenda.Rows(gridAgenda.SelectedCells(0).RowIndex).HeaderCell.Value).AddMinutes(_slotMinutes).ToShortTimeString, CStr(gridAgenda.Rows(gridAgenda.SelectedCells(0).RowIndex + 1).HeaderCell.Value))
                     If CDate(limiteSuperior) > CDate(limiteInferior) Then
                         gridAgenda.CurrentCell.Value = limiteInferior & " - " & limiteSuperior
-                        _filterA = limiteInferior
-                        _filterB = limiteSuperior
+                        _selectedStartTime = limiteInferior
+                        _selectedEndTime = limiteSuperior
                     Else
                         ' The selection was made upward, so the bounds are taken from the current
                         ' row and the opposite end plus one slot.
                         limiteSuperior = CStr(gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value)
                         limiteInferior = CDate(limiteInferior).AddMinutes(_slotMinutes).ToShortTimeString
                         gridAgenda.SelectedCells(gridAgenda.SelectedCells.Count - 1).Value = limiteSuperior & " - " & limiteInferior
-                        _filterA = limiteSuperior
-                        _filterB = limiteInferior
+                        _selectedStartTime = limiteSuperior
+                        _selectedEndTime = limiteInferior
                     End If
                 End If
             ElseIf gridAgenda.SelectedCells.Count = 1 Then
                 If gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value Is CAD_BLANCO Then
                 Else
-                    _filterA = gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value
-                    Dim horaInicio = CDate(_filterA)
-                    _filterB = horaInicio.AddMinutes(_slotMinutes)
+                    _selectedStartTime = gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value
+                    Dim horaInicio = CDate(_selectedStartTime)
+                    _selectedEndTime = horaInicio.AddMinutes(_slotMinutes)
                 End If
             End If
         End If

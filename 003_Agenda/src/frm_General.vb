@@ -49,8 +49,8 @@ Partial Public Class frm_General
     ''' Nothing until a list is created; adding to it before that throws NullReferenceException.
     ''' </summary>
     Private _cellImages As List(Of System.Drawing.Image)
-    Private _filterA As String
-    Private _filterB As String
+    Private _selectedStartTime As String
+    Private _selectedEndTime As String
     Private _selectedAppointmentKey As Long
     Private _slotMinutes As Integer
     Friend WithEvents objPanel_Empleado As PanelTactil.ObjetoPanel
