@@ -106,7 +106,7 @@ Partial Public Class frm_Citas
 
         Dim diaSemana As DayOfWeek = fecha.DayOfWeek
 
-        If diaSemana = 0 Then diaSemana = 7
+        If diaSemana = DayOfWeek.Sunday Then diaSemana = Constantes.DOMINGO
 
         Dim noColorear As Boolean = True
 

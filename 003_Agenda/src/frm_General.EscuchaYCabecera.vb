@@ -208,7 +208,7 @@ Partial Public Class frm_General
             AjustarFuente()
 
             Dim fila As Integer = Hora_SiguienteFila(Date.Now)
-            If fila = -1 Then fila = 9
+            If fila = Constantes.ANTERIOR_HORA_ACT Then fila = 9
             gridAgenda.FirstDisplayedScrollingRowIndex = fila
             PintarFondoFrame(_filterText, Frame4)
 
