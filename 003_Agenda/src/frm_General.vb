@@ -16,11 +16,11 @@ Partial Public Class frm_General
     Private _resizer As Redimensionar
     Private _colorHelper As Colorear
     Private _initialValues As VariablesIniciales
-    Private _currentUser As String
-    Private _currentRole As String
-    Private _panelWidthRatio As Double
-    Private _panelHeightRatio As Double
-    Private _currentCompany As String
+    Private _diskName As String
+    Private _procName As String
+    Private _savedWidth As Double
+    Private _savedHeight As Double
+    Private _translationLanguage As String
     Private _userName As String
     Private _filterText As String
     Private _languages As Idiomas
@@ -49,8 +49,8 @@ Partial Public Class frm_General
     ''' Nothing until a list is created; adding to it before that throws NullReferenceException.
     ''' </summary>
     Private _cellImages As List(Of System.Drawing.Image)
-    Private _filterA As String
-    Private _filterB As String
+    Private _selectedStartTime As String
+    Private _selectedEndTime As String
     Private _selectedAppointmentKey As Long
     Private _slotMinutes As Integer
     Friend WithEvents objPanel_Empleado As PanelTactil.ObjetoPanel

@@ -7,9 +7,9 @@ Partial Public Class frm_AltaCita
     ''' ResizeBegin fires once before a user drag, so this records the size to scale from when
     ''' ResizeEnd arrives.
     ''' </summary>
-    Private Sub RememberSizeOnLoad(sender As Object, e As EventArgs) Handles Me.ResizeBegin
-        FormWidthRatio = Me.Width
-        FormHeightRatio = Me.Height
+    Private Sub RememberSize(sender As Object, e As EventArgs) Handles Me.ResizeBegin
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
     End Sub
 
     Private Sub ScaleFormOnResize(sender As Object, e As EventArgs) Handles Me.ResizeEnd
@@ -19,14 +19,14 @@ Partial Public Class frm_AltaCita
 
         ' The form is put back to its pre-drag size, so CambiarTamaño gets both the old size and
         ' the target size (AnchoNuevo, AltoNuevo).
-        Me.Width = FormWidthRatio
-        Me.Height = FormHeightRatio
+        Me.Width = SavedWidth
+        Me.Height = SavedHeight
 
-        Resizer.CambiarTamaño(Me, FormWidthRatio, FormHeightRatio, AnchoNuevo, AltoNuevo, True)
+        Resizer.CambiarTamaño(Me, SavedWidth, SavedHeight, AnchoNuevo, AltoNuevo, True)
 
         ' The size that results becomes the baseline for the next resize.
-        FormWidthRatio = Me.Width
-        FormHeightRatio = Me.Height
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
 
     End Sub
 
@@ -38,13 +38,13 @@ Partial Public Class frm_AltaCita
             Dim AnchoNuevo As Double = Me.Width
             Dim AltoNuevo As Double = Me.Height
 
-            Me.Width = FormWidthRatio
-            Me.Height = FormHeightRatio
+            Me.Width = SavedWidth
+            Me.Height = SavedHeight
 
-            Resizer.CambiarTamaño(Me, FormWidthRatio, FormHeightRatio, AnchoNuevo, AltoNuevo, True)
+            Resizer.CambiarTamaño(Me, SavedWidth, SavedHeight, AnchoNuevo, AltoNuevo, True)
 
-            FormWidthRatio = Me.Width
-            FormHeightRatio = Me.Height
+            SavedWidth = Me.Width
+            SavedHeight = Me.Height
 
         End If
 
@@ -110,14 +110,14 @@ Partial Public Class frm_AltaCita
 
     Private Sub LoadLanguageFromDatabase()
         Dim conexion As New ConexionBD(AgendaConnection)
-        SavedMessage = ""
+        TranslationLanguage = ""
         Dim lector As DataTableReader = conexion.ConsultaBD_DataTableReader("")
-        ' A missing row or a DBNull value leaves SavedMessage empty, which skips translation. IIf
+        ' A missing row or a DBNull value leaves TranslationLanguage empty, which skips translation. IIf
         ' evaluates both branches, so the column is read even when it holds DBNull.
-        If lector.Read() Then SavedMessage = CStr(IIf(IsDBNull(lector("")), "", lector("")))
+        If lector.Read() Then TranslationLanguage = CStr(IIf(IsDBNull(lector("")), "", lector("")))
         ' The reader is closed before the form is translated.
         lector.Close()
-        If SavedMessage <> "" Then
+        If TranslationLanguage <> "" Then
             Languages = New Idiomas()
             Languages.TraducirFormulario(AgendaConnection, Me)
         End If

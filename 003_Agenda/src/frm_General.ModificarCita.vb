@@ -44,7 +44,7 @@ Partial Public Class frm_General
         dr.Close()
     End Sub
 
-    Private Sub ApplyAccessRights(sender As Object, e As EventArgs) Handles bt_go.Click
+    Private Sub ShowEditPanel(sender As Object, e As EventArgs) Handles bt_go.Click
         fr_ModificarCita.Visible = True
         gridAgenda.Enabled = True
         fr_botones.Enabled = True
@@ -52,11 +52,11 @@ Partial Public Class frm_General
     End Sub
 
     Private Sub EditAppointment()
-        If AppointmentQueries.Con_Horarios_Autorizados(_database, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _filterA, _filterB) = True Then
+        If AppointmentQueries.Con_Horarios_Autorizados(_database, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _selectedStartTime, _selectedEndTime) = True Then
 
             Dim pos As New Point(gridAgenda.Left, Me.Height / 1.2 - (fr_botones.Height + 12) / 1.2)
             Dim size As New Size(gridAgenda.Width, fr_botones.Height + 12)
-            Dim nuevoForm As New frmMotivo(_connection, _currentUser, _currentRole, _resizer, _currentCompany, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _filterA, _filterB, pos, size)
+            Dim nuevoForm As New frmMotivo(_connection, _diskName, _procName, _resizer, _translationLanguage, lblFecha.Tag, gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name, _selectedStartTime, _selectedEndTime, pos, size)
             If nuevoForm.ShowDialog() = DialogResult.OK Then
                 If _connection.ConnectionString.Contains(StringTable.GetString(39260)) = True And File.Exists(System.Windows.Forms.Application.StartupPath + StringTable.GetString(39265)) = True Then
                     If _exportContent.Length > 14 Then
@@ -73,14 +73,14 @@ Partial Public Class frm_General
 
     End Sub
 
-    Private Sub NextDay2(sender As Object, e As EventArgs) Handles cmdDiaMasMod.Click
+    Private Sub NextAppointmentDay(sender As Object, e As EventArgs) Handles cmdDiaMasMod.Click
         _currentDate = _currentDate.AddDays(1).ToLongDateString
         lblFechaCita.Text = _currentDate.ToLongDateString
         lblFechaCita.Tag = _currentDate
         btn_update.Visible = True
     End Sub
 
-    Private Sub PreviousDay(sender As Object, e As EventArgs) Handles cmdDiaMenosMod.Click
+    Private Sub PreviousAppointmentDay(sender As Object, e As EventArgs) Handles cmdDiaMenosMod.Click
         _currentDate = _currentDate.AddDays(-1).ToLongDateString
         lblFechaCita.Text = _currentDate.ToLongDateString
         lblFechaCita.Tag = _currentDate

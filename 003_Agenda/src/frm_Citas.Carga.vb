@@ -25,28 +25,28 @@ Partial Public Class frm_Citas
     Inherits System.Windows.Forms.Form
 
     Public Sub CargarDatosMigracion()
-        LastQuery = ""
-        IsRefreshing = False
+        MigrationType = ""
+        IsMigration = False
         Dim rdr0 As DataTableReader
         rdr0 = _database.ConsultaBD_DataTableReader("SELECT TITULO from NOMBREEMPRESA")
         ' With no row, a null title, an empty title or any title other than the two migration
-        ' options, LastQuery stays empty and IsRefreshing stays False.
+        ' options, MigrationType stays empty and IsMigration stays False.
         If rdr0.Read Then
             If IsDBNull(rdr0("TITULO")) Then
-                IsRefreshing = False
-                LastQuery = ""
+                IsMigration = False
+                MigrationType = ""
             Else
                 If rdr0("TITULO") = "" Then
-                    IsRefreshing = False
-                    LastQuery = ""
+                    IsMigration = False
+                    MigrationType = ""
                 End If
                 If rdr0("TITULO") = OPCIONMIGRACIONPRONTOPELUQUERIAS Then
-                    IsRefreshing = False
-                    LastQuery = rdr0("TITULO")
+                    IsMigration = False
+                    MigrationType = rdr0("TITULO")
                 End If
                 If rdr0("TITULO") = OPCIONMIGRACIONPRONTOHOSTELERIA Then
-                    IsRefreshing = False
-                    LastQuery = rdr0("TITULO")
+                    IsMigration = False
+                    MigrationType = rdr0("TITULO")
                 End If
             End If
         End If
@@ -57,10 +57,10 @@ Partial Public Class frm_Citas
 
         Dim rdr As DataTableReader
         ' Doubling single quotes keeps the user key inside the SQL string literal.
-        rdr = _database.ConsultaBD_DataTableReader("SELECT identifier from user_info where userkey='" & Replace(ClientName, "'", "''") & "'")
+        rdr = _database.ConsultaBD_DataTableReader("SELECT identifier from user_info where userkey='" & Replace(UserKey, "'", "''") & "'")
         If rdr.Read Then
-            ' With no matching user, ElapsedTicks keeps whatever value it already had.
-            ElapsedTicks = rdr("identifier")
+            ' With no matching user, UserIdentifier keeps whatever value it already had.
+            UserIdentifier = rdr("identifier")
         End If
         rdr.Close()
         rdr = _database.ConsultaBD_DataTableReader("select Nombre_idioma, Nombre_idiomaIng, CodIdioma from idiomas where porDefecto='SI'")

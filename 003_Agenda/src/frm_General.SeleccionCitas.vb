@@ -13,13 +13,12 @@ Partial Public Class frm_General
         ' The Tag is updated before the Text because assigning the Text raises TextChanged, which
         ' reloads the agenda; by then the Tag already holds the new date.
         Dim dtmFecha As Date = lblFecha.Tag
-        Dim i As Integer = 1
         dtmFecha = dtmFecha.AddDays(1)
         lblFecha.Tag = dtmFecha
         lblFecha.Text = dtmFecha.ToLongDateString()
     End Sub
 
-    Private Sub PreviousDay2(sender As Object, e As EventArgs) Handles cmdDiaMenos.Click
+    Private Sub PreviousDay(sender As Object, e As EventArgs) Handles cmdDiaMenos.Click
         Dim dtmFecha As Date = lblFecha.Tag
         dtmFecha = dtmFecha.AddDays(-1)
         lblFecha.Tag = dtmFecha
@@ -31,7 +30,7 @@ Partial Public Class frm_General
     ''' The grid reloads whenever the date label's text changes, so both day buttons refresh it
     ''' through this handler.
     ''' </summary>
-    Private Sub RefreshAgendaClick(sender As Object, e As EventArgs) Handles lblFecha.TextChanged
+    Private Sub OnDateTextChanged(sender As Object, e As EventArgs) Handles lblFecha.TextChanged
         RefreshAgenda()
     End Sub
     Private Sub ClearAgendaCells()
@@ -93,8 +92,8 @@ Partial Public Class frm_General
                 intFilFin = Math.Max(intFilFin, selectedCell.RowIndex)
             End If
         Next
-        _filterA = CDate(gridAgenda.Rows(intFilIni).HeaderCell.Value).ToShortTimeString
-        _filterB = CDate(gridAgenda.Rows(intFilFin).HeaderCell.Value).AddMinutes(_slotMinutes).ToShortTimeString
+        _selectedStartTime = CDate(gridAgenda.Rows(intFilIni).HeaderCell.Value).ToShortTimeString
+        _selectedEndTime = CDate(gridAgenda.Rows(intFilFin).HeaderCell.Value).AddMinutes(_slotMinutes).ToShortTimeString
     End Sub
 
     ''' <summary>
@@ -191,7 +190,7 @@ Partial Public Class frm_General
         Dim citasCompartidas = CitasCompartidasInfo(numCitaActual)
         LoadAppointment(numCitaActual)
 
-        Dim formModificarCita As New frmModificarCita(_connection, _currentUser, _currentRole, _resizer, _currentCompany, CDate(lblFecha.Tag), CInt(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name), _filterA, _filterB, numCitaActual, ubicacion, tamano)
+        Dim formModificarCita As New frmModificarCita(_connection, _diskName, _procName, _resizer, _translationLanguage, CDate(lblFecha.Tag), CInt(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name), _selectedStartTime, _selectedEndTime, numCitaActual, ubicacion, tamano)
         formModificarCita.CitasCompartidas = citasCompartidas
         formModificarCita.PermitirNuevaCita = _localDbName <> ADMINISTRADOR
 
@@ -273,24 +272,24 @@ Partial Public Class frm_General
                     Dim limiteSuperior As String = If(gridAgenda.SelectedCells(0).RowIndex = gridAgenda.Rows.Count - 1, CDate(gridAgenda.Rows(gridAgenda.SelectedCells(0).RowIndex).HeaderCell.Value).AddMinutes(_slotMinutes).ToShortTimeString, CStr(gridAgenda.Rows(gridAgenda.SelectedCells(0).RowIndex + 1).HeaderCell.Value))
                     If CDate(limiteSuperior) > CDate(limiteInferior) Then
                         gridAgenda.CurrentCell.Value = limiteInferior & " - " & limiteSuperior
-                        _filterA = limiteInferior
-                        _filterB = limiteSuperior
+                        _selectedStartTime = limiteInferior
+                        _selectedEndTime = limiteSuperior
                     Else
                         ' The selection was made upward, so the bounds are taken from the current
                         ' row and the opposite end plus one slot.
                         limiteSuperior = CStr(gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value)
                         limiteInferior = CDate(limiteInferior).AddMinutes(_slotMinutes).ToShortTimeString
                         gridAgenda.SelectedCells(gridAgenda.SelectedCells.Count - 1).Value = limiteSuperior & " - " & limiteInferior
-                        _filterA = limiteSuperior
-                        _filterB = limiteInferior
+                        _selectedStartTime = limiteSuperior
+                        _selectedEndTime = limiteInferior
                     End If
                 End If
             ElseIf gridAgenda.SelectedCells.Count = 1 Then
                 If gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value Is CAD_BLANCO Then
                 Else
-                    _filterA = gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value
-                    Dim horaInicio = CDate(_filterA)
-                    _filterB = horaInicio.AddMinutes(_slotMinutes)
+                    _selectedStartTime = gridAgenda.Rows(gridAgenda.CurrentCell.RowIndex).HeaderCell.Value
+                    Dim horaInicio = CDate(_selectedStartTime)
+                    _selectedEndTime = horaInicio.AddMinutes(_slotMinutes)
                 End If
             End If
         End If

@@ -25,9 +25,9 @@ Partial Public Class frm_Citas
     Dim IsLoading As Boolean = False
     'Instancia unica
     Private Shared _instance As frm_Citas
-    Dim IsRefreshing As Boolean = False
-    Dim LastQuery As String = ""
-    Dim ElapsedTicks As Long = 0
+    Dim IsMigration As Boolean = False
+    Dim MigrationType As String = ""
+    Dim UserIdentifier As Long = 0
     Dim ImagePath As String = ""
     Dim LastMessage As String = ""
     Dim Description As String = ""
@@ -45,10 +45,10 @@ Partial Public Class frm_Citas
     Dim ClientStreet As String = ""
     Dim AppointmentStatus As String = ""
     Dim MotiveText As String = ""
-    Dim DisplayDate As String = ""
-    Dim FirebaseKey As String = ""
+    Dim TemplateHeader As String = ""
+    Dim TemplateFooter As String = ""
     Dim FirebaseBasePath As String = ""
-    Dim FirebaseAuthToken As String = ""
+    Dim ExportContent As String = ""
 
     Public Sub New(conexion As OleDb.OleDbConnection, disco As String, proc As String, tamaño As Utilidades.Redimensionar, idiomaTrad As String)
 
@@ -58,8 +58,8 @@ Partial Public Class frm_Citas
         _resizer = tamaño
 
         'Idioma para traducirlo
-        BasePath = idiomaTrad
-        ClientName = _userName + _userPassword
+        TranslationLanguage = idiomaTrad
+        UserKey = _userName + _userPassword
 
         AbroConexionInformes()
         ClientCode2 = obtenerNombreBD()
@@ -75,7 +75,7 @@ Partial Public Class frm_Citas
         ' after it.
         lanzarPrincipal()
 
-        If BasePath <> "" Then
+        If TranslationLanguage <> "" Then
             LanguageHelper = New Utilidades.Idiomas
             LanguageHelper.TraducirFormulario(_mainConnection, Me)
         End If
@@ -84,7 +84,7 @@ Partial Public Class frm_Citas
     Public Sub New()
 
         ObtenerDisco_Procesador(_userName, _userPassword)
-        ClientName = _userName + _userPassword
+        UserKey = _userName + _userPassword
 
         AbroConexionInformes()
         ChooseDatabaseFile()
@@ -184,13 +184,13 @@ Partial Public Class frm_Citas
 
         _colorizer.ColorearFormulario(Me)
 
-        _resizer.ObtenerDimensiones(DefaultPrice, TotalPrice)
+        _resizer.ObtenerDimensiones(SavedWidth, SavedHeight)
 
-        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, DefaultPrice, TotalPrice, False)
+        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, SavedWidth, SavedHeight, False)
         ' After resizing, both fields hold the form's actual width and height instead of the
         ' stored dimensions.
-        DefaultPrice = Me.Width
-        TotalPrice = Me.Height
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
 
     End Sub
 

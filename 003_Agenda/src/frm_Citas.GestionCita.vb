@@ -27,7 +27,7 @@ Partial Public Class frm_Citas
                     MostrarModificarCita()
                 End If
             Else
-                If LastQuery = ESTADO_CITA.TODOS Then
+                If MigrationType = ESTADO_CITA.TODOS Then
 
                 Else
                     EditNewAppointment()
@@ -64,14 +64,14 @@ Partial Public Class frm_Citas
                 lupa = True
             Else
                 If dr("num_servicio") = SERVICIO_GENERICO Then
-                    Dim NoEl = lbServiciosLupa.Items.Add(dr("nombre_servicio"))
+                    lbServiciosLupa.Items.Add(dr("nombre_servicio"))
                     lupa = True
                 Else
-                    Dim NoEl = lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
+                    lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
                     ' The join returns one row per service. The first row filled the header
                     ' fields, and the remaining rows only add services.
                     While dr.Read
-                        Dim NoEl2 = lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
+                        lbServiciosLupa.Items.Add(obtenerServicioXCod(dr("num_servicio")))
                     End While
                 End If
             End If
@@ -187,14 +187,14 @@ Partial Public Class frm_Citas
                 If _mainConnection.ConnectionString.Contains("Agenda.accdb") And File.Exists(Application.StartupPath & "\" & nombre_BD_local) Then
                     If FirebaseBasePath.Length > MAC_MIN_CARACTERES Then
                         ExportarAgenda()
-                        crearArchivo(FirebaseAuthToken, 0)
+                        crearArchivo(ExportContent, 0)
                     End If
                 End If
                 ActualizarAgenda(_database, gridAgenda, lblFecha.Tag)
             End If
 
         Else
-            Dim ms = MsgBox(Mensaje_dia_sin_horas_disponibles, vbOKOnly, Me.Text)
+            MsgBox(Mensaje_dia_sin_horas_disponibles, vbOKOnly, Me.Text)
         End If
     End Sub
 
@@ -205,7 +205,7 @@ Partial Public Class frm_Citas
             If _mainConnection.ConnectionString.Contains("Agenda.accdb") And File.Exists(Application.StartupPath & "\" & nombre_BD_local) Then
                 If FirebaseBasePath.Length > MAC_MIN_CARACTERES Then
                     ExportarAgenda()
-                    crearArchivo(FirebaseAuthToken, 0)
+                    crearArchivo(ExportContent, 0)
                 End If
             End If
 
@@ -219,7 +219,7 @@ Partial Public Class frm_Citas
         EditNewAppointment()
     End Sub
 
-    Private Sub ShowNextService(sender As Object, e As EventArgs) Handles btn_OtraCita.Click
+    Private Sub ShowNextAppointment(sender As Object, e As EventArgs) Handles btn_OtraCita.Click
         RowIndex = RowIndex + 1
         Dim cita As String = ""
         ' Cycles through the booking numbers in the cell's Tag. With three numbers and RowIndex 2,

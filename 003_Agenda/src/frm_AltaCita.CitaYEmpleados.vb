@@ -151,7 +151,7 @@ Partial Public Class frm_AltaCita
     Private Sub SaveEmployeeColorSetting(sender As Object, e As EventArgs) Handles panelEmpleados.ColorActivadoChanged
         Dim consulta As String = "Valor_Ent = " & panelEmpleados.ColorActivado
         Database.Update_BD_Local(TABLA_PARAMETROS,
-                  consulta, PendingMessage, HasChanges, "", , , , , 1)
+                  consulta, MigrationType, IsMigration, "", , , , , 1)
         ' Mirrors the stored toggle so the next LoadEmployeePanels starts from it.
         SendConfirmation = panelEmpleados.ColorActivado
     End Sub
@@ -177,7 +177,7 @@ Partial Public Class frm_AltaCita
             Dim fr As frmProgramarAgendaCitas = frmProgramarAgendaCitas.Instance(AgendaConnection, txtnombre.Tag, idServicios)
             fr.Show()
         Else
-            Dim msg1 = MsgBox("Debe seleccionar al menos 1 servicio", MsgBoxStyle.Exclamation, "APLICAR")
+            MsgBox("Debe seleccionar al menos 1 servicio", MsgBoxStyle.Exclamation, "APLICAR")
         End If
 
     End Sub
@@ -186,7 +186,7 @@ Partial Public Class frm_AltaCita
         ' Stores the checkbox as 1 or 0.
         Database.Update_BD_Local(TABLA_PARAMETROS,
                   "Valor_Ent = " & IIf(ch_Imp.Checked, 1, 0),
-                  PendingMessage, HasChanges, "", , , , , 2017)
+                  MigrationType, IsMigration, "", , , , , 2017)
     End Sub
 
 
@@ -206,8 +206,8 @@ Partial Public Class frm_AltaCita
         ' With no client on the form, the default client is opened.
         Dim id_cliente As Long = IIf(IsNothing(txtnombre.Tag), sID_Cliente_por_defecto, txtnombre.Tag)
 
-        Dim fr As New Clientes.frm_Principal(AgendaConnection, CurrentLanguageCode, SelectedTimeText, Resizer, SavedMessage, id_cliente)
-        Dim mResul = fr.ShowDialog()
+        Dim fr As New Clientes.frm_Principal(AgendaConnection, DiskName, ProcName, Resizer, TranslationLanguage, id_cliente)
+        fr.ShowDialog()
 
         ' Name and phone are re-read for the id passed in, whatever the dialog result.
         txtnombre.Text = getNombreCliente(Database, id_cliente)

@@ -4,7 +4,7 @@ Partial Public Class frm_Citas
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Appends one tagged record per appointment dated from yesterday onward to FirebaseAuthToken.
+    ''' Appends one tagged record per appointment dated from yesterday onward to ExportContent.
     ''' Appointments without a reference get one here, and it is saved to the database.
     ''' </summary>
     Public Sub ExportarAgenda()
@@ -65,7 +65,7 @@ Partial Public Class frm_Citas
                 ' the same value.
                 If String.IsNullOrEmpty(idcita) Then
                     idcita = Guid.NewGuid.ToString
-                    _database.Update_BD_Local("citas", "email_aviso='" & idcita & "'", LastQuery, IsRefreshing, "numcita=" & codmincu, False, "", "", "", 0)
+                    _database.Update_BD_Local("citas", "email_aviso='" & idcita & "'", MigrationType, IsMigration, "numcita=" & codmincu, False, "", "", "", 0)
                 End If
 
                 Dim textoCita = "CITA " & idcita & ","
@@ -79,7 +79,7 @@ Partial Public Class frm_Citas
 
                 Dim registro() As String = {textoCita, "'", strTag, "'", strParam, "'"}
                 Dim strRegistro As String = String.Concat(registro)
-                FirebaseAuthToken &= strRegistro
+                ExportContent &= strRegistro
             End If
 
         End While

@@ -265,26 +265,26 @@ Partial Public Class frm_AltaCita
         ' The end time is included. With the defaults, 9:30 to 21:30 every 15 minutes gives 12 × 4
         ' + 1 = 49 slots. intervalo must be positive or the loop never ends.
         While (hor <= horafin)
-            Dim ind As Integer = cbHoraCita.Items.Add(hor.ToShortTimeString)
+            cbHoraCita.Items.Add(hor.ToShortTimeString)
             hor = hor.AddMinutes(intervalo)
         End While
     End Sub
 
     ''' <summary>
-    ''' precio is summed into txtDuracion, so callers pass the service duration. For example, 30 and
+    ''' duracion is summed into txtDuracion, so callers pass the service duration. For example, 30 and
     ''' then 45 shows 75.
     ''' </summary>
-    Private Sub AddServiceToAppointment(codigo As Long, nombre As String, precio As Integer)
+    Private Sub AddServiceToAppointment(codigo As Long, nombre As String, duracion As Integer)
 
         If txtnombre.Tag = "TODAS" Then
             SearchClient(cmdBuscarClientes, Nothing)
         Else
             With gridServiciosCita.Rows
-                .Add(New Object() {codigo, nombre, precio})
+                .Add(New Object() {codigo, nombre, duracion})
                 ' Selects the row just appended so the latest service is highlighted.
                 gridServiciosCita.Rows(gridServiciosCita.Rows.Count - 1).Selected = True
                 ' Val turns an empty box into 0, so the first service starts the total from zero.
-                txtDuracion.Text = Val(txtDuracion.Text) + precio
+                txtDuracion.Text = Val(txtDuracion.Text) + duracion
                 frDatosCita.Visible = True
                 fm_boton.Visible = True
             End With

@@ -15,8 +15,8 @@ Partial Public Class frm_AltaCita
     '----------------------------------------------------
     Private IsLoading As Boolean = EmbeddedDataReader.ReadInt32(18372) <> 0
     Private SelectedAppointmentId As Long = EmbeddedDataReader.ReadInt32(18376)
-    Private HasChanges As Boolean = EmbeddedDataReader.ReadInt32(18380) <> 0
-    Private PendingMessage As String = ""
+    Private IsMigration As Boolean = EmbeddedDataReader.ReadInt32(18380) <> 0
+    Private MigrationType As String = ""
     Private ContactNumber As String = ""
     Private AppointmentSummary As String = ""
     Private SelectedService As String = ""
@@ -34,24 +34,24 @@ Partial Public Class frm_AltaCita
     Private EndTime As String = ""
     Private Observations As String = ""
     Private TitleText As String = ""
-    Private WhatsAppMessage As String = ""
-    Private EmailAddress As String = ""
+    Private TemplateHeader As String = ""
+    Private TemplateFooter As String = ""
     Private SelectedServiceIds As New List(Of Long)
 
     Friend WithEvents dtpFechaCita As System.Windows.Forms.DateTimePicker
     Friend WithEvents lblNomEmpleado As System.Windows.Forms.Label
 
     ''' <summary>
-    ''' Order matters. The language code and time text must be filled before lanzarPrincipal and
+    ''' Order matters. The disk and processor names must be filled before lanzarPrincipal and
     ''' LoadLanguageFromDatabase, and AgendaConnection must be set before obtenerNombreBD and
     ''' lanzarPrincipal use it.
     ''' </summary>
     Public Sub New(conexion As OleDbConnection, fecha As Date, hora As Date, empleado As Long, nomEmpleado As String)
-        ObtenerDisco_Procesador(CurrentLanguageCode, SelectedTimeText)
-        ActiveTheme = CurrentLanguageCode & SelectedTimeText
+        ObtenerDisco_Procesador(DiskName, ProcName)
+        UserKey = DiskName & ProcName
         AgendaConnection = conexion
         AbroConexionInformes()
-        ActiveStyle = obtenerNombreBD()
+        DatabaseName = obtenerNombreBD()
         lanzarPrincipal()
         LoadLanguageFromDatabase()
         ' The controls exist only after lanzarPrincipal has run InitializeComponent, so these
@@ -64,11 +64,11 @@ Partial Public Class frm_AltaCita
     End Sub
 
     Public Sub New(conexion As OleDbConnection, fecha As Date, num_cita As Long)
-        ObtenerDisco_Procesador(CurrentLanguageCode, SelectedTimeText)
-        ActiveTheme = CurrentLanguageCode & SelectedTimeText
+        ObtenerDisco_Procesador(DiskName, ProcName)
+        UserKey = DiskName & ProcName
         AgendaConnection = conexion
         AbroConexionInformes()
-        ActiveStyle = obtenerNombreBD()
+        DatabaseName = obtenerNombreBD()
         lanzarPrincipal()
         LoadLanguageFromDatabase()
         dtpFechaCita.Value = fecha
@@ -138,16 +138,16 @@ Partial Public Class frm_AltaCita
 
     Public Sub lanzarPrincipal()
         InitializeComponent()
-        Resizer = New Redimensionar(AgendaConnection, CurrentLanguageCode, SelectedTimeText)
+        Resizer = New Redimensionar(AgendaConnection, DiskName, ProcName)
         ' The colour settings key combines the assembly name and this form's type name, so each
         ' form keeps its own colours.
-        _colorizer = New Colorear(AgendaConnection, CurrentLanguageCode, SelectedTimeText, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & StringTable.GetString(1419) & Me.GetType().ToString())
+        _colorizer = New Colorear(AgendaConnection, DiskName, ProcName, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & StringTable.GetString(1419) & Me.GetType().ToString())
         _colorizer.ColorearFormulario(Me)
-        Resizer.ObtenerDimensiones(FormWidthRatio, FormHeightRatio)
-        Resizer.CambiarTamaño(Me, Me.Width, Me.Height, FormWidthRatio, FormHeightRatio, EmbeddedDataReader.ReadInt32(16532) <> 0)
-        ' From here on, the ratio fields hold the resized width and height in pixels, not ratios.
-        FormWidthRatio = Me.Width
-        FormHeightRatio = Me.Height
+        Resizer.ObtenerDimensiones(SavedWidth, SavedHeight)
+        Resizer.CambiarTamaño(Me, Me.Width, Me.Height, SavedWidth, SavedHeight, EmbeddedDataReader.ReadInt32(16532) <> 0)
+        ' From here on, the two fields hold the resized width and height in pixels.
+        SavedWidth = Me.Width
+        SavedHeight = Me.Height
     End Sub
 
     Public Function obtenerNombreBD() As String

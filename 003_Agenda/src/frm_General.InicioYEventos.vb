@@ -13,22 +13,22 @@ Partial Public Class frm_General
 
     Public Sub New(conexion As OleDbConnection, disco As String, proc As String, tamaño As Utilidades.Redimensionar, idiomaTrad As String)
         _connection = conexion
-        _currentUser = disco
-        _currentRole = proc
+        _diskName = disco
+        _procName = proc
         _resizer = tamaño
-        _currentCompany = idiomaTrad
+        _translationLanguage = idiomaTrad
         _cellImages = New List(Of System.Drawing.Image)
 
         InitializeComponent()
 
-        _colorHelper = New Utilidades.Colorear(_connection, _currentUser, _currentRole, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name & "." & Me.GetType.ToString)
+        _colorHelper = New Utilidades.Colorear(_connection, _diskName, _procName, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name & "." & Me.GetType.ToString)
         _colorHelper.ColorearFormulario(Me)
-        _resizer.ObtenerDimensiones(_panelWidthRatio, _panelHeightRatio)
-        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, _panelWidthRatio, _panelHeightRatio, False)
-        _panelWidthRatio = Me.Width
-        _panelHeightRatio = Me.Height
+        _resizer.ObtenerDimensiones(_savedWidth, _savedHeight)
+        _resizer.CambiarTamaño(Me, Me.Width, Me.Height, _savedWidth, _savedHeight, False)
+        _savedWidth = Me.Width
+        _savedHeight = Me.Height
 
-        If _currentCompany <> "" Then
+        If _translationLanguage <> "" Then
             _languages = New Utilidades.Idiomas
             _languages.TraducirFormulario(_connection, Me)
         End If
@@ -198,7 +198,7 @@ Partial Public Class frm_General
     End Sub
 
     Private Sub AbrirAgendaDelDia(sender As Object, e As EventArgs) Handles Button5.Click
-        Dim frm As frm_Citas = frm_Citas.Instance(_connection, _currentUser, _currentRole, _resizer, _currentCompany)
+        Dim frm As frm_Citas = frm_Citas.Instance(_connection, _diskName, _procName, _resizer, _translationLanguage)
         frm.Show()
         Me.Close()
     End Sub
@@ -283,8 +283,8 @@ Partial Public Class frm_General
         comando.Parameters.AddWithValue("?", ObtenerSiguienteId(_database))
         comando.Parameters.AddWithValue("?", CLng(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name))
         comando.Parameters.AddWithValue("?", txtMotivo.Text & If(txtEmail.Text.Length > 0, " Email:" & txtEmail.Text, ""))
-        comando.Parameters.AddWithValue("?", _filterA)
-        comando.Parameters.AddWithValue("?", _filterB)
+        comando.Parameters.AddWithValue("?", _selectedStartTime)
+        comando.Parameters.AddWithValue("?", _selectedEndTime)
         comando.Parameters.AddWithValue("?", CDate(lblFecha.Tag).ToShortDateString)
         comando.Parameters.AddWithValue("?", If(lblColor.Tag Is Nothing, Colorido(0).ToArgb.ToString, CStr(lblColor.Tag)))
         comando.ExecuteNonQuery()

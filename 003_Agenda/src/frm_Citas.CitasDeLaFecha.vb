@@ -107,7 +107,7 @@ Partial Public Class frm_Citas
                     If readerSms.Read Then smsOb = CBool(EmbeddedDataReader.ReadInt32(22868))
                     If smsOb = True Then
                         Dim frmSMS As SMS.frmPrincipal = SMS.frmPrincipal.Instance(_mainConnection, _userName,
-                                                                                        _userPassword, _resizer, BasePath,
+                                                                                        _userPassword, _resizer, TranslationLanguage,
                                                                                          IDCita, smsMsg)
                         frmSMS.ShowDialog()
                     Else
@@ -117,7 +117,7 @@ Partial Public Class frm_Citas
 
                         Dim frmSMS As SMS.frmPrincipal = SMS.frmPrincipal.Instance(_mainConnection, _userName,
                                                                                          _userPassword, _resizer,
-                                                                                         BasePath, CLng(EmbeddedDataReader.ReadInt32(22876)), "")
+                                                                                         TranslationLanguage, CLng(EmbeddedDataReader.ReadInt32(22876)), "")
                         frmSMS.ShowDialog()
                     End If
 
@@ -125,7 +125,7 @@ Partial Public Class frm_Citas
                     Dim mensajeTexto As String = Cliente & StringTable.GetString(42805) & ContactEmail & StringTable.GetString(42846) & cConcepto & StringTable.GetString(33777) & cComentario & StringTable.GetString(42863) & ContactEmail2
                     ' CInt throws an OverflowException for an IDCita outside the Int32 range.
                     Dim frmMsg As New EnvioMensajes.frmMensaje(_mainConnection, _userName, _userPassword, _resizer,
-                                                                 BasePath, CInt(IDCita), mensajeTexto)
+                                                                 TranslationLanguage, CInt(IDCita), mensajeTexto)
                     frmMsg.ShowDialog()
 
                 Case gridCitas.Columns(StringTable.GetString(38555)).Index ' enviar mail de recordatorio
@@ -152,18 +152,18 @@ Partial Public Class frm_Citas
 
     ' Componemos el correo para enviar
     Private Function BuildMessageBody(cCliente As String, cConcepto As String, cComentarios As String, cTelefono As String) As String
-        ' The lengths of FirebaseKey and DisplayDate, read after LoadTemplates, decide which of
+        ' The lengths of TemplateFooter and TemplateHeader, read after LoadTemplates, decide which of
         ' the two layouts below is used.
         LoadTemplates()
         BuildMessageBody = ""
 
-        If (FirebaseKey.Length > EmbeddedDataReader.ReadInt32(22920)) And (DisplayDate.Length > EmbeddedDataReader.ReadInt32(22924)) Then
+        If (TemplateFooter.Length > EmbeddedDataReader.ReadInt32(22920)) And (TemplateHeader.Length > EmbeddedDataReader.ReadInt32(22924)) Then
             BuildMessageBody = StringTable.GetString(33871) & cCliente & StringTable.GetString(33910) & cConcepto &
                         StringTable.GetString(26945) & cComentarios & StringTable.GetString(34003) & cTelefono &
                         StringTable.GetString(42942)
 
-            ' DisplayDate is placed before the built text and FirebaseKey after it.
-            BuildMessageBody = DisplayDate & BuildMessageBody & FirebaseKey
+            ' TemplateHeader is placed before the built text and TemplateFooter after it.
+            BuildMessageBody = TemplateHeader & BuildMessageBody & TemplateFooter
         Else
             BuildMessageBody = StringTable.GetString(27132) & ContactEmail & StringTable.GetString(34142) &
                 StringTable.GetString(34142).Substring(0, 0) & cCliente & StringTable.GetString(34205) & cConcepto &

@@ -24,7 +24,7 @@ Partial Public Class frm_Citas
     ''' <summary>
     ''' The calendar covers ChildPanel2, and the buttons stay disabled until a date is picked.
     ''' </summary>
-    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles Button4.Click
+    Private Sub OpenCalendarPanel(sender As Object, e As EventArgs) Handles Button4.Click
         fr_calendar.Size = ChildPanel2.Size
         fr_calendar.Top = 0
         fr_calendar.Left = 0
@@ -111,7 +111,7 @@ Partial Public Class frm_Citas
                         idServicio = Valor(_database, "SELECT servicios.id FROM citas INNER JOIN servicios ON servicios.num_servicio = citas.num_servicio WHERE citas.num_cita = ?", CLng(Val(Split(CStr(celda1.Tag), caracter_ENTER)(0))))
                         ' This call also overwrites txtObs.Text, so after the loop it holds the
                         ' notes of the last occupied cell.
-                        nombreServicio = CStr(BuildObservations(idServicio))
+                        nombreServicio = CStr(GetServiceNames(idServicio))
 
 
                     End If
@@ -152,7 +152,7 @@ Partial Public Class frm_Citas
     ''' Nombre. Otherwise it returns the FSS name, then "-&gt;", then the names for each row's
     ''' codFSS, such as "A-&gt;B,C". It returns "" when no row matches.
     ''' </summary>
-    Private Function BuildObservations(codServicio As [Object]) As Object
+    Private Function GetServiceNames(codServicio As [Object]) As Object
         Dim DT_datos As DataTableReader
         Dim sSql As String
 
@@ -202,7 +202,7 @@ Partial Public Class frm_Citas
             servicio = Mid(servicio, 2)
         End If
 
-        BuildObservations = servicio
+        GetServiceNames = servicio
     End Function
 
     ''' <summary>
@@ -223,7 +223,7 @@ Partial Public Class frm_Citas
 
         fechaEspera = New Point(Me.Left + fr_botones.Left + 15, Me.Top + fr_cabecera.Top + fr_botones.Top + 10)
         tamEspera = fr_botones.Size
-        frmEspera = New frmEspera(_mainConnection, fechaEspera, tamEspera, _colorizer, _resizer, BasePath)
+        frmEspera = New frmEspera(_mainConnection, fechaEspera, tamEspera, _colorizer, _resizer, TranslationLanguage)
         result = frmEspera.ShowDialog()
 
 
@@ -239,7 +239,7 @@ Partial Public Class frm_Citas
     ''' <summary>
     ''' Returns the client's Nombre, or "" when the id matches no row or Nombre is null.
     ''' </summary>
-    Private Function GetFirstValue(codCliente As String) As String
+    Private Function GetClientName(codCliente As String) As String
         Dim DT_datos As DataTableReader
         Dim sSql As String
         Dim nombreCliente As String = ""
@@ -262,7 +262,7 @@ Partial Public Class frm_Citas
     Private Sub OpenGeneralForm(sender As Object, e As EventArgs) Handles Button5.Click
         Dim frm_Inicio As frm_General
 
-        frm_Inicio = frm_General.Instance(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+        frm_Inicio = frm_General.Instance(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
         frm_Inicio.Show()
 
         ' This form closes right after the general form is shown.
@@ -272,7 +272,7 @@ Partial Public Class frm_Citas
     Private Sub OpenClientsForm(sender As Object, e As EventArgs) Handles Button3.Click
         Dim frm_Personal As Clientes.frm_Principal
 
-        frm_Personal = Clientes.frm_Principal.Instance(_mainConnection, _userName, _userPassword, _resizer, BasePath)
+        frm_Personal = Clientes.frm_Principal.Instance(_mainConnection, _userName, _userPassword, _resizer, TranslationLanguage)
         frm_Personal.Show()
     End Sub
 
@@ -344,7 +344,7 @@ Partial Public Class frm_Citas
         Dim codCliente As Long = 0
         Dim posicion As New Point(frListaCitas.Left, frListaCitas.Top + 40)
         Dim tamano As New Size(frListaCitas.Width, frListaCitas.Height - cmdBuscarClientes.Height)
-        Dim frm_alta As New Clientes.frmAltaClientesCaja(_mainConnection, _userName, _userPassword, _resizer, tamano, BasePath, 0, "", posicion)
+        Dim frm_alta As New Clientes.frmAltaClientesCaja(_mainConnection, _userName, _userPassword, _resizer, tamano, TranslationLanguage, 0, "", posicion)
         Dim resultado As DialogResult = frm_alta.ShowDialog()
 
         If resultado = DialogResult.OK Then codCliente = frm_alta.Valor
