@@ -23,7 +23,7 @@ Public Class Listados_Agenda_Bonos
 
     Public Sub New(ByVal conexion As OleDbConnection, ByVal conexionInformes As OleDbConnection, ByVal posicion As Point, ByVal tamaño As Size,
                    ByVal colorear As Utilidades.Colorear, ByVal redimensionar As Utilidades.Redimensionar, ByVal idioma As String,
-                   ByVal nombreBD As String, ByVal refrescando As Boolean)
+                   ByVal nombreBD As String, ByVal migracion As Boolean)
         Me.conexion = conexion
         Me.posicion = posicion
         Me.tamaño = tamaño
