@@ -11,7 +11,7 @@ Partial Public Class frm_Citas
 #Region "Gestion_cita"
     Private Sub AgendaGridMouseClick(sender As Object, e As MouseEventArgs) Handles gridAgenda.MouseUp
         ' Resets the cycling position so btn_OtraCita starts after the first booking shown.
-        RowIndex = 0
+        BookingIndex = 0
         If gridAgenda.RowCount > 0 Then
             If SelectionHasEmptySlot(gridAgenda.SelectedCells) Then
                 Dim cita As String = gridAgenda.CurrentCell.Tag
@@ -220,14 +220,14 @@ Partial Public Class frm_Citas
     End Sub
 
     Private Sub ShowNextAppointment(sender As Object, e As EventArgs) Handles btn_OtraCita.Click
-        RowIndex = RowIndex + 1
+        BookingIndex = BookingIndex + 1
         Dim cita As String = ""
-        ' Cycles through the booking numbers in the cell's Tag. With three numbers and RowIndex 2,
+        ' Cycles through the booking numbers in the cell's Tag. With three numbers and BookingIndex 2,
         ' it becomes 3, 3 + 1 > 3 holds, and it wraps to 0.
-        If RowIndex + 1 > Split(CStr(gridAgenda.CurrentCell.Tag), caracter_ENTER).Count Then
-            RowIndex = 0
+        If BookingIndex + 1 > Split(CStr(gridAgenda.CurrentCell.Tag), caracter_ENTER).Count Then
+            BookingIndex = 0
         End If
-        cita = Split(CStr(gridAgenda.CurrentCell.Tag), caracter_ENTER)(RowIndex)
+        cita = Split(CStr(gridAgenda.CurrentCell.Tag), caracter_ENTER)(BookingIndex)
         ' An empty entry, for example from a trailing separator, is skipped without redrawing the
         ' popup.
         If cita <> "" Then

@@ -113,7 +113,7 @@ Partial Public Class frm_Citas
     Dim EventPayload As String
     Dim LastUpdateTicks As Long
     Dim DurationMinutes As Integer
-    Dim RowIndex As Integer
+    Dim BookingIndex As Integer
     ''' <summary>
     ''' Public field, so other forms can read or change it directly, not only code in this class.
     ''' </summary>
