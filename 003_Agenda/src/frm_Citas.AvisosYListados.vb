@@ -158,13 +158,13 @@ Partial Public Class frm_Citas
         lblHora.Text = DateTime.Now.ToString(FORM_HORA)
         ant = lblFecha.Text
         lblFecha.BackColor = Color.White
-        ' IsDirty is True when the date text no longer matches today's long date, for example
+        ' IsNotToday is True when the date text no longer matches today's long date, for example
         ' after midnight. lblFecha must hold ToLongDateString text for the match to work.
         If DateTime.Now.ToLongDateString <> ant Then
-            IsDirty = True
+            IsNotToday = True
             lblFecha.BackColor = Color.White
         Else
-            IsDirty = False
+            IsNotToday = False
             If lblFecha.BackColor = Color.White Then
                 lblFecha.BackColor = Color.Yellow
             Else

@@ -66,8 +66,8 @@ Partial Public Class frm_Citas
         rdr = _database.ConsultaBD_DataTableReader("select Nombre_idioma, Nombre_idiomaIng, CodIdioma from idiomas where porDefecto='SI'")
         ' Only the first default-language row is used. Null names become empty strings.
         If rdr.Read Then
-            LastMessage = IIf(IsDBNull(rdr("Nombre_idioma")), "", rdr("Nombre_idioma"))
-            Description = IIf(IsDBNull(rdr("Nombre_idiomaIng")), "", rdr("Nombre_idiomaIng"))
+            LanguageName = IIf(IsDBNull(rdr("Nombre_idioma")), "", rdr("Nombre_idioma"))
+            LanguageNameEnglish = IIf(IsDBNull(rdr("Nombre_idiomaIng")), "", rdr("Nombre_idiomaIng"))
         End If
         rdr.Close()
         lblFecha.Text = DateTime.Now.ToLongDateString

@@ -131,7 +131,7 @@ Partial Public Class frm_Citas
             IdClientesValor = Mid(IdClientesValor, 1, IdClientesValor.Length - 1) 'Le quitamos la última coma
 
             Dim sSqlFinal As String
-            sSqlFinal = "INSERT INTO AgendaDiaria (codAgenda,user,Empleado,hora,minutos,fecha," & IdClientes & "," & IdClientes_CamposBD & ") values ('" & columna.Index & "','" & Replace(LastMessage, "'", "''") & "','" & Replace(Description, "'", "''") & "','" & fechaColumna.ToShortTimeString & "','" & fechaColumna.AddMinutes(DurationMinutes).ToShortTimeString & "','" & lblFecha.Tag & "' ," & nombreClientes & "," & IdClientesValor & ")"
+            sSqlFinal = "INSERT INTO AgendaDiaria (codAgenda,user,Empleado,hora,minutos,fecha," & IdClientes & "," & IdClientes_CamposBD & ") values ('" & columna.Index & "','" & Replace(LanguageName, "'", "''") & "','" & Replace(LanguageNameEnglish, "'", "''") & "','" & fechaColumna.ToShortTimeString & "','" & fechaColumna.AddMinutes(DurationMinutes).ToShortTimeString & "','" & lblFecha.Tag & "' ," & nombreClientes & "," & IdClientesValor & ")"
 
             filas = gbd.GrabacionBD(sSqlFinal)
 

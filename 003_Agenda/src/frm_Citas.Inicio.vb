@@ -29,10 +29,10 @@ Partial Public Class frm_Citas
     Dim MigrationType As String = ""
     Dim UserIdentifier As Long = 0
     Dim ImagePath As String = ""
-    Dim LastMessage As String = ""
-    Dim Description As String = ""
+    Dim LanguageName As String = ""
+    Dim LanguageNameEnglish As String = ""
     Dim LoadedImages As New List(Of Image)
-    Dim IsDirty As Boolean = False
+    Dim IsNotToday As Boolean = False
     Dim SearchText As String = ""
     Dim ContactEmail As String = ""
     Public nomContacto As String = ""
