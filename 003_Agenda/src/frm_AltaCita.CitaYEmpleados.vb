@@ -280,18 +280,18 @@ Partial Public Class frm_AltaCita
         Private _name As String
         Private _surname As String
         Private _imagePath As String
-        Private _color As String
-        Private _note As String
-        Private _phone As String
+        Private _jobTitle As String
+        Private _start As String
+        Private _finish As String
 
-        Public Sub New(pId As String, pName As String, pSurname As String, pImagePath As String, pColor As String, pNote As String, pPhone As String)
+        Public Sub New(pId As String, pName As String, pSurname As String, pImagePath As String, pJobTitle As String, pStart As String, pFinish As String)
             _id = pId
             _name = pName
             _surname = pSurname
             _imagePath = pImagePath
-            _color = pColor
-            _note = pNote
-            _phone = pPhone
+            _jobTitle = pJobTitle
+            _start = pStart
+            _finish = pFinish
         End Sub
 
         Public ReadOnly Property Id As String
@@ -318,21 +318,21 @@ Partial Public Class frm_AltaCita
             End Get
         End Property
 
-        Public ReadOnly Property Color As String
+        Public ReadOnly Property JobTitle As String
             Get
-                Return _color
+                Return _jobTitle
             End Get
         End Property
 
-        Public ReadOnly Property Note As String
+        Public ReadOnly Property Start As String
             Get
-                Return _note
+                Return _start
             End Get
         End Property
 
-        Public ReadOnly Property Phone As String
+        Public ReadOnly Property Finish As String
             Get
-                Return _phone
+                Return _finish
             End Get
         End Property
     End Class
