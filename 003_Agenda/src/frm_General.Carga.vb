@@ -7,28 +7,28 @@ Partial Public Class frm_General
     Inherits System.Windows.Forms.Form
 
     Public Sub CargarDatosMigracion()
-        _localDbName = ""
+        _migrationStore = ""
 
-        _isSynchronized = False
+        _isMigration = False
 
         Dim dr As DataTableReader
         dr = _database.ConsultaBD_DataTableReader("Select ultimafechanomostrar, ultimafechanomostrar_AMB, Castigos from Parametros_VariosA")
         If dr.Read Then
             If IsDBNull(dr.Item("ultimafechanomostrar")) Then
-                _isSynchronized = False
-                _localDbName = ""
+                _isMigration = False
+                _migrationStore = ""
             Else
                 If dr.Item("ultimafechanomostrar") = "" Then
-                    _isSynchronized = False
-                    _localDbName = ""
+                    _isMigration = False
+                    _migrationStore = ""
                 End If
                 If dr.Item("ultimafechanomostrar") = "01/01/0001" Then
-                    _isSynchronized = True
-                    _localDbName = CStr(dr.Item("ultimafechanomostrar_AMB"))
+                    _isMigration = True
+                    _migrationStore = CStr(dr.Item("ultimafechanomostrar_AMB"))
                 End If
                 If dr.Item("ultimafechanomostrar") = "0" Then
-                    _isSynchronized = True
-                    _localDbName = CStr(dr.Item("ultimafechanomostrar_AMB"))
+                    _isMigration = True
+                    _migrationStore = CStr(dr.Item("ultimafechanomostrar_AMB"))
                 End If
             End If
         End If

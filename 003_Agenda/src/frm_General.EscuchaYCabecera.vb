@@ -85,7 +85,7 @@ Partial Public Class frm_General
 
                             End If
 
-                            _database.Update_BD_Local("General", campoSql.ToString, _localDbName, _isSynchronized, "",
+                            _database.Update_BD_Local("General", campoSql.ToString, _migrationStore, _isMigration, "",
                                      "", 0, True)
                             Return
                         Case "General_texto", "nulo"
@@ -113,11 +113,11 @@ Partial Public Class frm_General
                                     Dim idRow As String = dic.Item("numero_BD")
 
                                     If (campos.Contains("Evento")) Then
-                                        _database.Update_BD_Local("Agenda", campoSql.ToString, _localDbName, _isSynchronized, "Id = " & Val(idRow))
+                                        _database.Update_BD_Local("Agenda", campoSql.ToString, _migrationStore, _isMigration, "Id = " & Val(idRow))
                                     ElseIf (campos.Equals("Comentario")) Then
-                                        _database.Update_BD_Local("Agenda", campoSql.ToString, _localDbName, _isSynchronized, "Id = " & Val(idRow))
+                                        _database.Update_BD_Local("Agenda", campoSql.ToString, _migrationStore, _isMigration, "Id = " & Val(idRow))
                                     ElseIf (campos.Contains("Recibo")) Then
-                                        _database.Update_BD_Local("Agenda", campoSql.ToString, _localDbName, _isSynchronized, "Id = " & Val(idRow))
+                                        _database.Update_BD_Local("Agenda", campoSql.ToString, _migrationStore, _isMigration, "Id = " & Val(idRow))
                                     End If
 
                                 End If
@@ -167,19 +167,19 @@ Partial Public Class frm_General
         resultado = True
 
         If accion = "" Then
-            _database.Update_BD_Local("", "", _localDbName, _isSynchronized, "" & idRegistro.Replace("", "") & "", False, "", "", "", 0)
+            _database.Update_BD_Local("", "", _migrationStore, _isMigration, "" & idRegistro.Replace("", "") & "", False, "", "", "", 0)
         ElseIf accion = "" Then
-            _database.Update_BD_Local("", campoSql.ToString, _localDbName, _isSynchronized, "" & idRegistro.Replace("", "") & "", False, "", "", "", 0)
+            _database.Update_BD_Local("", campoSql.ToString, _migrationStore, _isMigration, "" & idRegistro.Replace("", "") & "", False, "", "", "", 0)
         Else
             If ExisteRegistro(_database, idRegistro) Then
-                _database.Update_BD_Local("", campoSql.ToString, _localDbName, _isSynchronized, "" & idRegistro.Replace("", "") & "", False, "", "", "", 0)
+                _database.Update_BD_Local("", campoSql.ToString, _migrationStore, _isMigration, "" & idRegistro.Replace("", "") & "", False, "", "", "", 0)
             Else
                 Dim nuevoId As Long = ObtenerSiguienteId(_database)
                 Dim orden As Long = ObtenerOrdenFecha(_database, CDate(lblFecha.Tag))
                 campoSql.Append("").Append(nuevoId).Append("")
                 campoSql.Append("").Append(orden).Append("")
                 If valores.ContainsKey("") = False Then campoSql.Append("")
-                _database.Insert_BD_Local("", campoSql.ToString, _localDbName, _isSynchronized, "")
+                _database.Insert_BD_Local("", campoSql.ToString, _migrationStore, _isMigration, "")
             End If
         End If
 

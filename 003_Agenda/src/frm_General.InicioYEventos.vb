@@ -258,7 +258,7 @@ Partial Public Class frm_General
     End Sub
 
     Private Sub GuardarColorEmpleados(sender As Object, e As EventArgs) Handles panelEmpleados.ColorActivadoChanged
-        _database.Update_BD_Local(TABLA_PARAMETROS, "Valor_Ent=" & IIf(panelEmpleados.ColorActivado, 1, 0) & ",", _localDbName, _isSynchronized)
+        _database.Update_BD_Local(TABLA_PARAMETROS, "Valor_Ent=" & IIf(panelEmpleados.ColorActivado, 1, 0) & ",", _migrationStore, _isMigration)
     End Sub
 
     Private Sub MotivoConFoco(sender As Object, e As EventArgs) Handles txtMotivo.GotFocus

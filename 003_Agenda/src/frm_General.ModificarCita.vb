@@ -109,7 +109,7 @@ Partial Public Class frm_General
         cadena = cadena & StringTable.GetString(25520) & txtObsv.Text & StringTable.GetString(20035)
         cadena = cadena & StringTable.GetString(20867) & _currentDate.ToShortDateString & StringTable.GetString(20035)
 
-        _database.Update_BD_Local("Agenda", cadena, _localDbName, _isSynchronized, "Id_Agenda=" & fr_ModificarCita.Tag, False, "", "", "", EmbeddedDataReader.ReadInt32(26288))
+        _database.Update_BD_Local("Agenda", cadena, _migrationStore, _isMigration, "Id_Agenda=" & fr_ModificarCita.Tag, False, "", "", "", EmbeddedDataReader.ReadInt32(26288))
         If _connection.ConnectionString.Contains(StringTable.GetString(39260)) = True And File.Exists(System.Windows.Forms.Application.StartupPath + StringTable.GetString(39265)) = True Then
             If _exportContent.Length > 14 Then
                 ExportarAgenda()
@@ -132,7 +132,7 @@ Partial Public Class frm_General
 
         If result = MsgBoxResult.Yes Then
             Dim value As String = StringTable.GetString(25731)
-            _database.Update_BD_Local("Agenda", value, _localDbName, _isSynchronized, "Id_Agenda=" & fr_ModificarCita.Tag, False, "", "", "", EmbeddedDataReader.ReadInt32(26336))
+            _database.Update_BD_Local("Agenda", value, _migrationStore, _isMigration, "Id_Agenda=" & fr_ModificarCita.Tag, False, "", "", "", EmbeddedDataReader.ReadInt32(26336))
 
             If _connection.ConnectionString.Contains(StringTable.GetString(39260)) = True And File.Exists(System.Windows.Forms.Application.StartupPath + StringTable.GetString(39265)) = True Then
                 If _exportContent.Length > 14 Then

@@ -54,9 +54,9 @@ Partial Public Class frm_General
             If AnyCellUnassigned(gridAgenda.SelectedCells) Then
                 ' The current cell holds an appointment while part of the selection is free, so
                 ' the selected range is offered as a new appointment, except on the ADMINISTRADOR
-                ' database.
+                ' migration store.
                 If gridAgenda.CurrentCell.Tag IsNot Nothing AndAlso gridAgenda.CurrentCell.Tag.ToString() <> "" AndAlso gridAgenda.CurrentCell.Tag.ToString() <> CAD_BLANCO Then
-                    If gridAgenda.CurrentCell.Tag IsNot Nothing AndAlso _localDbName <> ADMINISTRADOR Then
+                    If gridAgenda.CurrentCell.Tag IsNot Nothing AndAlso _migrationStore <> ADMINISTRADOR Then
                         ComputeSelectedTimeRange()
                         EditAppointment()
                         ' Removes the range text the selection handler wrote into the cell.
@@ -66,8 +66,8 @@ Partial Public Class frm_General
                 End If
                 Me.MostrarModificarCita()
             Else
-                ' No selected cell is free; on the ADMINISTRADOR database nothing is created.
-                If _localDbName = ADMINISTRADOR Then
+                ' No selected cell is free; on the ADMINISTRADOR migration store nothing is created.
+                If _migrationStore = ADMINISTRADOR Then
                 Else
                     ComputeSelectedTimeRange()
                     EditAppointment()
@@ -192,7 +192,7 @@ Partial Public Class frm_General
 
         Dim formModificarCita As New frmModificarCita(_connection, _diskName, _procName, _resizer, _translationLanguage, CDate(lblFecha.Tag), CInt(gridAgenda.Columns(gridAgenda.CurrentCell.ColumnIndex).Name), _selectedStartTime, _selectedEndTime, numCitaActual, ubicacion, tamano)
         formModificarCita.CitasCompartidas = citasCompartidas
-        formModificarCita.PermitirNuevaCita = _localDbName <> ADMINISTRADOR
+        formModificarCita.PermitirNuevaCita = _migrationStore <> ADMINISTRADOR
 
         If formModificarCita.ShowDialog() = DialogResult.OK Then
             ' The range is recomputed from the current selection because the panel may have been

@@ -36,8 +36,8 @@ Partial Public Class frm_General
     'Combo para modificar la hora de la cita
 
     Private _database As ConexionBD
-    Private _isSynchronized As Boolean
-    Private _localDbName As String
+    Private _isMigration As Boolean
+    Private _migrationStore As String
     ''' <summary>
     ''' Long keys start at 0 until a booking is chosen, so 0 must not match a real row.
     ''' </summary>
